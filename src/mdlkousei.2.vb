@@ -1,0 +1,788 @@
+Option Strict Off
+Option Explicit On
+
+Imports VB = Microsoft.VisualBasic
+Partial Class mdlkousei
+    Inherits System.Windows.Forms.Form
+
+    Function VB_sub_SF(ByRef IN_FILE As String, ByRef WK_FILE As String, ByRef WK_KAKU As String) As String
+
+        Dim WK_bskname As String
+        Dim WK_Find_flg As Short
+        Dim WK_find_flg2 As String
+        Dim varset As Integer ' variable name cnt
+        Dim cnt As Integer ' cnt
+        Dim rec As String
+
+        VB_sub_SF = ""
+
+        File_name = IN_FILE
+
+        Filenum = FreeFile
+        FileOpen(Filenum, Fileio_in_path & "\" & File_name, OpenMode.Input)
+        Element_name = IN_FILE
+
+
+        cnt = 0
+
+        ' Reset per file so calls from the previous file are not credited here.
+        Import_cnt = 0
+        Export_name = ""
+        Do Until EOF(Filenum)
+            rec = LineInput(Filenum)
+
+
+            ' Both passes add the same trailing space, so they parse identical text.
+            rec = rec & " "
+
+            WK_bskname = clsVbrd.get_VBsubfunc_name("read", rec, IN_FILE, WK_find_flg2, WK_Find_flg, varset)
+
+            If WK_bskname <> "" Then
+                ' A new header flushes the previous procedure, but only when it has calls;
+                ' procedures without calls get no update.
+                If Export_name <> "" And Import_cnt <> 0 Then
+                    Export_name_cnt = 1
+                    Element_type = WK_find_flg2
+                    Update_mdb_by_eltexp("")
+                    Import_cnt = 0
+                End If
+                Export_name = WK_bskname
+            Else
+                Dim impname As String = clsVbrd.get_VBleaf_subfunc_name(rec, IN_FILE)
+                If impname <> "" And impname <> Export_name Then
+                    ' Calls are qualified by file, e.g. Form1.frm and Load give "Form1.frm__Load".
+                    ' A procedure naming itself is ignored; repeated calls are kept each time.
+                    Import_hairetu(Import_cnt) = IN_FILE & "__" & impname
+                    Import_cnt = Import_cnt + 1
+                End If
+            End If
+
+        Loop
+
+        ' Flushes the last procedure in the file, under the same rule.
+        If Export_name <> "" And Import_cnt <> 0 Then
+            Export_name_cnt = 1
+            Element_type = WK_find_flg2
+            Update_mdb_by_eltexp("")
+        End If
+
+        FileClose(Filenum)
+
+    End Function
+
+    Sub VB_mdb_make()
+
+        Dim WK_bskname As String
+
+        Dim I As Integer
+        Dim WK_sf As String
+        Dim WALK_tmp_file, WK_kaku As String
+
+        Dim fld_value As String
+        clsVbrd.root_SubFunc_cnt = 0
+        clsVbrd.VB_event_cnt = 0
+
+        Open_file_mdb(MDB_tbl_NAME)
+
+        For I = 0 To Fileio_in_cnt - 1
+
+            WK_bskname = th.Phase_file_name(Fileio_in_list(I), WALK_tmp_file, WK_kaku)
+            WK_kaku = LCase(WK_kaku)
+            ' Only .frm, .bas and .cls files are read; the extension is compared in lower case.
+            If WK_kaku = "frm" Or WK_kaku = "bas" Or WK_kaku = "cls" Then
+                WK_sf = VB_root_SF(Fileio_in_list(I), WALK_tmp_file, WK_kaku)
+            End If
+
+        Next
+
+
+        ' Every file goes through VB_root_SF before any goes through VB_sub_SF. All procedure rows
+        ' therefore exist, and older rows of each file are deleted, before any call list is
+        ' written.
+        For I = 0 To Fileio_in_cnt - 1
+
+            WK_bskname = th.Phase_file_name(Fileio_in_list(I), WALK_tmp_file, WK_kaku)
+            WK_kaku = LCase(WK_kaku)
+            If WK_kaku = "frm" Or WK_kaku = "bas" Or WK_kaku = "cls" Then
+                WK_sf = VB_sub_SF(Fileio_in_list(I), WALK_tmp_file, WK_kaku)
+            End If
+
+        Next
+
+    End Sub
+
+    Function VB_root_SF(ByRef IN_FILE As String, ByRef WK_FILE As String, ByRef WK_KAKU As String) As String
+
+        Dim WK_bskname As String
+        Dim WK_Find_flg As Short
+        Dim WK_find_flg2 As String
+        Dim varset As Integer ' variable name cnt
+
+        Dim cnt As Integer ' cnt
+        Dim rec As String
+        Dim impname As String
+        Dim WK_sel_s As String
+        Dim WK_sel_flg As Short
+
+
+        VB_root_SF = ""
+
+        File_name = IN_FILE
+
+        Filenum = FreeFile
+        FileOpen(Filenum, Fileio_in_path & "\" & File_name, OpenMode.Input)
+
+        Element_name = IN_FILE
+        WK_sel_s = SQL_sel_by_element(IN_FILE, "setumei", WK_sel_flg)
+        ' Rows already stored for this file are deleted first, so a rerun does not duplicate them.
+        If WK_sel_flg = 1 Then ' すでに登録されている !!
+            Element_name = IN_FILE
+            Delete_REC_mdb()
+        End If
+
+        cnt = 0
+
+
+        Do Until EOF(Filenum)
+            rec = LineInput(Filenum)
+
+
+            rec = rec & " "
+            cnt = cnt + 1
+
+            WK_bskname = clsVbrd.get_VBsubfunc_name("make", rec, IN_FILE, WK_find_flg2, WK_Find_flg, varset)
+
+
+            If WK_bskname <> "" Then
+
+                Export_name = Trim(WK_bskname)
+                Element_type = WK_find_flg2
+                Export_name_cnt = 1
+                Import_cnt = 0
+                ' Each procedure is inserted with no calls; VB_sub_SF records the calls in the
+                ' second pass.
+                Insert_mdb()
+                PrintLine(Filenum_log, "vb_root_SF: procedure=" & WK_bskname)
+
+            End If
+
+
+        Loop
+
+        FileClose(Filenum)
+
+    End Function
+    Sub xqt_plus_int_mdb()
+
+        Dim J As Integer
+        Dim wk_imp_s As String
+
+        Dim keisei As String
+        Element_EMBM = ""
+
+        Dim end_cnt As Short
+
+        Dim J2 As Integer
+        Dim GET_rcd As String
+
+        Dim READ_START_cnt As Integer
+        Dim EXP_LINE_cnt As Integer = 0
+        Dim exp_proc_name As String
+        Dim IMP_LINE_cnt As Integer = 0
+
+        Dim revers_interface As Short
+        Dim line_type, start_column As Short
+        Dim procedure_name As String
+        Dim trsk_paragraph_rec As String
+        Dim LINE_cnt As Integer
+        Dim wk_IN_line_type As Short
+        Dim chk_cnt As Integer
+        ' 輸入内部・・・・・
+
+        Dim trsk_paragraph_rec0 As String
+
+        exp_proc_name = ""
+        LINE_cnt = 0
+        trsk_paragraph_rec = ""
+
+        Do Until EOF(Filenum)
+
+            trsk_paragraph_rec0 = trsk_paragraph_rec
+            GET_rcd = LineInput(Filenum)
+            trsk_paragraph_rec = GET_rcd
+
+            GET_rcd = UCase(GET_rcd)
+            LINE_cnt = LINE_cnt + 1
+            wk_imp_s = cls2200.TASK_TYPE_set(GET_rcd, line_type, trsk_paragraph_rec0)
+            If line_type = 1 Then
+                start_column = cls2200.GET_Start_Column()
+
+                If wk_imp_s = "UPLS" Then ' EOF
+                    Exit Do
+                End If
+            End If
+            procedure_name = cls2200.get_procedure_Name("make", GET_rcd)
+            If procedure_name <> "" Then
+
+
+                PrintLine(Filenum_log, "procedure=" & procedure_name)
+
+                wk_IN_line_type = 0
+                J2 = 0
+                ' A procedure header may span lines: up to 21 lines (J2 0 to 20) are scanned for
+                ' the terminating ";". EXPORTED and IMPORTED are noted on any of them. LINE_cnt
+                ' keeps counting here so it stays the absolute line number used for the skip
+                ' below.
+                Do
+                    end_cnt = 1
+                    If th.Text_find(GET_rcd, "EXPORTED", end_cnt) Then
+                        ' Later EXPORTED lines overwrite earlier ones, so the last exported
+                        ' procedure decides where the second pass starts and names the first root.
+                        EXP_LINE_cnt = LINE_cnt
+                        exp_proc_name = procedure_name
+                    End If
+
+                    end_cnt = 1
+                    If th.Text_find(GET_rcd, "IMPORTED", end_cnt) Then
+                        IMP_LINE_cnt = LINE_cnt
+                    End If
+
+                    wk_IN_line_type = InStr(GET_rcd, ";")
+                    If wk_IN_line_type <> 0 Then
+                        Exit Do
+                    End If
+
+                    GET_rcd = LineInput(Filenum)
+                    GET_rcd = UCase(GET_rcd)
+
+                    LINE_cnt = LINE_cnt + 1
+                    J2 = J2 + 1
+                Loop While J2 <= 20
+
+                If wk_IN_line_type = 0 Then
+                    MsgBox("内部エラー" & GET_rcd)
+                End If
+            End If
+
+        Loop
+
+
+        FileClose(Filenum)
+
+        ' ステートメント種別：　procedure  exported
+
+        Open_file_txt()
+
+
+        If EXP_LINE_cnt <> 0 Then
+            READ_START_cnt = EXP_LINE_cnt
+        Else
+            READ_START_cnt = IMP_LINE_cnt
+        End If
+
+        For J = 1 To READ_START_cnt
+
+            GET_rcd = LineInput(Filenum)
+
+        Next
+
+        chk_cnt = 0
+
+        Element_cnt = 0
+        Import_cnt = 0
+        Export_name = " "
+        If exp_proc_name = "" Then
+            cur_root_procedure = "main_rtn"
+        Else
+            cur_root_procedure = exp_proc_name
+        End If
+
+        trsk_paragraph_rec = ""
+
+        Do Until EOF(Filenum)
+
+            trsk_paragraph_rec0 = trsk_paragraph_rec
+            GET_rcd = LineInput(Filenum)
+            trsk_paragraph_rec = GET_rcd
+
+            GET_rcd = UCase(GET_rcd)
+            wk_imp_s = cls2200.TASK_TYPE_set(GET_rcd, line_type, trsk_paragraph_rec0)
+            If line_type = 1 Then
+                start_column = cls2200.GET_Start_Column()
+
+                If wk_imp_s = "UPLS" Then ' EOF
+                    Exit Do
+                End If
+            End If
+            procedure_name = cls2200.get_procedure_Name("get", GET_rcd)
+            If procedure_name <> "" Then
+
+
+                ' Each header closes the previous procedure and inserts it with the calls gathered
+                ' since. Only the first row takes the file name without qualifier as its exporter;
+                ' later rows name themselves.
+                If Element_cnt = 0 Then
+                    Export_name = fileio_File_no_qual
+                Else
+                    Export_name = cur_root_procedure
+                End If
+
+                Element_name = cur_root_procedure
+                Element_type = ""
+                Insert_mdb()
+                chk_cnt = chk_cnt + 1
+
+                Import_cnt = 0
+                Element_cnt = Element_cnt + 1
+                ' From here on, calls are credited to the procedure just found.
+                cur_root_procedure = Trim(procedure_name)
+            Else
+
+
+                keisei = cls2200.get_sub_procedure_name(GET_rcd, revers_interface)
+                If keisei <> "" Then
+                    Import_hairetu(Import_cnt) = keisei
+
+                    Import_cnt = Import_cnt + 1
+                End If
+
+            End If
+        Loop
+
+
+
+        ' Writes the last procedure, which no following header closed. If no header was seen,
+        ' nothing is inserted and any collected calls are dropped.
+        If Element_cnt > 0 Then
+            Element_name = cur_root_procedure
+            Export_name = cur_root_procedure
+            Insert_mdb()
+            chk_cnt = chk_cnt + 1
+
+        End If
+
+    End Sub
+
+
+    Sub xqt_COBOL_mdb()
+
+        Dim perform_name As String
+        Dim call_name As String
+
+        Dim keisei As String
+        Dim chk_cnt As Integer
+        Dim find_pos As Integer
+        Dim keisei_end As Short
+        Dim keisei_start As Short
+        Dim LINE_cnt As Integer
+        Dim GET_rcd As String
+        Dim Found_Flg As Short
+        Dim J As Integer
+        Dim end_cnt As Integer
+        Dim J2 As Integer
+        Dim perform_start, perform_end As Short
+        Dim start_s As Integer
+        Dim proc_type As String
+        Dim proc_name As String
+        Dim perform_flg As Short
+        Dim actual_cnt As Integer
+        Dim DROP_FLG As Short
+        Dim proc_num As Integer
+        Dim revers_interface As Short
+        Dim trsk_kaisou As String
+
+        keisei = ""
+        chk_cnt = 0
+
+        find_pos = 0
+        LINE_cnt = 0
+
+        While Not EOF(Filenum)
+            GET_rcd = LineInput(Filenum)
+
+            GET_rcd = UCase(GET_rcd)
+            LINE_cnt = LINE_cnt + 1
+
+            trsk_kaisou = read_PERFORM_AND_CALL(File_name, 0, 0)
+
+        End While
+
+        FileClose(Filenum)
+
+        '==========================================
+
+        Open_file_txt()
+
+        actual_cnt = 0
+        keisei_end = 0
+
+        chk_cnt = 0
+        Element_cnt = 0
+        Import_cnt = 0
+        Export_name = " "
+        If keisei = "" Then
+            cur_root_procedure = "main_rtn"
+        Else
+            cur_root_procedure = keisei
+        End If
+
+
+        Do Until EOF(Filenum)
+            GET_rcd = LineInput(Filenum)
+            GET_rcd = UCase(GET_rcd)
+
+            ' Every line up to and including the program start line is skipped, so that line is
+            ' never checked for PERFORM or CALL.
+            If keisei_end = 0 Then  ' monimove ～ main_rtn section.の部分を読み飛ばす
+
+                keisei_start = cls2200.CBL_get_prog_start(GET_rcd)
+                If keisei_start <> 0 Then
+                    keisei_end = 1
+                End If
+            Else
+
+                perform_name = cls2200.CBL_get_PERFORM_body(GET_rcd, perform_flg)
+                If perform_name <> "" Then
+                    proc_type = srch_proc_list(perform_name, proc_name, proc_num, 1)
+                    If perform_flg = 1 Then  '  PERFORMがあった
+
+                        ' Only the first PERFORM must name an INTERNAL procedure to open a new
+                        ' element; later PERFORMs open one whatever srch_proc_list returns. A body
+                        ' without the PERFORM flag never opens one.
+                        If actual_cnt = 0 And proc_type <> "INTERNAL" Then
+                            perform_name = ""
+                        End If
+                        actual_cnt = actual_cnt + 1
+                    Else
+                        perform_name = ""
+                    End If
+                End If
+
+                If perform_name <> "" Then
+
+                    If Element_cnt = 0 Then
+                        Export_name = fileio_File_no_qual
+                    Else
+                        Export_name = cur_root_procedure
+                    End If
+
+                    Element_name = cur_root_procedure
+
+                    Insert_mdb()
+                    chk_cnt = chk_cnt + 1
+                    Import_cnt = 0
+                    Element_cnt = Element_cnt + 1
+                    cur_root_procedure = Trim(perform_name)
+                Else
+
+                    ' A PERFORM name is preferred over a CALL name on the same line; either
+                    ' becomes a call of the current procedure.
+                    call_name = cls2200.CBL_get_PERFORM_name("read", GET_rcd)
+                    If call_name = "" Then
+                        call_name = cls2200.CBL_get_CALL_name("read", GET_rcd)
+                    End If
+
+                    If call_name <> "" Then
+                        Import_hairetu(Import_cnt) = call_name
+
+                        Import_cnt = Import_cnt + 1
+                    End If
+
+                End If
+
+            End If
+        Loop
+        '==========================================
+
+        If Element_cnt > 0 Then
+
+            Element_name = cur_root_procedure
+            Export_name = cur_root_procedure
+            Element_type = ""
+            Insert_mdb()
+            chk_cnt = chk_cnt + 1
+        End If
+
+    End Sub
+
+
+    Sub xqt_plus_ext()
+
+        Dim keisei As String
+        Dim fld_syut As String
+        Dim find_pos As Short
+        Dim chk_cnt As Integer
+        Dim LINE_cnt As Integer
+        Dim GET_rcd As String
+        Dim Found_Flg As Short
+        Dim end_cnt As Integer
+        Dim END_Revers As Short
+        Dim J As Integer
+        Dim chk_end_cnt As Integer
+
+        chk_cnt = 0
+
+        Element_cnt = 0
+        Import_cnt = 0
+        Export_name = " "
+        While Not EOF(Filenum)
+            GET_rcd = LineInput(Filenum)
+            GET_rcd = UCase(GET_rcd)
+
+
+            find_pos = InStr(GET_rcd, "@ED,R")
+
+            ' An @ED,R line starts a new element, so the previous one is inserted first with its
+            ' calls and export, then both are reset. Nothing is inserted before the first marker.
+            If find_pos <> 0 Then
+                If Element_cnt > 0 Then
+                    Insert_mdb()
+
+                    chk_cnt = chk_cnt + 1
+                    Import_cnt = 0
+                    Export_name = " "
+                End If
+
+
+                Element_name = cls2200.get_element_name(GET_rcd, Element_type)
+                Element_name = Trim(Element_name)
+                Element_cnt = Element_cnt + 1
+
+            End If
+
+            find_pos = InStr(GET_rcd, "IMPORTED")
+            If find_pos <> 0 And (Element_type = "UNDEF" Or cls2200.Elt_PLUS_chk(Element_type) = 1) Then '  読込・取得・undef 
+                fld_syut = cls2200.get_import_name(GET_rcd, END_Revers)
+
+                If fld_syut <> "" And DEL_IMPORT_MDL_cnt <> 0 Then
+
+                    For J = 0 To DEL_IMPORT_MDL_cnt - 1
+                        ' Case-sensitive substring test: a name containing any DEL_IMPORT_MDL
+                        ' entry is left out of the call list. The EXPORTED and $EXPORT checks
+                        ' below still run for the line.
+                        find_pos = InStr(1, fld_syut, DEL_IMPORT_MDL(J))
+                        If find_pos <> 0 Then
+                            GoTo SKIP_PROC
+                        End If
+                    Next
+                End If
+                If fld_syut <> "" Then
+                    Import_hairetu(Import_cnt) = fld_syut
+
+                    Import_cnt = Import_cnt + 1
+                End If
+
+            End If
+
+SKIP_PROC:
+
+            find_pos = InStr(GET_rcd, "EXPORTED")
+            If find_pos <> 0 And (Element_type = "UNDEF" Or Element_type = "UPLS" Or Element_type = "EMPLS") Then '  undef 
+                fld_syut = cls2200.get_export_name(GET_rcd, END_Revers)
+                If fld_syut <> "" Then
+                    Export_name = fld_syut
+                End If
+
+            End If
+
+            find_pos = InStr(GET_rcd, "$EXPORT")
+            If find_pos <> 0 And (Element_type = "UNDEF" Or Element_type = "MASM") Then '  undef 
+                fld_syut = cls2200.MSM_get_DOLLexport_name(GET_rcd)
+                If fld_syut <> "" Then
+                    ' Switching the type to EMMASM stops further $EXPORT lines in this element
+                    ' from matching, since the test accepts only UNDEF or MASM.
+                    Element_type = "EMMASM" ' EXPORT
+
+                    Export_name = fld_syut
+                End If
+
+            End If
+
+        End While
+        If Element_cnt > 0 Then
+            Insert_mdb()
+
+            chk_cnt = chk_cnt + 1
+        End If
+    End Sub
+
+
+    Sub xqt_plus_ext_2()
+
+        Dim keisei As String
+        Dim fld_syut As String
+
+        Dim find_pos As Short
+        Dim J2 As Integer
+        Dim end_cnt As Integer
+        Dim Found_Flg As Short
+        Dim Temp_Find_Flg1 As Integer
+        Dim Temp_Find_Flg2 As Integer
+        Dim END_Revers As Short
+        Dim J As Integer
+        Dim chk_end_cnt As Integer
+        Dim chk_cnt As Integer
+        Dim LINE_cnt As Integer
+        Dim GET_rcd As String
+        Dim fld_no As Short
+        Dim sel_flg As Short
+
+
+        chk_cnt = 0
+
+
+        Element_cnt = 0
+        Import_cnt = 0
+        Export_name = " "
+        Do Until EOF(Filenum)
+            GET_rcd = LineInput(Filenum)
+
+            ' Blank lines are skipped and not counted in Element_cnt.
+            If Trim(GET_rcd) = "" Then
+            Else
+
+                GET_rcd = UCase(GET_rcd) & " "
+
+                fld_no = 1
+
+                Element_name = th.Field_get(GET_rcd, fld_no)
+
+
+                Element_cnt = Element_cnt + 1
+
+                Element_type = th.Field_get(GET_rcd, fld_no)
+
+                ' For XIS a third field is required; a line without it stops the program.
+                If PARA_PRODUCT = "XIS" Then
+                    Element_EMBM = th.Field_get(GET_rcd, fld_no)
+                    If Element_EMBM = "" Then
+                        MsgBox("入力形式エラーです " & GET_rcd)
+                        End
+                    End If
+                Else
+                    Element_EMBM = " "
+                End If
+
+
+                Element_name = Trim(Element_name)
+                If Element_name <> "" Then
+                    ' An element already in the database is skipped. A new one gets a row with no
+                    ' calls and a blank export.
+                    fld_syut = SQL_sel_by_element(Element_name, "DMY", sel_flg)
+                    If sel_flg = 0 Then ' なし
+                        Import_cnt = 0
+                        Export_name = " "
+                        Insert_mdb()
+
+                    End If
+                End If
+            End If
+        Loop
+    End Sub
+    Private Sub write_frame_htm(ByRef htm_top_name As String)
+        Dim WK_FILE_txt As String = "HTML\" & "frame-" & htm_top_name & ".htm"
+        WK_FILE_txt = Trim(WK_FILE_txt)
+        Filenum_htm = FreeFile()
+        FileOpen(Filenum_htm, WK_FILE_txt, OpenMode.Output)
+
+        PrintLine(Filenum_htm, "<!COBplusEDIT " & editdate & ">")
+
+        PrintLine(Filenum_htm, "<HTML><HEAD><TITLE>")
+        PrintLine(Filenum_htm, htm_top_name)
+
+        PrintLine(Filenum_htm, "</TITLE></HEAD>")
+        ' Upper 70% shows the letter index (IDX), the rest the function page (KINOU). Output mode
+        ' overwrites any earlier frame file.
+        PrintLine(Filenum_htm, "<FRAMESET ROWS=""70%,*"">")
+        PrintLine(Filenum_htm, "<FRAME SRC=""index-" & htm_top_name & ".htm"" NAME=""IDX"">")
+        PrintLine(Filenum_htm, "<FRAME SRC=""" & htm_top_name & ".htm"" NAME=""KINOU"" scrolling=""yes"">")
+        PrintLine(Filenum_htm, "</FRAMESET>")
+        PrintLine(Filenum_htm, "</HTML>")
+        FileClose(Filenum_htm)
+    End Sub
+    Private Sub make_frame_htm()
+        Dim cnt As Integer
+        Dim WK_i_s As String
+
+        ' Writes 36 frame pages, a to z then 0 to 9, matching the links on top.htm.
+        For cnt = Asc("a") To Asc("z")
+            WK_i_s = Chr(cnt)
+            write_frame_htm(WK_i_s)
+        Next
+        For cnt = Asc("0") To Asc("9")
+            WK_i_s = Chr(cnt)
+            write_frame_htm(WK_i_s)
+        Next
+    End Sub
+    Private Sub write_top_htm()
+        Dim WK_i_s As String
+        Dim I As Integer
+        Dim cnt As Short
+        Dim J As Short
+
+        File_name_htm = "HTML\top.htm"
+
+        Filenum_htm = FreeFile()
+        FileOpen(Filenum_htm, File_name_htm, OpenMode.Output)
+
+        PrintLine(Filenum_htm, "<HTML><HEAD><TITLE>")
+        PrintLine(Filenum_htm, "top page")
+
+        PrintLine(Filenum_htm, "</TITLE></HEAD>")
+        PrintLine(Filenum_htm, "<BODY BGCOLOR=WHITE>")
+        PrintLine(Filenum_htm, "<h2>機能概要表示</h2>")
+        cnt = 0
+        For I = Asc("a") To Asc("z")
+            WK_i_s = Chr(I)
+            PrintLine(Filenum_htm, "<A HREF=""frame-" & WK_i_s & ".htm"">" & WK_i_s & "　</a>")
+            cnt = cnt + 1
+            ' A paragraph break after every 14 letters gives rows a–n and o–z. The digits below
+            ' break after 5, giving 0–4 and 5–9.
+            If cnt = 14 Then
+                cnt = 0
+                PrintLine(Filenum_htm, "<p>")
+            End If
+        Next
+        PrintLine(Filenum_htm, "<p>")
+        cnt = 0
+        For I = Asc("0") To Asc("9")
+            WK_i_s = Chr(I)
+            PrintLine(Filenum_htm, "<A HREF=""frame-" & WK_i_s & ".htm"">" & WK_i_s & "　</a>")
+            cnt = cnt + 1
+            If cnt = 5 Then
+                cnt = 0
+                PrintLine(Filenum_htm, "<p>")
+            End If
+        Next
+
+        PrintLine(Filenum_htm, " ")
+
+        PrintLine(Filenum_htm, "</BODY></HTML>")
+        FileClose(Filenum_htm)
+    End Sub
+    Private Sub write_htm_trail(ByRef idx_flg As Short, ByRef htm_top_name As String)
+        Dim WK_FILE_txt As String = htm_top_name & ".htm"
+        WK_FILE_txt = "HTML\" & Trim(WK_FILE_txt)
+        Filenum_htm = FreeFile()
+        ' Append mode: the page body must already be written; this only closes it.
+        FileOpen(Filenum_htm, WK_FILE_txt, OpenMode.Append)
+
+        If idx_flg = 1 Then
+            ' target _top leaves the frameset when going back to the top page.
+            PrintLine(Filenum_htm, "<hr><A HREF=""top.htm"" target=""_top"">back</a>")
+        End If
+        PrintLine(Filenum_htm, "</BODY></HTML>")
+        FileClose(Filenum_htm)
+    End Sub
+
+    Private Sub Open_file_htm(ByRef top_Renamed As String)
+        File_name_htm = "HTML\" & top_Renamed & ".htm"
+
+
+        Filenum_htm = FreeFile()
+        ' Filenum_htm stays open after return; the caller writes to it and closes it.
+        FileOpen(Filenum_htm, File_name_htm, OpenMode.Append)
+
+    End Sub
+
+End Class

@@ -1,0 +1,61 @@
+Partial Friend Class mdlkousei
+    Inherits System.Windows.Forms.Form
+#Region "Windows フォーム デザイナにより生成されたコード "
+    Public WithEvents Option_ext_all As System.Windows.Forms.RadioButton
+    Public WithEvents Text_ext_st As System.Windows.Forms.TextBox
+    Public WithEvents Option_ext_st As System.Windows.Forms.RadioButton
+    Public WithEvents Frame_ext As System.Windows.Forms.GroupBox
+    Public WithEvents Cmd_extMDB_insert As System.Windows.Forms.Button
+    Public WithEvents Cmd_extMDB_sel As System.Windows.Forms.Button
+    Public WithEvents Cmd_extMDB_cre As System.Windows.Forms.Button
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Frame_mdb_ext As System.Windows.Forms.GroupBox
+    Public WithEvents Cmd_extMDB_sel2 As System.Windows.Forms.Button
+    Public WithEvents _SSTab_main_TabPage0 As System.Windows.Forms.TabPage
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents _Cmd_intMDB_cre_0 As System.Windows.Forms.Button
+    Public WithEvents _Cmd_intMDB_insert_0 As System.Windows.Forms.Button
+    Public WithEvents _Cmd_SEL_FILE_0 As System.Windows.Forms.Button
+    Public WithEvents _SSTab_main_TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents _Cmd_intMDB_cre_1 As System.Windows.Forms.Button
+    Public WithEvents _Cmd_intMDB_insert_1 As System.Windows.Forms.Button
+    Public WithEvents _Cmd_SEL_FILE_1 As System.Windows.Forms.Button
+    Public WithEvents _SSTab_main_TabPage2 As System.Windows.Forms.TabPage
+    Public WithEvents _Cmd_intMDB_insert_2 As System.Windows.Forms.Button
+    Public WithEvents _Cmd_intMDB_cre_2 As System.Windows.Forms.Button
+    Public WithEvents Cmd_sel_vb As System.Windows.Forms.Button
+    Public WithEvents Frame_vb As System.Windows.Forms.GroupBox
+    Public WithEvents _SSTab_main_TabPage3 As System.Windows.Forms.TabPage
+    Public WithEvents _SSTab_main_TabPage4 As System.Windows.Forms.TabPage
+    Public WithEvents Cmd_upd_tbl_rvs As System.Windows.Forms.Button
+    Public WithEvents Cmd_ins_tbl_rvs As System.Windows.Forms.Button
+    Public WithEvents Cmd_cre_tbl_rvs As System.Windows.Forms.Button
+    Public WithEvents Text_rvs_st As System.Windows.Forms.TextBox
+    Public WithEvents Label_rvs As System.Windows.Forms.Label
+    Public WithEvents Frame_reverse As System.Windows.Forms.GroupBox
+    Public WithEvents _SSTab_main_TabPage5 As System.Windows.Forms.TabPage
+    Public WithEvents SSTab_main As System.Windows.Forms.TabControl
+    Public WithEvents Command_MSGREG As System.Windows.Forms.Button
+    Public WithEvents prog_to_xls As System.Windows.Forms.Button
+    Public WithEvents prog_to_htm As System.Windows.Forms.Button
+    Public WithEvents Option_JCL_rslt As System.Windows.Forms.RadioButton
+    Public WithEvents Option_JCL As System.Windows.Forms.RadioButton
+    Public WithEvents Option_plus_COMP As System.Windows.Forms.RadioButton
+    Public WithEvents Option_cobol As System.Windows.Forms.RadioButton
+    Public WithEvents Option_vb As System.Windows.Forms.RadioButton
+    Public WithEvents Option_plus_int As System.Windows.Forms.RadioButton
+    Public WithEvents Option_plus_ext As System.Windows.Forms.RadioButton
+    Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+    Public WithEvents List_import As System.Windows.Forms.ListBox
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Cmd_SEL_FILE As Microsoft.VisualBasic.Compatibility.VB6.ButtonArray
+    Public WithEvents Cmd_intMDB_cre As Microsoft.VisualBasic.Compatibility.VB6.ButtonArray
+    Public WithEvents Cmd_intMDB_insert As Microsoft.VisualBasic.Compatibility.VB6.ButtonArray
+#End Region 
+End Class
