@@ -775,6 +775,21 @@ SKIP_PROC:
         FileClose(Filenum_htm)
     End Sub
 
+    Private Sub write_htm_hdr(ByRef idx_flg As Short, ByRef htm_top_name As String)
+        Dim WK_FILE_txt As String = htm_top_name & ".htm"
+        WK_FILE_txt = "HTML\" & Trim(WK_FILE_txt)
+        Filenum_htm = FreeFile()
+        ' Output mode: a fresh page; write_htm_trail appends its end.
+        FileOpen(Filenum_htm, WK_FILE_txt, OpenMode.Output)
+
+        PrintLine(Filenum_htm, "<!COBplusEDIT " & editdate & ">")
+        PrintLine(Filenum_htm, "<HTML><HEAD><TITLE>")
+        PrintLine(Filenum_htm, htm_top_name)
+        PrintLine(Filenum_htm, "</TITLE></HEAD>")
+        PrintLine(Filenum_htm, "<BODY BGCOLOR=WHITE>")
+        FileClose(Filenum_htm)
+    End Sub
+
     Private Sub Open_file_htm(ByRef top_Renamed As String)
         File_name_htm = "HTML\" & top_Renamed & ".htm"
 

@@ -1,0 +1,53 @@
+Imports System.Reflection
+
+''' <summary>
+''' Stands in for the person at the screen while a test runs the program: every message box is
+''' recorded and its first button (OK) pressed; a form the test waits for gets its action once
+''' it shows. A Windows Forms timer does it, so it works inside the program's modal loops.
+''' </summary>
+Friend Class Ui
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly actions As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private WithEvents timer As New Timer With {.Interval = 30}
+
+    Public Sub New()
+        timer.Start()
+    End Sub
+
+    ''' <summary>The main window, started as the program starts it (its Load runs once).</summary>
+    Public Shared Function Program() As mdlkousei
+        Dim main As mdlkousei = Global.COBplusEDIT.My.MyProject.Forms.mdlkousei
+        main.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    ''' <summary>Runs act on the next form of type T that shows.</summary>
+    Public Sub OnShow(Of T As Form)(act As Action(Of T))
+        actions.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(CType(f, T))))
+    End Sub
+
+    Private Sub Answer(sender As Object, e As EventArgs) Handles timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not f.Visible Then Continue For
+            Dim type As Type = f.GetType()
+            If type.Name = "MessageBoxForm" Then
+                Messages.Add(CStr(type.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                Dim buttons As Button() = type.GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                buttons(0).PerformClick()
+                Continue For
+            End If
+            Dim i As Integer = actions.FindIndex(Function(a) a.Key Is type)
+            If i < 0 Then Continue For
+            Dim act As Action(Of Form) = actions(i).Value
+            actions.RemoveAt(i)
+            act(f)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Dispose()
+    End Sub
+End Class
