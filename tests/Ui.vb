@@ -24,6 +24,16 @@ Friend Class Ui
         Return main
     End Function
 
+    ''' <summary>A new folder holding the given files (name, text, name, text...).</summary>
+    Public Shared Function Folder(ParamArray files As String()) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "cobplus-" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(dir)
+        For i As Integer = 0 To files.Length - 2 Step 2
+            File.WriteAllText(Path.Combine(dir, files(i)), files(i + 1))
+        Next
+        Return dir
+    End Function
+
     ''' <summary>Runs act on the next form of type T that shows.</summary>
     Public Sub OnShow(Of T As Form)(act As Action(Of T))
         actions.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(CType(f, T))))
@@ -43,7 +53,8 @@ Friend Class Ui
             If i < 0 Then Continue For
             Dim act As Action(Of Form) = actions(i).Value
             actions.RemoveAt(i)
-            act(f)
+            ' Later, outside this tick: the timer stays quiet while its own tick runs.
+            f.BeginInvoke(act, f)
         Next
     End Sub
 
