@@ -428,6 +428,11 @@ ERR_TRAP:
 		Combo_other.Items.Add(("BM"))
 
 		Choufuku_Sentaku = "EM"
+		If para_MDB_HTM_PROG = "USE" Then
+			MDB_HTM_USE = "USE"
+		Else
+			MDB_HTM_USE = "NOTUSE"
+		End If
 	End Sub
 	Private Sub XLS_make_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 		Combo_other.Items.Clear()
@@ -472,6 +477,7 @@ ERR_TRAP:
 		' ファイル処理
 		ChDrive(My.Application.Info.DirectoryPath)
 		ChDir(My.Application.Info.DirectoryPath)
+		Call reOPEN_log()
 
 		If Option_XLS_2200.Checked = True Then
 			'%%%%%%%%%%%%%%

@@ -68,6 +68,7 @@ Partial Friend Class mdlkousei
         Else
             LANG_PRCS_type = "vb"
         End If
+        MDB_tbl_NAME = "mdllist"
         My.Forms.XLS_make.ShowDialog()
     End Sub
 

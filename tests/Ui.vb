@@ -9,6 +9,7 @@ Friend Class Ui
     Implements IDisposable
 
     Public ReadOnly Messages As New List(Of String)
+    Private failure As Exception
     Private ReadOnly actions As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     Private WithEvents timer As New Timer With {.Interval = 30}
 
@@ -36,7 +37,23 @@ Friend Class Ui
 
     ''' <summary>Runs act on the next form of type T that shows.</summary>
     Public Sub OnShow(Of T As Form)(act As Action(Of T))
-        actions.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(CType(f, T))))
+        actions.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T),
+            Sub(f)
+                Try
+                    act(CType(f, T))
+                Catch ex As Exception
+                    failure = If(failure, ex)
+                    f.Close()
+                End Try
+            End Sub))
+    End Sub
+
+    ''' <summary>Chooses dir in the next fileio_f (folder and files) and presses 了解.</summary>
+    Public Sub PickFolder(dir As String)
+        OnShow(Of fileio_f)(Sub(f)
+                                f.Dirselect.Path = dir
+                                f.commandok.PerformClick()
+                            End Sub)
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs) Handles timer.Tick
@@ -56,6 +73,11 @@ Friend Class Ui
             ' Later, outside this tick: the timer stays quiet while its own tick runs.
             f.BeginInvoke(act, f)
         Next
+    End Sub
+
+    ''' <summary>Throws what went wrong in an action; a run that went on raised nothing.</summary>
+    Public Sub Done()
+        If failure IsNot Nothing Then Throw New Exception("in the program's window", failure)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
