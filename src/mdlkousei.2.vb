@@ -577,7 +577,7 @@ Partial Class mdlkousei
 SKIP_PROC:
 
             find_pos = InStr(GET_rcd, "EXPORTED")
-            If find_pos <> 0 And (Element_type = "UNDEF" Or Element_type = "UPLS" Or Element_type = "EMPLS") Then '  undef 
+            If find_pos <> 0 And (Element_type = "UNDEF" Or cls2200.Elt_PLUS_chk(Element_type) = 1) Then '  undef 
                 fld_syut = cls2200.get_export_name(GET_rcd, END_Revers)
                 If fld_syut <> "" Then
                     Export_name = fld_syut
