@@ -154,4 +154,79 @@ Partial Friend Class mdlkousei
         dbDatabase.Close()
         MsgBox("export重複件数=" & dup_cnt & "  " & File_name_err)
     End Sub
+
+    Private Sub Cmd_SEL_FILE_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_SEL_FILE.Click
+        My.Forms.fileio.ShowDialog()
+    End Sub
+
+    Private Sub Cmd_sel_vb_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_sel_vb.Click
+        Dim i As Integer
+        Dim wk_name As String = ""
+        Dim wk_kaku As String = ""
+
+        Fileio_which = "IN"
+        My.Forms.fileio_f.ShowDialog()
+        ' The VB table is named after the folder's project file.
+        vb_vbp_name = ""
+        For i = 0 To Fileio_in_cnt - 1
+            th.Phase_file_name(Fileio_in_list(i), wk_name, wk_kaku)
+            If LCase(wk_kaku) = "vbp" Then
+                vb_vbp_name = wk_name
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The PLUSmdb (0), COBOLmdb (1) and VBmdb (2) tabs keep the chosen program's procedures in a
+    ''' table of its own name. False, with a message, when no source or no MDB file is chosen.
+    ''' </summary>
+    Private Function MDB_int_start(ByRef index As Short) As Boolean
+        Dim lang() As String = {Def_lang_prcs_Plus_int, Def_lang_prcs_cobol, Def_lang_prcs_vb}
+        If index = 2 Then
+            MDB_tbl_NAME = vb_vbp_name
+        Else
+            MDB_tbl_NAME = fileio_File_no_qual
+        End If
+        If MDB_tbl_NAME = "" Then
+            MsgBox("ソースプログラムを選択してください")
+            Return False
+        End If
+        If Not MDB_job_start(lang(index), True) Then Return False
+        ' Values the routines read for their first row, left over from earlier jobs.
+        Element_type = ""
+        Element_EMBM = ""
+        Export_name_cnt = 1
+        cls2200.TASK_TYPE = ""
+        cls2200.root_PLUS_procedure_cnt = 0
+        Return True
+    End Function
+
+    Private Sub Cmd_intMDB_cre_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_intMDB_cre.Click
+        If Not MDB_int_start(Cmd_intMDB_cre.GetIndex(eventSender)) Then Exit Sub
+        If Find_Table_mdb(MDB_tbl_NAME) Then
+            DROP_mdb(MDB_tbl_NAME)
+        End If
+        Create_mdb("tblonly", MDB_tbl_NAME)
+        MsgBox("テーブルを作成しました " & MDB_tbl_NAME)
+    End Sub
+
+    Private Sub Cmd_intMDB_insert_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_intMDB_insert.Click
+        Dim index As Short = Cmd_intMDB_insert.GetIndex(eventSender)
+        If Not MDB_int_start(index) Then Exit Sub
+        If index = 2 Then
+            VB_mdb_make()
+        Else
+            ' Both routines read the open source first, then reopen it for their second pass.
+            Open_file_mdb(MDB_tbl_NAME)
+            Open_file_txt()
+            If index = 0 Then
+                xqt_plus_int_mdb()
+            Else
+                xqt_COBOL_mdb()
+            End If
+            FileClose(Filenum)
+        End If
+        dbDatabase.Close()
+        MsgBox("テーブルに登録しました " & MDB_tbl_NAME)
+    End Sub
 End Class

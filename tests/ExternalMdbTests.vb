@@ -36,11 +36,7 @@ Public Class ExternalMdbTests
         Using ui As New Ui()
             main.menu_mdb_init.PerformClick()
             main.menu_mdb_init.PerformClick()
-            ui.OnShow(Of fileio)(Sub(f)
-                                     f.Dirselect.Path = list
-                                     f.Fileselect.SelectedIndex = 0
-                                     f.commandok.PerformClick()
-                                 End Sub)
+            ui.PickFile(list, "ELEMENTS.TXT")
             main.Cmd_extMDB_sel.PerformClick()
             main.Cmd_extMDB_insert.PerformClick()
             main.Cmd_extMDB_insert.PerformClick()
@@ -63,11 +59,7 @@ Public Class ExternalMdbTests
             "@ED,R SRC.ELTB . PLS" & vbCrLf & "PROCEDURE MAINB EXPORTED 'ENTA';" & vbCrLf)
         Using ui As New Ui()
             main.menu_mdb_init.PerformClick()
-            ui.OnShow(Of fileio)(Sub(f)
-                                     f.Dirselect.Path = listing
-                                     f.Fileselect.SelectedIndex = 0
-                                     f.commandok.PerformClick()
-                                 End Sub)
+            ui.PickFile(listing, "ED.TXT")
             main.menu_mdb_make_1.PerformClick()
             main.menu_mdb_make_2.PerformClick()
             Assert.Equal({"ELTA|ENTA|ENTB", "ELTB|ENTA|"}, Rows("mdllist"))

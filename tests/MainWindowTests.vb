@@ -52,11 +52,7 @@ Public Class MainWindowTests
         Dim dir As String = Ui.Folder("a.txt", "1", "SRC.PLS", "2")
         Dim main As mdlkousei = Ui.Program()
         Using ui As New Ui()
-            ui.OnShow(Of fileio)(Sub(f)
-                                     f.Dirselect.Path = dir
-                                     f.Fileselect.SelectedIndex = 1
-                                     f.commandok.PerformClick()
-                                 End Sub)
+            ui.PickFile(dir, "SRC.PLS")
             main.menu_fille_SEL.PerformClick()
         End Using
         Assert.Equal("SRC.PLS", fileio_File_name)

@@ -56,6 +56,15 @@ Friend Class Ui
                             End Sub)
     End Sub
 
+    ''' <summary>Chooses the file name in dir in the next fileio (one file) and presses OK.</summary>
+    Public Sub PickFile(dir As String, name As String)
+        OnShow(Of fileio)(Sub(f)
+                              f.Dirselect.Path = dir
+                              f.Fileselect.SelectedIndex = f.Fileselect.Items.IndexOf(name)
+                              f.commandok.PerformClick()
+                          End Sub)
+    End Sub
+
     Private Sub Answer(sender As Object, e As EventArgs) Handles timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible Then Continue For

@@ -1,0 +1,65 @@
+Public Class ProgramMdbTests
+    ''' <summary>The main window on one program tab, with a new .mdb (holding mdllist) named.</summary>
+    Private Shared Function ProgramTab(ui As Ui, tab As Integer) As mdlkousei
+        Dim main As mdlkousei = Ui.Program()
+        main.Frame_vb.Visible = True                  ' as the setting VISIBLE=FRAME_VB shows it
+        main.SSTab_main.SelectedIndex = 0
+        main.Text_MDB.Text = "int" & Guid.NewGuid().ToString("N").Substring(0, 6) & ".mdb"
+        main.menu_mdb_init.PerformClick()
+        main.SSTab_main.SelectedIndex = tab
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub PLUS_tab_stores_each_procedure_with_its_calls()
+        Dim dir As String = Ui.Folder("MAINMOD.PLS",
+            "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  CALLED;" & vbCrLf & "END;" & vbCrLf &
+            "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf)
+        Using ui As New Ui()
+            Dim main As mdlkousei = ProgramTab(ui, 1)
+            ui.PickFile(dir, "MAINMOD.PLS")
+            main._Cmd_SEL_FILE_0.PerformClick()
+            main._Cmd_intMDB_cre_0.PerformClick()
+            main._Cmd_intMDB_insert_0.PerformClick()
+            ui.Done()
+            Assert.Equal({"テーブルを作成しました MAINMOD", "テーブルに登録しました MAINMOD"}, ui.Messages.Skip(1).ToArray())
+        End Using
+        Assert.Equal({"MAINP|MAINMOD|CALLED", "CALLED|CALLED|"}, ExternalMdbTests.Rows("MAINMOD"))
+    End Sub
+
+    <Fact>
+    Public Sub COBOL_tab_stores_each_section_with_its_performs_and_calls()
+        Dim dir As String = Ui.Folder("CBLPROG.COB",
+            "       IDENTIFICATION DIVISION." & vbCrLf & "       PROGRAM-ID. CBLPROG." & vbCrLf &
+            "       PROCEDURE DIVISION." & vbCrLf & "       MAIN-RTN SECTION." & vbCrLf &
+            "           PERFORM P100." & vbCrLf & "           CALL 'SUBPGM'." & vbCrLf & "           STOP RUN." & vbCrLf &
+            "       P100 SECTION." & vbCrLf & "           CALL 'OTHERPG'." & vbCrLf)
+        Using ui As New Ui()
+            Dim main As mdlkousei = ProgramTab(ui, 2)
+            ui.PickFile(dir, "CBLPROG.COB")
+            main._Cmd_SEL_FILE_1.PerformClick()
+            main._Cmd_intMDB_cre_1.PerformClick()
+            main._Cmd_intMDB_cre_1.PerformClick()
+            main._Cmd_intMDB_insert_1.PerformClick()
+            ui.Done()
+        End Using
+        Assert.Equal({"main_rtn|CBLPROG|P100,SUBPGM", "P100|P100|OTHERPG"}, ExternalMdbTests.Rows("CBLPROG"))
+    End Sub
+
+    <Fact>
+    Public Sub VB_tab_stores_each_procedure_of_the_project_with_its_calls()
+        Dim dir As String = Ui.Folder(
+            "PRJ.vbp", "Form=Form1.frm" & vbCrLf,
+            "Form1.frm", "Private Sub Command1_Click()" & vbCrLf & "    Calc 1" & vbCrLf & "End Sub" & vbCrLf,
+            "Module1.bas", "Public Function Calc(a As Integer) As Integer" & vbCrLf & "    Calc = a + 1" & vbCrLf & "End Function" & vbCrLf)
+        Using ui As New Ui()
+            Dim main As mdlkousei = ProgramTab(ui, 3)
+            ui.PickFolder(dir)
+            main.Cmd_sel_vb.PerformClick()
+            main._Cmd_intMDB_cre_2.PerformClick()
+            main._Cmd_intMDB_insert_2.PerformClick()
+            ui.Done()
+        End Using
+        Assert.Equal({"Form1.frm|Command1_Click|Form1.frm__Calc", "Module1.bas|Calc|"}, ExternalMdbTests.Rows("PRJ"))
+    End Sub
+End Class
