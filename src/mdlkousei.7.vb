@@ -229,4 +229,85 @@ Partial Friend Class mdlkousei
         dbDatabase.Close()
         MsgBox("テーブルに登録しました " & MDB_tbl_NAME)
     End Sub
+
+    Private Sub Cmd_cre_tbl_rvs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_cre_tbl_rvs.Click
+        If Not MDB_job_start(Def_lang_prcs_Reverse, False) Then Exit Sub
+        If Find_Table_mdb(df_RVS) Then
+            DROP_mdb(df_RVS)
+        End If
+        Create_RVS_mdb()
+        MsgBox("テーブルを作成しました " & df_RVS)
+    End Sub
+
+    Private Sub Cmd_ins_tbl_rvs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_ins_tbl_rvs.Click
+        Dim eof_flg As Short
+        Dim first_flg As Short = 1
+        Dim cnt As Integer
+
+        If Not MDB_job_start(Def_lang_prcs_Reverse, False) Then Exit Sub
+        Open_file_mdb(df_mdllist)
+        Open_file_RVS_mdb(0)
+        Do
+            SQL_sel_ALL(df_mdllist, first_flg, "", eof_flg)
+            first_flg = 0
+            If eof_flg = 1 Then Exit Do
+            Insert_RVS_mdb()
+            cnt = cnt + 1
+        Loop
+        dbDatabase.Close()
+        MsgBox("reverseに登録しました 件数=" & cnt)
+    End Sub
+
+    ''' <summary>
+    ''' For each reverse row from the restart number on, the elements of the mdllist rows that
+    ''' import its export go into its import columns (Update_RVS_mdb reads Import_hairetu as them).
+    ''' </summary>
+    Private Sub Cmd_upd_tbl_rvs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_upd_tbl_rvs.Click
+        Dim eof_flg As Short
+        Dim first_flg As Short
+        Dim i, j As Integer
+        Dim start_no As Integer
+        Dim callers As New System.Collections.Generic.List(Of String())
+        Dim rows As New System.Collections.Generic.List(Of String())
+
+        If Not MDB_job_start(Def_lang_prcs_Reverse, False) Then Exit Sub
+        start_no = Val(Text_rvs_st.Text)
+        If start_no < 1 Then start_no = 1
+        Open_file_mdb(df_mdllist)
+        ' SQL_sel_ALL keeps one cursor, so each table is read in a pass of its own.
+        first_flg = 1
+        Do
+            SQL_sel_ALL(df_mdllist, first_flg, "", eof_flg)
+            first_flg = 0
+            If eof_flg = 1 Then Exit Do
+            Dim caller(Select_import_cnt) As String
+            caller(0) = Trim(Select_elt_name)
+            For j = 0 To Select_import_cnt - 1
+                caller(j + 1) = Trim(Select_import_name(j))
+            Next
+            callers.Add(caller)
+        Loop
+        first_flg = 1
+        Do
+            SQL_sel_ALL(df_RVS, first_flg, "", eof_flg)
+            first_flg = 0
+            If eof_flg = 1 Then Exit Do
+            rows.Add(New String() {Select_elt_name, Select_export_name})
+        Loop
+        For i = start_no - 1 To rows.Count - 1
+            Element_name = rows(i)(0)
+            Export_name = rows(i)(1)
+            If Trim(Export_name) = "" Then Continue For
+            Import_cnt = 0
+            For Each caller As String() In callers
+                If Array.IndexOf(caller, Trim(Export_name), 1) > 0 Then
+                    Import_hairetu(Import_cnt) = caller(0)
+                    Import_cnt = Import_cnt + 1
+                End If
+            Next
+            Update_RVS_mdb(df_RVS)
+        Next
+        dbDatabase.Close()
+        MsgBox("reverse更新終了しました")
+    End Sub
 End Class
