@@ -88,6 +88,7 @@ Friend Class MSGREG
         Dim junk As String
         Dim PGM_NAME As String
         Dim file_TYPE As String
+        Call reOPEN_log()
         th.txthdllog_fno = Filenum_log
         sql_insert_cnt = 0
         cls2200.TASK_TYPE = "ELT"

@@ -135,6 +135,7 @@ Friend Class VB_htm
         ChDir(My.Application.Info.DirectoryPath) 'CURRENTディレクトリセット
 
         Reload_Color_ini_para()
+        Call reOPEN_log()
         File_name_mdb = MDB_NAME
 
 

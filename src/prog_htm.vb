@@ -216,6 +216,7 @@ Friend Class prog_htm
 
         wk_procedure_name_ahead = ""
         TASK_TYPE = ""
+        cls2200.TASK_TYPE = ""
 
         ' curr_line_strget gets the raw line from the previous iteration (empty on the first line)
         ' before the next line is read. TASK_TYPE_set receives it as context.
@@ -368,7 +369,7 @@ Friend Class prog_htm
                                 ' An EXPORTED procedure gets the section-start anchor, then an
                                 ' anchor under its export name when the list has one, else under
                                 ' its own name.
-                                print_wk_dot_LINE = "<A NAME=" & Chr(34) & "#PROCEDURE$$START" & d_PROC_mark & Chr(34) & "></A>"
+                                print_wk_dot_LINE = "<A NAME=" & Chr(34) & "PROCEDURE$$START" & d_PROC_mark & Chr(34) & "></A>"
 
                                 PrintLine(Filenum_out, print_wk_dot_LINE)
 
@@ -407,7 +408,7 @@ Friend Class prog_htm
                 ' lines are enabled. A non-empty result replaces the line and skips link and
                 ' BEGIN/END handling.
                 If Mid(line_input, 1, 1) = "-" Then
-                    If cls2200.TASK_TYPE = "ELT" And cls2200.TASK_TYPE = "MASM" Then
+                    If cls2200.TASK_TYPE = "ELT" Or cls2200.TASK_TYPE = "MASM" Then
                         GoTo Label_comp_nest_skip
 
                     Else
@@ -1305,6 +1306,7 @@ Label_COMP_NEST_LINE_exit:
 
             Filenum = FreeFile()
             FileOpen(Filenum, Fileio_in_path & "\" & File_name, OpenMode.Input)
+            cls2200.TASK_TYPE = ""
             return_code = read_procedure(File_name, fm_elt_typ)
 
             FileClose(Filenum)
