@@ -45,7 +45,7 @@ Module htm_etc
                 GoTo AA_999
             End If
             MDB_HTM_USE = "USE"
-            Dim mdb_name As String
+            Dim wk_mdb_name As String
             Dim mdb_lvl As String
             mdb_lvl = "BATCH-MDB-FILE"
             Dim lvl_num As Short
@@ -56,8 +56,8 @@ Module htm_etc
                 End
             End If
             MDB_NAME = BATCH_MDB_FILE(lvl_num)
-            mdb_name = Set_mdb_name()
-            If mdb_name = "" Then
+            wk_mdb_name = Set_mdb_name()
+            If wk_mdb_name = "" Then
                 MsgBox("mdbがありません!!　" & MDB_NAME)
                 GoTo AA_999
             End If

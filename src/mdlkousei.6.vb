@@ -22,12 +22,64 @@ Partial Friend Class mdlkousei
         editdate = Now
         ' import1 is the eighth column of mdllist and reverse (see SQL_sel_ALL).
         DBimport_start_colum = 7
+        ' A shortcut run: FUNC=<..> and the other keys, and the file dropped on it.
+        Command_str = Command()
+        COMMAND_FUNC = cmd_line_PHASE(Command_str, "FUNC=")
+        PRODUCT_LEVEL = cmd_line_PHASE(Command_str, "LEVEL=")
+        COMMAND_JumpExport = cmd_line_PHASE(Command_str, "JUMPEXPORT=")
+        COMMAND_MSGID_define = cmd_line_PHASE(Command_str, "MSGIDDEF=")
+        COMMAND_MSGID_val = cmd_line_PHASE(Command_str, "MSGID=")
+        COMMAND_ELEMENT = cmd_line_PHASE(Command_str, "ELEMENT=")
+        JCL_Default_project = cmd_line_PHASE(Command_str, "QUAL=")
+        COMMAND_BAT = cmd_line_PHASE(Command_str, "BAT=")
+        For Each arg As String In My.Application.CommandLineArgs
+            If InStr(arg, "=") = 0 Then
+                Fileio_in_path = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(arg))
+                Fileio_in_list(0) = System.IO.Path.GetFileName(arg)
+                Fileio_in_cnt = 1
+            End If
+        Next
         reOPEN_log()
         File1.Path = start_dir
         get_option()
         If PROG_ERR <> 0 Then
             End
         End If
+        ' A shortcut run does its one job and ends without showing the window.
+        If COMMAND_FUNC <> "" Then
+            Command_FUNC_run()
+            End
+        End If
+    End Sub
+
+    Private Sub Command_FUNC_run()
+        Select Case COMMAND_FUNC
+            Case DF_CMD_FUNC_IACULL, DF_CMD_FUNC_JumpExport, DF_CMD_FUNC_MSGIDDEF, DF_CMD_FUNC_MSGID
+                etc_TO_HTM()
+            Case DF_CMD_FUNC_PLUS, DF_CMD_FUNC_MASM, DF_CMD_FUNC_SKEL
+                LANG_PRCS_type = Def_lang_prcs_Plus_ext
+                MDB_Internal = False
+                MDB_tbl_NAME = df_mdllist
+                My.Forms.prog_htm.Show()
+                My.Forms.prog_htm.xqt_prog_htm_Click(Me, EventArgs.Empty)
+            Case DF_CMD_FUNC_COBOL
+                LANG_PRCS_type = Def_lang_prcs_cobol
+                MDB_Internal = False
+                MDB_tbl_NAME = df_mdllist
+                My.Forms.CBL_htm.Show()
+                My.Forms.CBL_htm.xqt_CBL_htm_Click(Me, EventArgs.Empty)
+            Case DF_CMD_FUNC_JCL, DF_CMD_FUNC_JCLrslt, DF_CMD_FUNC_LAonly, DF_CMD_FUNC_LAtoo
+                If COMMAND_FUNC = DF_CMD_FUNC_JCL Then
+                    LANG_PRCS_type = Def_lang_prcs_JCL
+                    Fileio_out_path = Fileio_out_path_runstream
+                Else
+                    LANG_PRCS_type = Def_lang_prcs_JCL_RSLT
+                End If
+                My.Forms.JCL_htm.Show()
+                My.Forms.JCL_htm.xqt_JCL_htm_Click(Me, EventArgs.Empty)
+            Case Else
+                MsgBox("FUNCパラメタ不正 FUNC=" & COMMAND_FUNC)
+        End Select
     End Sub
 
     Private Sub Option_cobol_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option_cobol.CheckedChanged
