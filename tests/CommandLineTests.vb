@@ -48,6 +48,7 @@ Public Class CommandLineTests
     Public Sub JUMPEXPORT_function_asks_the_browser_for_the_page_of_the_exporting_element()
         Dim dir As String = Install("MDB-HTM-PROG=USE", "BATCH-MDB-FILE=1,jump.mdb", "HTTP-EXPORT-PATH=1,http://host/doc,htm")
         Ui.Program()
+        reOPEN_log()                               ' as each job does before it writes the tables
         File_name_mdb = Path.Combine(dir, "jump.mdb")
         LANG_PRCS_type = "plus_ext"
         MDB_Internal = True
@@ -68,6 +69,7 @@ Public Class CommandLineTests
     Public Sub MSGID_function_writes_the_message_file_from_both_tables()
         Dim dir As String = Install("MDB-HTM-PROG=USE", "BATCH-MDB-FILE=1,msgid.mdb")
         Ui.Program()
+        reOPEN_log()                               ' as each job does before it writes the tables
         File_name_mdb = Path.Combine(dir, "msgid.mdb")
         LANG_PRCS_type = "plus_ext"
         Create_mdb("", "mdllist")

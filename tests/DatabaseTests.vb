@@ -2,6 +2,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub Inserted_module_is_found_by_element_and_by_export()
         Ui.Program()
+        reOPEN_log()                               ' as each job does before it writes the tables
         File_name_mdb = Path.Combine(Ui.Folder(), "mod.mdb")
         LANG_PRCS_type = "plus_ext"
         MDB_Internal = True
@@ -31,6 +32,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub Second_message_of_the_same_key_is_a_duplicate()
         Ui.Program()
+        reOPEN_log()                               ' as each job does before it writes the tables
         File_name_mdb = Path.Combine(Ui.Folder(), "msg.mdb")
         LANG_PRCS_type = "plus_ext"
         Create_mdb("", "mdllist")

@@ -50,6 +50,7 @@ Public Class XlsTests
                            """* inner step *" & vbCrLf & "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf &
                            "PROCEDURE OTHERP IMPORTED 'OTHERENT';" & vbCrLf)
         Ui.Program()
+        reOPEN_log()                               ' as each job does before it writes the tables
         MDB_NAME = Path.Combine(Ui.Folder(), "plus.mdb")
         File_name_mdb = MDB_NAME
         LANG_PRCS_type = "plus_ext"
