@@ -17,7 +17,6 @@ Partial Friend Class mdlkousei
         Dim wk_name As String = ""
         Dim wk_kaku As String = ""
         Dim in_block As Boolean
-        Dim had As Integer
 
         If Fileio_in_path = "" Or Fileio_in_cnt = 0 Then
             MsgBox("入力ファイルを選択してください")

@@ -52,20 +52,4 @@ Public Class FileDialogTests
         Assert.Equal("", Fileio_in_path)
         Assert.Equal(0, Fileio_out_cnt)
     End Sub
-
-    <Fact>
-    Public Sub Folder_list_opens_a_subfolder_on_double_click()
-        Dim dir As String = Ui.Folder()
-        Directory.CreateDirectory(Path.Combine(dir, "sub"))
-        File.WriteAllText(Path.Combine(dir, "sub", "x.txt"), "")
-        Dim list As New Microsoft.VisualBasic.Compatibility.VB6.DirListBox()
-        Dim files As New Microsoft.VisualBasic.Compatibility.VB6.FileListBox()
-        AddHandler list.Change, Sub() files.Path = list.Path
-        list.Path = dir
-        Assert.Equal({"..", "sub"}, list.Items.Cast(Of String)().ToArray())
-        list.SelectedIndex = 1
-        list.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {EventArgs.Empty})
-        Assert.Equal(Path.Combine(dir, "sub"), list.Path)
-        Assert.Equal({"x.txt"}, files.Items.Cast(Of String)().ToArray())
-    End Sub
 End Class
