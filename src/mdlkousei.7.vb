@@ -50,7 +50,7 @@ Partial Friend Class mdlkousei
     End Sub
 
     ''' <summary>Fills mdllist from the chosen file with the given reader (xqt_plus_ext or xqt_plus_ext_2).</summary>
-    Private Sub MDB_ext_insert(ByRef reader As System.Action)
+    Private Sub MDB_ext_insert(ByVal reader As System.Action)
         If Not MDB_job_start(Def_lang_prcs_Plus_ext, False) Then Exit Sub
         If fileio_File_name = "" Then
             MsgBox("ファイルを選択してください")

@@ -47,21 +47,7 @@ Public Class CommandLineTests
     <Fact>
     Public Sub JUMPEXPORT_function_asks_the_browser_for_the_page_of_the_exporting_element()
         Dim dir As String = Install("MDB-HTM-PROG=USE", "BATCH-MDB-FILE=1,jump.mdb", "HTTP-EXPORT-PATH=1,http://host/doc,htm")
-        Ui.Program()
-        reOPEN_log()                               ' as each job does before it writes the tables
-        File_name_mdb = Path.Combine(dir, "jump.mdb")
-        LANG_PRCS_type = "plus_ext"
-        MDB_Internal = True
-        Create_mdb("", "mdllist")
-        Open_file_mdb("mdllist")
-        Element_name = "ELTB"
-        Element_type = "PLS"
-        Element_EMBM = "EM"
-        Export_name = "ENTB"
-        Export_name_cnt = 1
-        Import_cnt = 0
-        Insert_mdb()
-        dbDatabase.Close()
+        Ui.ModuleTable(Path.Combine(dir, "jump.mdb"), {"ELTB", "ENTB"})
         Assert.Contains("BROWSER http://host/doc/ELTB.htm", Shortcut(dir, "FUNC=<JUMPEXPORT>", "JUMPEXPORT=<ENTB>"))
     End Sub
 

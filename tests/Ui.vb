@@ -25,6 +25,27 @@ Friend Class Ui
         Return main
     End Function
 
+    ''' <summary>A new .mdb at file with an mdllist of PLUS modules, each (element, export), written by the program's own routines.</summary>
+    Public Shared Sub ModuleTable(file As String, ParamArray modules As String()())
+        Program()
+        reOPEN_log()                               ' as each job does before it writes the tables
+        File_name_mdb = file
+        LANG_PRCS_type = "plus_ext"
+        MDB_Internal = True
+        Create_mdb("", "mdllist")
+        Open_file_mdb("mdllist")
+        For Each m As String() In modules
+            Element_name = m(0)
+            Element_type = "PLS"
+            Element_EMBM = "EM"
+            Export_name = m(1)
+            Export_name_cnt = 1
+            Import_cnt = 0
+            Insert_mdb()
+        Next
+        dbDatabase.Close()
+    End Sub
+
     ''' <summary>A new folder holding the given files (name, text, name, text...).</summary>
     Public Shared Function Folder(ParamArray files As String()) As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "cobplus-" & Guid.NewGuid().ToString("N").Substring(0, 8))

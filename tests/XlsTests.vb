@@ -49,24 +49,8 @@ Public Class XlsTests
             "MAINMOD.PLS", "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  CALLED;" & vbCrLf & "END;" & vbCrLf &
                            """* inner step *" & vbCrLf & "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf &
                            "PROCEDURE OTHERP IMPORTED 'OTHERENT';" & vbCrLf)
-        Ui.Program()
-        reOPEN_log()                               ' as each job does before it writes the tables
         MDB_NAME = Path.Combine(Ui.Folder(), "plus.mdb")
-        File_name_mdb = MDB_NAME
-        LANG_PRCS_type = "plus_ext"
-        MDB_Internal = True
-        Create_mdb("", "mdllist")
-        Open_file_mdb("mdllist")
-        For Each row As String() In {New String() {"MAINMOD", "MAINENT"}, New String() {"OTHERMOD", "OTHERENT"}}
-            Element_name = row(0)
-            Element_type = "PLS"
-            Element_EMBM = "EM"
-            Export_name = row(1)
-            Export_name_cnt = 1
-            Import_cnt = 0
-            Insert_mdb()
-        Next
-        dbDatabase.Close()
+        Ui.ModuleTable(MDB_NAME, {"MAINMOD", "MAINENT"}, {"OTHERMOD", "OTHERENT"})
         para_MDB_HTM_PROG = "USE"
         MDB_tbl_NAME = Nothing          ' as after start: the job sets both itself
         MDB_HTM_USE = Nothing
