@@ -1,6 +1,6 @@
 Public Class CommandLineTests
     ''' <summary>A copy of the program in a folder of its own, its settings changed by the given KEY=value lines.</summary>
-    Private Shared Function Install(ParamArray settings As String()) As String
+    Friend Shared Function Install(ParamArray settings As String()) As String
         Dim dir As String = Ui.Folder()
         Ui.Program()
         For Each f As String In Directory.GetFiles(start_dir)

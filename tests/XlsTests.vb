@@ -49,7 +49,7 @@ Public Class XlsTests
             "MAINMOD.PLS", "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  CALLED;" & vbCrLf & "END;" & vbCrLf &
                            """* inner step *" & vbCrLf & "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf &
                            "PROCEDURE OTHERP IMPORTED 'OTHERENT';" & vbCrLf)
-        MDB_NAME = Path.Combine(Ui.Folder(), "plus.mdb")
+        Ui.Program().Text_MDB.Text = Path.Combine(Ui.Folder(), "plus.mdb")
         Ui.ModuleTable(MDB_NAME, {"MAINMOD", "MAINENT"}, {"OTHERMOD", "OTHERENT"})
         para_MDB_HTM_PROG = "USE"
         MDB_tbl_NAME = Nothing          ' as after start: the job sets both itself
