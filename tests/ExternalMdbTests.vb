@@ -43,6 +43,11 @@ Public Class ExternalMdbTests
             Assert.Equal({"ELTA||", "ELTB||"}, Rows("mdllist"))
             ui.PickFolder(listings)
             main.Cmd_extMDB_sel2.PerformClick()
+            main.Option_ext_st.Checked = True       ' update tbl再開始エレメント: files before ELTB are skipped
+            main.Text_ext_st.Text = "eltb"
+            main.Cmd_extMDB_update.PerformClick()
+            Assert.Equal({"ELTA||", "ELTB|ENTB|"}, Rows("mdllist"))
+            main.Option_ext_all.Checked = True
             main.Cmd_extMDB_update.PerformClick()
             ui.Done()
             Assert.Equal({"MDBを作成しました", "MDBファイルは既に存在します"}, ui.Messages.Take(2).Select(Function(m) m.Split(" "c)(0)).ToArray())

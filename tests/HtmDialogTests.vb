@@ -44,7 +44,8 @@ Public Class HtmDialogTests
         Dim input As String = Ui.Folder(
             "A_LIST.PLS", Listing("PROCEDURE LMAIN EXPORTED 'LENT';", "BEGIN", "  LSUB;", "END;", "PROCEDURE LSUB;", "BEGIN", "END;"),
             "B_SRC.PLS", "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  CALLED;" & vbCrLf & "END;" & vbCrLf &
-                         "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf)
+                         "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf,
+            "C_ELT.PLS", "@ELT,L QUAL*F.ELTC" & vbCrLf & "ELT  LISTING" & vbCrLf & "-QUAL*F.ELTC V2" & vbCrLf)
         Using ui As New Ui()
             ui.PickFolder(input)
             ui.PickFolder(input)
@@ -64,6 +65,7 @@ Public Class HtmDialogTests
             Assert.Contains("  <A HREF=""#CALLED""><font color=HOTPINK>CALLED</font></A>;", src)
             Assert.Contains("<A NAME=""CALLED""></A>PROCEDURE CALLED;", src)
             Assert.EndsWith("</PRE></BODY></HTML>" & vbCrLf, src)
+            Assert.Contains(vbCrLf & "-QUAL*F.ELTC V2 " & vbCrLf, Page(output, "C_ELT.htm"))     ' an ELT listing's "-" line is no compile line
         End Using
     End Sub
 
