@@ -54,11 +54,7 @@ Public Class CommandLineTests
     <Fact>
     Public Sub MSGID_function_writes_the_message_file_from_both_tables()
         Dim dir As String = Install("MDB-HTM-PROG=USE", "BATCH-MDB-FILE=1,msgid.mdb")
-        Ui.Program()
-        reOPEN_log()                               ' as each job does before it writes the tables
-        File_name_mdb = Path.Combine(dir, "msgid.mdb")
-        LANG_PRCS_type = "plus_ext"
-        Create_mdb("", "mdllist")
+        Ui.NewMdb(Path.Combine(dir, "msgid.mdb"))
         Create_MSG_mdb()
         Create_MSGID_mdb()
         MSG_Open_file_mdb("msgid")

@@ -1,12 +1,8 @@
 Public Class DatabaseTests
     <Fact>
     Public Sub Inserted_module_is_found_by_element_and_by_export()
-        Ui.Program()
-        reOPEN_log()                               ' as each job does before it writes the tables
-        File_name_mdb = Path.Combine(Ui.Folder(), "mod.mdb")
-        LANG_PRCS_type = "plus_ext"
+        Ui.NewMdb(Path.Combine(Ui.Folder(), "mod.mdb"))
         MDB_Internal = True
-        Create_mdb("", "mdllist")
         Open_file_mdb("mdllist")
         Element_name = "ELTA"
         Element_type = "PLS"
@@ -31,11 +27,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub Second_message_of_the_same_key_is_a_duplicate()
-        Ui.Program()
-        reOPEN_log()                               ' as each job does before it writes the tables
-        File_name_mdb = Path.Combine(Ui.Folder(), "msg.mdb")
-        LANG_PRCS_type = "plus_ext"
-        Create_mdb("", "mdllist")
+        Ui.NewMdb(Path.Combine(Ui.Folder(), "msg.mdb"))
         Create_MSG_mdb()
         MSG_Open_file_mdb("msg")
         Assert.Equal(0, MSG_insert("M001", "1", "first", "SRC"))

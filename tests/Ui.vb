@@ -25,14 +25,19 @@ Friend Class Ui
         Return main
     End Function
 
-    ''' <summary>A new .mdb at file with an mdllist of PLUS modules, each (element, export), written by the program's own routines.</summary>
-    Public Shared Sub ModuleTable(file As String, ParamArray modules As String()())
+    ''' <summary>A new .mdb at file (File_name_mdb) with an empty mdllist in PLUS sizes, made by the program's own Create_mdb.</summary>
+    Public Shared Sub NewMdb(file As String)
         Program()
         reOPEN_log()                               ' as each job does before it writes the tables
         File_name_mdb = file
         LANG_PRCS_type = "plus_ext"
-        MDB_Internal = True
         Create_mdb("", "mdllist")
+    End Sub
+
+    ''' <summary>A new .mdb at file with an mdllist of PLUS modules, each (element, export), written by the program's own routines.</summary>
+    Public Shared Sub ModuleTable(file As String, ParamArray modules As String()())
+        NewMdb(file)
+        MDB_Internal = True
         Open_file_mdb("mdllist")
         For Each m As String() In modules
             Element_name = m(0)
