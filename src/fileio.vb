@@ -47,4 +47,12 @@ Friend Class fileio
         Me.textfileio.Text = Fileselect.Items.Item(Me.Fileselect.SelectedIndex)
     End Sub
 
+    Private Sub fileio_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        ' Each opening starts with no file chosen, and the lists and the current directory on the
+        ' drive list's folder, as fileio_f does.
+        Me.textfileio.Text = "*.*"
+        driveselect_SelectedIndexChanged(driveselect, New System.EventArgs())
+        Dirselect_Change(Dirselect, New System.EventArgs())
+    End Sub
+
 End Class

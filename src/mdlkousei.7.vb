@@ -52,7 +52,7 @@ Partial Friend Class mdlkousei
     ''' <summary>Fills mdllist from the chosen file with the given reader (xqt_plus_ext or xqt_plus_ext_2).</summary>
     Private Sub MDB_ext_insert(ByVal reader As System.Action)
         If Not MDB_job_start(Def_lang_prcs_Plus_ext, False) Then Exit Sub
-        If fileio_File_name = "" Then
+        If fileio_File_name = "" Or InStr(fileio_File_name, "*") <> 0 Then
             MsgBox("ファイルを選択してください")
             Exit Sub
         End If
@@ -187,7 +187,7 @@ Partial Friend Class mdlkousei
         Else
             MDB_tbl_NAME = fileio_File_no_qual
         End If
-        If MDB_tbl_NAME = "" Then
+        If MDB_tbl_NAME = "" Or InStr(MDB_tbl_NAME, "*") <> 0 Then
             MsgBox("ソースプログラムを選択してください")
             Return False
         End If

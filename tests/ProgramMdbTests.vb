@@ -47,6 +47,32 @@ Public Class ProgramMdbTests
     End Sub
 
     <Fact>
+    Public Sub Sources_chosen_one_after_another_from_one_folder_each_fill_their_table()
+        Dim dir As String = Ui.Folder(
+            "ORDMAIN.PLS", "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  CALLED;" & vbCrLf & "END;" & vbCrLf & "PROCEDURE CALLED;" & vbCrLf,
+            "ORDCBL.COB", "       PROCEDURE DIVISION." & vbCrLf & "       MAIN-RTN SECTION." & vbCrLf & "           CALL 'SUBPGM'." & vbCrLf & "       P100 SECTION." & vbCrLf)
+        Using ui As New Ui()
+            Dim main As mdlkousei = ProgramTab(ui, 1)
+            ui.OnShow(Of fileio)(Sub(f) f.commandok.PerformClick())      ' OK with no file picked
+            main._Cmd_SEL_FILE_0.PerformClick()
+            main._Cmd_intMDB_cre_0.PerformClick()
+            ui.PickFile(dir, "ORDMAIN.PLS")
+            main._Cmd_SEL_FILE_0.PerformClick()
+            main._Cmd_intMDB_cre_0.PerformClick()
+            main._Cmd_intMDB_insert_0.PerformClick()
+            main.SSTab_main.SelectedIndex = 2
+            ui.PickFile(dir, "ORDCBL.COB")                                ' the folder the dialog shows again
+            main._Cmd_SEL_FILE_1.PerformClick()
+            main._Cmd_intMDB_cre_1.PerformClick()
+            main._Cmd_intMDB_insert_1.PerformClick()
+            ui.Done()
+            Assert.Equal("ソースプログラムを選択してください", ui.Messages(1))
+        End Using
+        Assert.Equal({"MAINP|ORDMAIN|CALLED", "CALLED|CALLED|"}, ExternalMdbTests.Rows("ORDMAIN"))
+        Assert.Equal({"main_rtn|ORDCBL|SUBPGM", "P100|P100|"}, ExternalMdbTests.Rows("ORDCBL"))
+    End Sub
+
+    <Fact>
     Public Sub VB_tab_stores_each_procedure_of_the_project_with_its_calls()
         Dim dir As String = Ui.Folder(
             "PRJ.vbp", "Form=Form1.frm" & vbCrLf,
