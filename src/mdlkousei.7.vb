@@ -7,17 +7,23 @@ Partial Friend Class mdlkousei
 
     ''' <summary>
     ''' What every MDB job sets before the MDB_IF routines run: the .mdb of the MDB field (relative
-    ''' to the program folder), the column sizes by LANG_PRCS_type, and a fresh log. False, with a
-    ''' message, when no MDB file is named.
+    ''' to the program folder), the column sizes by LANG_PRCS_type, no task type left from an
+    ''' earlier job, and a fresh log. False, with a message, when no MDB file is named, or when
+    ''' the named one does not exist and the job does not create it.
     ''' </summary>
-    Private Function MDB_job_start(ByRef lang As String, ByRef internal As Boolean) As Boolean
+    Private Function MDB_job_start(ByRef lang As String, ByRef internal As Boolean, Optional ByVal new_file As Boolean = False) As Boolean
         If MDB_NAME = "" Or InStr(MDB_NAME, "*") <> 0 Then
             MsgBox("MDBファイル名を指定してください")
             Return False
         End If
         ChDrive(start_dir)
         ChDir(start_dir)
+        If Not new_file And Dir(MDB_NAME) = "" Then
+            MsgBox("MDBファイルのオープンに失敗しました" & MDB_NAME)
+            Return False
+        End If
         LANG_PRCS_type = lang
+        cls2200.TASK_TYPE = ""
         MDB_Internal = internal
         File_name_mdb = MDB_NAME
         Call reOPEN_log()
@@ -25,7 +31,7 @@ Partial Friend Class mdlkousei
     End Function
 
     Private Sub menu_mdb_init_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu_mdb_init.Click
-        If Not MDB_job_start(Def_lang_prcs_Plus_ext, False) Then Exit Sub
+        If Not MDB_job_start(Def_lang_prcs_Plus_ext, False, True) Then Exit Sub
         ' CreateDatabase fails on an existing file, and Create_mdb's error handler ends the program.
         If Dir(File_name_mdb) <> "" Then
             MsgBox("MDBファイルは既に存在します " & File_name_mdb)
@@ -196,7 +202,6 @@ Partial Friend Class mdlkousei
         Element_type = ""
         Element_EMBM = ""
         Export_name_cnt = 1
-        cls2200.TASK_TYPE = ""
         cls2200.root_PLUS_procedure_cnt = 0
         Return True
     End Function

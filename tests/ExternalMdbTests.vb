@@ -57,6 +57,30 @@ Public Class ExternalMdbTests
     End Sub
 
     <Fact>
+    Public Sub Older_listing_path_after_an_update_reads_a_MASM_export_as_a_fresh_run_does()
+        Dim main As mdlkousei = ExternalTab()
+        Dim list As String = Ui.Folder("ELEMENTS.TXT", "ELTA PLS" & vbCrLf,
+            "ED.TXT", "@ED,R SRC.ASM1 . MASM" & vbCrLf & "E1 OM$ENTRY $EXPORT 'ASM1'" & vbCrLf)
+        Dim listings As String = Ui.Folder("ELTA.PLS", "@ELT,L QUAL*F.ELTA" & vbCrLf & "ELT  LISTING" & vbCrLf)
+        Using ui As New Ui()
+            main.Cmd_extMDB_cre.PerformClick()                        ' no such .mdb yet
+            main.menu_mdb_init.PerformClick()
+            ui.PickFile(list, "ELEMENTS.TXT")
+            main.Cmd_extMDB_sel.PerformClick()
+            main.Cmd_extMDB_insert.PerformClick()
+            ui.PickFolder(listings)
+            main.Cmd_extMDB_sel2.PerformClick()
+            main.Cmd_extMDB_update.PerformClick()
+            ui.PickFile(list, "ED.TXT")
+            main.menu_mdb_make_1.PerformClick()
+            main.menu_mdb_make_2.PerformClick()
+            ui.Done()
+            Assert.Equal("MDBファイルのオープンに失敗しました" & MDB_NAME, ui.Messages(0))
+        End Using
+        Assert.Equal({"ELTA||", "ASM1|ASM1|"}, Rows("mdllist"))
+    End Sub
+
+    <Fact>
     Public Sub Older_listing_path_stores_elements_with_their_exports_and_imports()
         Dim main As mdlkousei = ExternalTab()
         Dim listing As String = Ui.Folder("ED.TXT",
