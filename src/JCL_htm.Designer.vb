@@ -393,6 +393,7 @@
         Me.List_OUT_PATH.Visible = True
         Me.List_OUT_PATH.MultiColumn = False
         Me.List_OUT_PATH.Name = "List_OUT_PATH"
+        Me.List_OUT_PATH.AllowDrop = True
         '
         'Option_clip_path
         '

@@ -152,6 +152,14 @@ Partial Friend Class JCL_htm
         End If
 
     End Sub
+
+    Private Sub List_OUT_PATH_DragEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DragEventArgs) Handles List_OUT_PATH.DragEnter
+        eventArgs.Effect = System.Windows.Forms.DragDropEffects.Copy
+    End Sub
+
+    Private Sub List_OUT_PATH_DragDrop(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DragEventArgs) Handles List_OUT_PATH.DragDrop
+        List_OUT_PATH_OLEDragDrop(New VB6.DataObject(eventArgs.Data), 0, 0, 0, eventArgs.X, eventArgs.Y)
+    End Sub
     Public Sub menu_back_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu_back.Click
         Me.Close()
     End Sub
@@ -163,6 +171,8 @@ Partial Friend Class JCL_htm
     Public Sub menu_in_JCLhtm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu_in_JCLhtm.Click
 
         fileio_f_Check_File_Value = 0
+        ' A new choice of input replaces the LA file kept from the last run.
+        fm_LA_FILE_SAVE = ""
         If LANG_PRCS_type = "jcl" Then
 
         ElseIf LANG_PRCS_type = "jcl_rslt" Then
@@ -361,7 +371,7 @@ Partial Friend Class JCL_htm
                     End If
                     ' 出力フォルダの１階層上のパス名を取得する
                     Dim wk_idx As Short
-                    wk_idx = th.B_Instr(Fileio_out_path, "\")
+                    wk_idx = th.B_Instr(Replace(Fileio_out_path, "/", "\"), "\")
                     If wk_idx <> 0 Then
                         fm_more_upper_folder = Mid(Fileio_out_path, 1, wk_idx - 1)
                     Else

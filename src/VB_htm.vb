@@ -113,9 +113,8 @@ Friend Class VB_htm
         Dim kekka As Short
         Dim IN_file_name, WK_extend, in_filename_mdb As String
 
-        ' The counters are reset so that a second run does not add to the totals of the first.
-        clsVbrd.root_SubFunc_cnt = 0
-        clsVbrd.VB_event_cnt = 0
+        ' A fresh list, so that a second run keeps nothing of the first.
+        clsVbrd = New ClassVbRD
 
         set_Fileio_out_path()
 

@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft.VisualBasic.Compatibility.VB6 (the VB6 compatibility library, which
 ' can't be had here): only the controls and functions COBplusEDIT calls, working on this
-' machine's one file system.
+' machine's one file system; and for VB6's own DataObject, the data an OLE drop hands on.
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -181,13 +181,37 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Sub
     End Class
 
+    ''' <summary>VB6's DataObject, the data of an OLE drop, over a Windows Forms drop: format 15 is a file drop, Files counts from 1.</summary>
+    Public Class DataObject
+        Private ReadOnly data As IDataObject
+
+        Public Sub New(data As IDataObject)
+            Me.data = data
+        End Sub
+
+        Public Function GetFormat(format As Short) As Boolean
+            Return format = 15 AndAlso data.GetDataPresent(DataFormats.FileDrop)
+        End Function
+
+        Public ReadOnly Property Files(index As Integer) As String
+            Get
+                Return CType(data.GetData(DataFormats.FileDrop), String())(index - 1)
+            End Get
+        End Property
+    End Class
+
     Public Module Support
         Public Function GetItemString(list As ListBox, index As Integer) As String
             Return CStr(list.Items(index))
         End Function
 
+        ''' <summary>Sets an item; an index just past the last adds it, as a first drop on an empty list does.</summary>
         Public Sub SetItemString(list As ListBox, index As Integer, value As String)
-            list.Items(index) = value
+            If index = list.Items.Count Then
+                list.Items.Add(value)
+            Else
+                list.Items(index) = value
+            End If
         End Sub
 
         ' 15 twips a pixel at 96 dpi.

@@ -114,10 +114,10 @@ Public Class HtmDialogTests
 
     <Fact>
     Public Sub COBOL_performs_link_to_their_sections_and_calls_are_coloured()
-        Dim input As String = Ui.Folder("CBLPROG.COB",
+        Dim input As String = Ui.Folder("A1.COB", "           PROGRAM-ID. A1." & vbCrLf, "CBLPROG.COB",
             "       IDENTIFICATION DIVISION." & vbCrLf & "       PROGRAM-ID. CBLPROG." & vbCrLf &
             "       PROCEDURE DIVISION." & vbCrLf & "       MAIN-RTN SECTION." & vbCrLf &
-            "           PERFORM P100." & vbCrLf & "           CALL 'SUBPGM'." & vbCrLf & "           STOP RUN." & vbCrLf &
+            "           PERFORM P100." & vbCrLf & "           CALL 'SUBPGM'." & vbCrLf & "      *    CALL 'NOTACALL'." & vbCrLf & "           STOP RUN." & vbCrLf &
             "       P100 SECTION." & vbCrLf & "           DISPLAY 'X'." & vbCrLf, "OTHER.COB", "       PROGRAM-ID. OTHER." & vbCrLf)
         Dim output As String = Ui.Folder()
         Using ui As New Ui()
@@ -133,6 +133,7 @@ Public Class HtmDialogTests
         Assert.Contains("<BR><A NAME=""PROCEDURE$$START""></A>" & vbCrLf & "       PROCEDURE DIVISION.", cbl)
         Assert.Contains("PERFORM <A HREF=""#P100""><font color=HOTPINK>P100</font></A>.", cbl)
         Assert.Contains("CALL '<font color=YELLOW>SUBPGM</font>'.", cbl)
+        Assert.DoesNotContain("<font color=YELLOW>NOTACALL", cbl)                ' A1's PROGRAM-ID column is not CBLPROG's
         Assert.Contains("<A NAME=""P100""></A>       P100 SECTION.", cbl)
         Assert.Contains("       PROGRAM-ID. OTHER.", Page(output, "OTHER.htm"))
     End Sub
@@ -159,6 +160,78 @@ Public Class HtmDialogTests
         Assert.Contains("<A HREF=""#Command1_Click""><font color=hotpink>Command1_Click</font></A>", form)
         Assert.Contains("    <A HREF=""Module1.bas.htm#Calc"">Calc</A> 1", form)
         Assert.Contains("<A NAME=""Calc"">", Page(output, "Module1.bas.htm"))
+    End Sub
+
+    <Fact>
+    Public Sub VB_second_run_keeps_nothing_of_the_first()
+        Dim first As String = Ui.Folder("Form1.frm", "Begin VB.CommandButton Cmd1" & vbCrLf & "   Caption = ""Run""" & vbCrLf & "End" & vbCrLf &
+                                        "Private Sub Cmd1_Click()" & vbCrLf & "' runs it" & vbCrLf & "End Sub" & vbCrLf)
+        Dim second As String = Ui.Folder("Module1.bas", "Sub FillGrid()" & vbCrLf & "    x = 1" & vbCrLf & "End Sub" & vbCrLf)
+        Dim outputs As String() = {Ui.Folder(), Ui.Folder()}
+        Using ui As New Ui()
+            ui.PickFolder(first)
+            ui.PickFolder(outputs(0))
+            ui.PickFolder(second)
+            ui.PickFolder(outputs(1))
+            RunDialog(Of VB_htm)(ui, Function(m) m.Option_vb, Sub(f)
+                                                                For run As Integer = 1 To 2
+                                                                    f.menu_in_VBhtm.PerformClick()
+                                                                    f.menu_out_VBhtm.PerformClick()
+                                                                    f.xqt_VB_htm.PerformClick()
+                                                                Next
+                                                            End Sub)
+        End Using
+        Dim page As String = HtmDialogTests.Page(outputs(1), "Module1.bas.htm")
+        Assert.Contains("<TD><font color=GOLD> （ SUB/FUNCTION 　）　</font></TD><TD><A HREF=""#FillGrid"">", page)
+        Assert.DoesNotContain("runs it", page)
+    End Sub
+
+    <Fact>
+    Public Sub Runstream_links_lead_above_the_output_folder_or_into_a_dropped_folder()
+        Dim input As String = Ui.Folder("JOB1.TXT", "@ADD QUAL*FILE.ELT1" & vbCrLf)
+        Dim output As String = Path.Combine(Ui.Folder(), "PROJ＊FILE")
+        Dim dropped As String = Ui.Folder()
+        Directory.CreateDirectory(output)
+        Using ui As New Ui()
+            ui.PickFolder(input)
+            ui.PickFolder(output)
+            RunDialog(Of JCL_htm)(ui, Function(m) m.Option_JCL, Sub(f)
+                                                                  f.Option_no_default.Checked = True
+                                                                  f.Option_out_folder.Checked = True
+                                                                  f.menu_in_JCLhtm.PerformClick()
+                                                                  f.menu_out_JCLhtm.PerformClick()
+                                                                  f.xqt_JCL_htm.PerformClick()
+                                                                  Assert.Contains("<A HREF=""file:///" & Path.GetDirectoryName(output) & "\QUAL＊FILE\ELT1.htm""", Page(output, "JOB1.htm"))
+                                                                  Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, {dropped}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+                                                                  GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.List_OUT_PATH, {drop})
+                                                                  f.Option_clip_path.Checked = True
+                                                                  f.xqt_JCL_htm.PerformClick()
+                                                              End Sub)
+            Assert.Equal({"作成終了しました", "作成終了しました。次のフォルダにファイルを移して使用してください。" & dropped}, ui.Messages.ToArray())
+        End Using
+        Assert.Contains("<A HREF=""file:///" & dropped & "\QUAL＊FILE\ELT1.htm""", Page(output, "JOB1.htm"))
+    End Sub
+
+    <Fact>
+    Public Sub LA_file_chosen_anew_in_the_open_dialog_is_the_one_converted()
+        Dim input As String = Ui.Folder("LA1.LOG", "Date: 2026-12-15" & vbCrLf & "0334:00.0   RUNA   ABC" & vbCrLf,
+                                        "LA2.LOG", "Date: 2026-12-16" & vbCrLf & "0335:00.0   RUNB   XYZ" & vbCrLf)
+        Using ui As New Ui()
+            RunDialog(Of JCL_htm)(ui, Function(m) m.Option_JCL_rslt, Sub(f)
+                                                                       f.Option_LA.Checked = True
+                                                                       For Each name As String In {"LA1.LOG", "LA2.LOG"}
+                                                                           ui.OnShow(Of fileio_f)(Sub(d)
+                                                                                                      d.Dirselect.Path = input
+                                                                                                      d.Check_File.CheckState = CheckState.Checked
+                                                                                                      d.Fileselect.SetSelected(d.Fileselect.Items.IndexOf(name), True)
+                                                                                                      d.commandok.PerformClick()
+                                                                                                  End Sub)
+                                                                           f.menu_in_JCLhtm.PerformClick()
+                                                                           f.xqt_JCL_htm.PerformClick()
+                                                                       Next
+                                                                   End Sub)
+        End Using
+        Assert.Contains("0335:00.0   RUNB   XYZ", Page(input, "LA2.htm"))
     End Sub
 
     <Fact>
