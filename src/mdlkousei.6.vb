@@ -53,6 +53,14 @@ Partial Friend Class mdlkousei
     End Sub
 
     Private Sub Command_FUNC_run()
+        ' The .mdb is the LEVEL's BATCH-MDB-FILE entry; where none is given, the run uses none.
+        Dim mdb_msg As String = ""
+        MDB_NAME = ""
+        If BATCH_MDB_FILE_cnt > 0 Then mdb_msg = chk_idx_MDB_file(get_para_each_LEVEL(DF_BATCH_MDB_FILE))
+        If mdb_msg <> "" Then
+            MsgBox(mdb_msg)
+            Exit Sub
+        End If
         Select Case COMMAND_FUNC
             Case DF_CMD_FUNC_IACULL, DF_CMD_FUNC_JumpExport, DF_CMD_FUNC_MSGIDDEF, DF_CMD_FUNC_MSGID
                 etc_TO_HTM()

@@ -34,6 +34,16 @@ Public Class CommandLineTests
     End Sub
 
     <Fact>
+    Public Sub PLUS_function_links_a_call_to_the_other_elements_page_through_the_levels_mdb()
+        Dim output As String = Ui.Folder()
+        Dim dir As String = Install("OUTF-PRG=" & output, "MDB-HTM-PROG=USE", "BATCH-MDB-FILE=1,lvl.mdb")
+        Ui.ModuleTable(Path.Combine(dir, "lvl.mdb"), {"CLMAIN", "MAINENT"}, {"ELTB", "ENTB"})
+        Dim input As String = Ui.Folder("CLMAIN.PLS", "PROCEDURE SUBB IMPORTED 'ENTB';" & vbCrLf & "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  SUBB;" & vbCrLf & "END;" & vbCrLf)
+        Shortcut(dir, "FUNC=<PLUS>", "LEVEL=<1>", Path.Combine(input, "CLMAIN.PLS"))
+        Assert.Contains("  <A HREF=""ELTB.htm"">●</A><A HREF=""ELTB.htm#ENTB"">SUBB</A>; ", File.ReadAllText(Path.Combine(output, "CLMAIN.htm")))
+    End Sub
+
+    <Fact>
     Public Sub IACULL_function_writes_the_listing_page()
         Dim output As String = Ui.Folder()
         Dim input As String = Ui.Folder("CULL.TXT", "IACULL" & vbCrLf & "CULL MODELX" & vbCrLf & "ELTA 0120 0130V" & vbCrLf & "@END" & vbCrLf)
