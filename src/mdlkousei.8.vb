@@ -5,7 +5,7 @@ Partial Friend Class mdlkousei
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Writes the @ED image: for each file chosen with フォルダ指定, an "@ED,R element" line, then
+    ''' Writes the @ED image: for each file chosen with フォルダ指定, an "@ED,R .element" line, then
     ''' the lines of its first comment block as cls2200.keep_comment gathers them.
     ''' </summary>
     Private Sub menu_KINOU_make_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu_KINOU_make.Click
@@ -26,7 +26,7 @@ Partial Friend Class mdlkousei
         FileOpen(Filenum_ed, File_name_KINOU_ED, OpenMode.Output)
         For i = 0 To Fileio_in_cnt - 1
             th.Phase_file_name(Fileio_in_list(i), wk_name, wk_kaku)
-            PrintLine(Filenum_ed, "@ED,R " & UCase(wk_name))
+            PrintLine(Filenum_ed, "@ED,R ." & UCase(wk_name))
             cls2200.TASK_TYPE = ""
             in_block = False
             Filenum = FreeFile()
@@ -49,12 +49,15 @@ Partial Friend Class mdlkousei
     ''' <summary>
     ''' Starts the pages: writes every page head, then puts each element of the @ED image on the
     ''' content page of its first letter (as get_kinou_from_htm reads it) and on that letter's index.
+    ''' An element whose name holds a DEL-KINOU-MDL entry gets no page entry.
     ''' </summary>
     Private Sub menu_htm_make_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu_htm_make.Click
         Dim Filenum_ed As Short
         Dim line_img As String
         Dim element As String = ""
+        Dim e_type As String = ""
         Dim letter As String
+        Dim j As Integer
 
         ChDrive(start_dir)
         ChDir(start_dir)
@@ -72,7 +75,11 @@ Partial Friend Class mdlkousei
                     PrintLine(Filenum_htm, "</PRE>")
                     FileClose(Filenum_htm)
                 End If
-                element = Trim(Mid(line_img, 6))
+                element = Trim(cls2200.get_element_name(line_img, e_type))
+                For j = 0 To DEL_KINOU_MDL_cnt - 1
+                    If InStr(1, element, DEL_KINOU_MDL(j)) <> 0 Then element = ""
+                Next
+                If element = "" Then Continue Do
                 letter = LCase(Mid(element, 1, 1))
                 Open_file_htm("index-" & letter)
                 PrintLine(Filenum_htm, "<A HREF=""" & letter & ".htm#" & element & """ target=""KINOU"">" & element & "</A><BR>")

@@ -14,7 +14,7 @@ Public Class KinouHtmTests
             main.menu_htm_idx.PerformClick()
             ui.Done()
         End Using
-        Assert.Equal({"@ED,R MAINMOD", "機能 MAIN MODULE", "CALLS THE SUBS", "@ED,R OTHER", "機能 OTHER WORK"}, File.ReadAllLines(File_name_KINOU_ED))
+        Assert.Equal({"@ED,R .MAINMOD", "機能 MAIN MODULE", "CALLS THE SUBS", "@ED,R .OTHER", "機能 OTHER WORK"}, File.ReadAllLines(File_name_KINOU_ED))
         Dim html As String = Path.Combine(start_dir, "HTML")
         Assert.Contains("<A HREF=""m.htm#MAINMOD"" target=""KINOU"">MAINMOD</A>", File.ReadAllText(Path.Combine(html, "index-m.htm")))
         Assert.EndsWith("</BODY></HTML>" & vbCrLf, File.ReadAllText(Path.Combine(html, "o.htm")))
@@ -27,6 +27,27 @@ Public Class KinouHtmTests
             lines.Add(get_kinou_from_htm("MAINMOD", fnum, repeat, eof))
         Loop
         Assert.Equal({"機能 MAIN MODULE", "CALLS THE SUBS", ""}, lines.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Host_written_image_gives_its_elements_their_entries_but_those_left_out()
+        Dim main As mdlkousei = Ui.Program()
+        File.WriteAllLines(File_name_KINOU_ED, {"@ED,R TEST*SRC.JUCHU . PLS", "機能 受注", "@ED,R TEST*SRC.JTEST . PLS", "機能 試験"})
+        DEL_KINOU_MDL(0) = "TEST"                          ' DEL-KINOU-MDL=TEST
+        DEL_KINOU_MDL_cnt = 1
+        Try
+            main.menu_htm_make.PerformClick()
+            main.menu_htm_end.PerformClick()
+        Finally
+            DEL_KINOU_MDL_cnt = 0
+        End Try
+        Dim html As String = Path.Combine(start_dir, "HTML")
+        Dim index As String = File.ReadAllText(Path.Combine(html, "index-j.htm"))
+        Assert.Contains("<A HREF=""j.htm#JUCHU"" target=""KINOU"">JUCHU</A>", index)
+        Assert.DoesNotContain("JTEST", index)
+        Dim page As String = File.ReadAllText(Path.Combine(html, "j.htm"))
+        Assert.Contains("<A NAME=""JUCHU""><B>JUCHU</B></A><PRE>" & vbCrLf & "機能 受注" & vbCrLf & "</PRE>", page)
+        Assert.DoesNotContain("JTEST", page)
     End Sub
 
     <Fact>
