@@ -160,8 +160,6 @@ Friend Class CBL_htm
 			FileOpen(Filenum, Fileio_in_path & "\" & File_name, OpenMode.Input)
 			'対象の file open
 			
-			' Each file finds its own PROGRAM-ID column.
-			cls2200.Adjust_POS = 0
 			RC = read_PERFORM_AND_CALL(File_name, CShort(Check_mdb.CheckState), CShort(Check_sp_XIS.CheckState))
 			
 			FileClose(Filenum)

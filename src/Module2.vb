@@ -814,6 +814,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
         found_procedure = 0
         found_element = 0
         cls2200.TASK_TYPE = ""
+        cls2200.Adjust_POS = 0
         Do While EOF(Filenum) = False
             PRENT_LINE = line_wk
             line_wk = LineInput(Filenum)
@@ -954,6 +955,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
         Dim PROCEDURE_get As String
         proc_cnt = 0
         cls2200.TASK_TYPE = ""
+        cls2200.Adjust_POS = 0
         found_procedure = 0
         read_PERFORM_AND_CALL = 0
 

@@ -88,4 +88,41 @@ Public Class ProgramMdbTests
         End Using
         Assert.Equal({"Form1.frm|Command1_Click|Form1.frm__Calc", "Module1.bas|Calc|"}, ExternalMdbTests.Rows("PRJ"))
     End Sub
+
+    <Fact>
+    Public Sub COBOL_sources_and_listings_read_one_after_another_are_each_read_at_their_own_columns()
+        Dim wide As String = Space(30)                               ' PROGRAM-ID at column 38
+        Dim dir As String = Ui.Folder("WIDE.COB", wide & "       IDENTIFICATION DIVISION." & vbCrLf & wide & "       PROGRAM-ID. WIDE." & vbCrLf & wide & "       PROCEDURE DIVISION." & vbCrLf &
+            wide & "       W-RTN SECTION." & vbCrLf & wide & "           CALL 'SUBW'." & vbCrLf & wide & "       W100 SECTION." & vbCrLf,
+            "CBLPROG.COB", "       PROGRAM-ID. CBLPROG." & vbCrLf & "       PROCEDURE DIVISION." & vbCrLf & "       MAIN-RTN SECTION." & vbCrLf &
+            "           CALL 'SUBPGM'." & vbCrLf & "       P100 SECTION." & vbCrLf)
+        Dim list As String = Ui.Folder("ELEMENTS.TXT", "CBLX COB" & vbCrLf)
+        Dim listings As String = Ui.Folder("CBLX.COB", "@ELT,L QUAL*F.CBLX" & vbCrLf & "ELT  LISTING" & vbCrLf &
+            Space(24) & "       PROGRAM-ID. CBLX." & vbCrLf & Space(24) & "           CALL 'SUBQ'." & vbCrLf)
+        Using ui As New Ui()
+            Dim main As mdlkousei = ProgramTab(ui, 2)
+            Dim cobolMdb = Sub(source As String)
+                               ui.PickFile(dir, source)
+                               main._Cmd_SEL_FILE_1.PerformClick()
+                               main._Cmd_intMDB_cre_1.PerformClick()
+                               main._Cmd_intMDB_insert_1.PerformClick()
+                           End Sub
+            cobolMdb("WIDE.COB")
+            main.Frame_mdb_ext.Visible = True                           ' then the 外部mdb tab
+            main.Cmd_extMDB_sel2.Visible = True
+            main.SSTab_main.SelectedIndex = 0
+            ui.PickFile(list, "ELEMENTS.TXT")
+            main.Cmd_extMDB_sel.PerformClick()
+            main.Cmd_extMDB_insert.PerformClick()
+            ui.PickFolder(listings)
+            main.Cmd_extMDB_sel2.PerformClick()
+            main.Cmd_extMDB_update.PerformClick()
+            main.SSTab_main.SelectedIndex = 2
+            cobolMdb("CBLPROG.COB")
+            ui.Done()
+        End Using
+        Assert.Equal({"main_rtn|WIDE|SUBW", "W100|W100|"}, ExternalMdbTests.Rows("WIDE"))
+        Assert.Equal({"CBLX|CBLX|SUBQ"}, ExternalMdbTests.Rows("mdllist"))
+        Assert.Equal({"main_rtn|CBLPROG|SUBPGM", "P100|P100|"}, ExternalMdbTests.Rows("CBLPROG"))
+    End Sub
 End Class
