@@ -618,6 +618,7 @@ Module Module2
         cls2200.root_MASM_jump_cnt = 0
         cls2200.root_MASM_import_name_cnt = 0
         cls2200.MASM_CODE_END = 0
+        cls2200.TASK_TYPE = ""
         Dim TASK_TYPE_SAVE As String
         Dim TASK_TYPE As String
         Dim TASK_TYPE_ch As Short

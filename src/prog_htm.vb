@@ -1306,7 +1306,6 @@ Label_COMP_NEST_LINE_exit:
 
             Filenum = FreeFile()
             FileOpen(Filenum, Fileio_in_path & "\" & File_name, OpenMode.Input)
-            cls2200.TASK_TYPE = ""
             return_code = read_procedure(File_name, fm_elt_typ)
 
             FileClose(Filenum)
