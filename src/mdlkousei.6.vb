@@ -132,7 +132,7 @@ Partial Friend Class mdlkousei
         My.Forms.fileio_f.ShowDialog()
     End Sub
 
-    Private Sub menu_fille_SEL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu_fille_SEL.Click
+    Private Sub menu_fille_SEL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu_fille_SEL.Click, Cmd_extMDB_sel.Click, menu_mdb_make_1.Click, Cmd_SEL_FILE.Click
         My.Forms.fileio.ShowDialog()
     End Sub
 

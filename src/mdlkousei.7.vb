@@ -51,10 +51,6 @@ Partial Friend Class mdlkousei
         MsgBox("テーブルを作成しました " & df_mdllist)
     End Sub
 
-    Private Sub Cmd_extMDB_sel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_extMDB_sel.Click, menu_mdb_make_1.Click
-        My.Forms.fileio.ShowDialog()
-    End Sub
-
     ''' <summary>Fills mdllist from the chosen file with the given reader (xqt_plus_ext or xqt_plus_ext_2).</summary>
     Private Sub MDB_ext_insert(ByVal reader As System.Action)
         If Not MDB_job_start(Def_lang_prcs_Plus_ext, False) Then Exit Sub
@@ -159,10 +155,6 @@ Partial Friend Class mdlkousei
         Loop
         dbDatabase.Close()
         MsgBox("export重複件数=" & dup_cnt & "  " & File_name_err)
-    End Sub
-
-    Private Sub Cmd_SEL_FILE_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_SEL_FILE.Click
-        My.Forms.fileio.ShowDialog()
     End Sub
 
     Private Sub Cmd_sel_vb_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_sel_vb.Click
