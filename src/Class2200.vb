@@ -565,7 +565,7 @@ CBL_get_ProgramID_name_exit:
         in_LEN = Len(in_str)
         res_str = ""
         pos = 8 + Adjust_POS
-        If pos > in_LEN And Mid(in_str, pos, 1) = " " Then
+        If pos > in_LEN Or Mid(in_str, pos, 1) = " " Then
             GoTo CBL_get_PERFORM_body_exit
         End If
         w_str = th.Field_get(in_str, pos)
@@ -1002,7 +1002,7 @@ MSM_get_export_LABEL_exit:
         pos_s = pos_phase
         ' $EXTEND
         If th.Text_find(in_str, "$EXTEND", pos_s) = 0 Then GoTo MSM_get_DOLL_EXTEND_exit
-        pos_r = pos_phase
+        pos_r = pos_s
         pos_s = pos_phase
         If th.Text_find(in_str, ".", pos_s) <> 0 AndAlso pos_s - 1 < pos_r Then GoTo MSM_get_DOLL_EXTEND_exit
         res = 1
@@ -1550,7 +1550,7 @@ OCT_chk_EXIT:
             End If
         Next
         ' Example: "144" → 100.
-        number = CInt("&O" & in_oct)
+        number = CInt("&O" & wk_str)
         out_DEC = number
 OCT_TO_DECT_EXIT:
         OCT_TO_DEC = res_str

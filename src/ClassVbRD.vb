@@ -251,7 +251,7 @@ Exit_Function:
                 ' following-character test. The Mid length pos + cut_size - pos equals cut_size.
                 WK_Rtn = i_line & " "
                 WK_str1 = Mid(WK_Rtn, pos + cut_size, 1)
-                If WK_str1 = " " Or WK_str1 = "(" Then
+                If (WK_str1 = " " Or WK_str1 = "(") And (pos = 1 OrElse Mid(i_line, pos - 1, 1) = " " OrElse Mid(i_line, pos - 1, 1) = ".") Then
                     WK_str1 = Mid(WK_Rtn, pos, pos + cut_size - pos)
                     Work_str = Trim(WK_str1)
                     GoTo Exit_Function

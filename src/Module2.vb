@@ -571,6 +571,10 @@ Module Module2
             End If
             tag_index = InStr(TYPE_name, ">" & e_NAME & "<")
             If tag_index <> 0 Then
+                If EOF(in_f_num) Then
+                    eof_flg = 1
+                    Exit For
+                End If
                 TYPE_name = LineInput(in_f_num)
                 get_kinou_from_htm = Trim(TYPE_name)
                 repeat_flg = 1
@@ -716,7 +720,7 @@ Module Module2
 
                             line_wk_2 = ""
                             proc_type(proc_cnt) = cls2200.get_procedure_type(line_wk, line_wk_2, proc_level)
-                            If proc_level = 0 Then
+                            If proc_level = 0 Or EOF(Filenum) Then
                                 'STD の中は
                                 Exit For
                             End If
@@ -907,7 +911,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                             ' name.
                             PROCEDURE_type = cls2200.get_procedure_type(line_wk, success_get, level_user)
 
-                            If level_user = 0 Then
+                            If level_user = 0 Or EOF(Filenum) Then
                                 'STD の中は
                                 Exit For
                             End If
@@ -930,7 +934,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                             Export_name_hairetu(Export_name_cnt) = success_get
                             Export_name_cnt = Export_name_cnt + 1
                         End If
-                    ElseIf PROCEDURE_type = wk_type Then
+                    ElseIf PROCEDURE_type = wk_type And Import_cnt <= df_Import_max Then
                         Import_hairetu(Import_cnt) = success_get
                         Import_cnt = Import_cnt + 1
                     End If
@@ -980,7 +984,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
             ' proc_elt is not set for PERFORM rows; srch_proc_list reads proc_elt only for
             ' IMPORTED rows, so old values there are not used.
             PERFORM_name = cls2200.CBL_get_PERFORM_name("make", line_wk)
-            If PERFORM_name <> "" Then
+            If PERFORM_name <> "" And proc_cnt < DF_PROCLIST_MAX Then
                 proc_cnt = proc_cnt + 1
 
 
@@ -990,7 +994,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
             Else
                 PERFORM_name = cls2200.CBL_get_CALL_name("make", line_wk)
                 'CALL "ptsummary" using <--DAT4120*>
-                If PERFORM_name <> "" Then
+                If PERFORM_name <> "" And proc_cnt < DF_PROCLIST_MAX Then
                     proc_cnt = proc_cnt + 1
                     ' The element is looked up with Select_other, not Choufuku_Sentaku, and only
                     ' when Check_mdb is 1.
@@ -1220,6 +1224,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                         Else
                             MsgBox("COLOR= parameter unknown " & wkimg)
                             PROG_ERR = 1
+                            FileClose(Filenum_color)
                             Exit Sub
                         End If
 
@@ -1270,11 +1275,12 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                             Else
                                 MsgBox("@xxxxパラメタは、COLOR=RUNSTREAM または COLOR=RUNSTREAM-RESULTのときのみ指定可能です " & wkimg)
                                 PROG_ERR = 1
+                                FileClose(Filenum_color)
                                 Exit Sub
 
                             End If
                         ElseIf Mid(COLOR_item, 1, 7) = "STRING:" Then
-                            If (color_wk = "UNDER") Or (color_wk = "ALL") Then
+                            If (color_wk = "UNDER") Or (color_wk = "ALL") Or STRING_color_CNT(LANG_color) > df_max_STRING_color_idx Then
                                 GoTo next_para_read
                             End If
                             ' The string is cut from the raw item DEF_VAL, not from the trimmed
@@ -1290,6 +1296,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                             If LANG_color <> df_color_LA_idx Then
                                 MsgBox("RUNIDパラメタは、COLOR=LAのときのみ指定可能です " & wkimg)
                                 PROG_ERR = 1
+                                FileClose(Filenum_color)
                                 Exit Sub
 
                             End If
@@ -1404,7 +1411,7 @@ next_para_read:
             For wk_hit_pos = 0 To Len(str_a)
                 ' start_wkpos is set back to 1 on every exit, so each pattern is searched from the
                 ' start of the line.
-                If (start_wkpos + Len(cmp_str)) >= Len(str_a) Then
+                If (start_wkpos + Len(cmp_str)) > Len(str_a) + 1 Then
                     start_wkpos = 1
                     Exit For
                 End If
@@ -1505,7 +1512,7 @@ next_to:
 
                 ' If no ">" follows, the whole input is returned unchanged and earlier colouring
                 ' is discarded.
-                close_kaku_idx = InStr(s_kaku_idx, colorwk_str, ">")
+                close_kaku_idx = InStr(e_kaku_idx, colorwk_str, ">")
                 If close_kaku_idx = 0 Then
                     sml = colorwk_str
                     Exit For

@@ -221,7 +221,7 @@ t_SEP = "cls" Then
                     ' leaving PROG_END from the last line tried.
                     Do
                         PROG_END = cls2200.get_procedure_type(ex_word, kakko_PGM_ID, st_sl)
-                        If st_sl = 0 Then
+                        If st_sl = 0 Or EOF(Filenum) Then
                             Exit Do
                         End If
                         ex_word = LineInput(Filenum)
@@ -237,6 +237,7 @@ t_SEP = "cls" Then
                     '%%%%%%%%%%%
 
                     t_NAME = "  "
+                    e_NAME = ""
 
                     Select Case PROG_END
                         Case "EXPORTED"

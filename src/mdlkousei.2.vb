@@ -248,7 +248,7 @@ Partial Class mdlkousei
                     End If
 
                     wk_IN_line_type = InStr(GET_rcd, ";")
-                    If wk_IN_line_type <> 0 Then
+                    If wk_IN_line_type <> 0 Or EOF(Filenum) Then
                         Exit Do
                     End If
 

@@ -44,6 +44,7 @@ Partial Friend Class mdlkousei
 		EXPORT_http_Path_PATH(0) = ""
 		TRACE_HDR_STRING_cnt = 0
 		TRACE_HDR_A_NAME = ""
+		Rename_ENTRY_TOP_chr_CNT = 0
 		
 		' Dir returns an empty string when the file does not exist. In that case a default file is
 		' written and then read back by the loop below.

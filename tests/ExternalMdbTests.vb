@@ -31,7 +31,7 @@ Public Class ExternalMdbTests
         Dim listings As String = Ui.Folder(
             "ELTA.PLS", "PROCEDURE MAINA EXPORTED 'ENTA';" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf &
                         "PROCEDURE SUBB IMPORTED 'ENTB';" & vbCrLf & "PROCEDURE SUBC IMPORTED 'ENTC';" & vbCrLf,
-            "ELTB.PLS", "PROCEDURE MAINB EXPORTED 'ENTB';" & vbCrLf,
+            "ELTB.PLS", "PROCEDURE MAINB EXPORTED 'ENTB';" & vbCrLf & "PROCEDURE SUBD" & vbCrLf,
             "NEW.PLS", "PROCEDURE MAINN EXPORTED 'ENTN';" & vbCrLf)
         Using ui As New Ui()
             main.menu_mdb_init.PerformClick()

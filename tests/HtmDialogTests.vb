@@ -45,7 +45,8 @@ Public Class HtmDialogTests
             "A_LIST.PLS", Listing("PROCEDURE LMAIN EXPORTED 'LENT';", "BEGIN", "  LSUB;", "END;", "PROCEDURE LSUB;", "BEGIN", "END;"),
             "B_SRC.PLS", "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  CALLED;" & vbCrLf & "END;" & vbCrLf &
                          "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf,
-            "C_ELT.PLS", "@ELT,L QUAL*F.ELTC" & vbCrLf & "ELT  LISTING" & vbCrLf & "-QUAL*F.ELTC V2" & vbCrLf)
+            "C_ELT.PLS", "@ELT,L QUAL*F.ELTC" & vbCrLf & "ELT  LISTING" & vbCrLf & "-QUAL*F.ELTC V2" & vbCrLf,
+            "D_TAIL.PLS", "PROCEDURE TAILP" & vbCrLf)
         Using ui As New Ui()
             ui.PickFolder(input)
             ui.PickFolder(input)
@@ -66,6 +67,7 @@ Public Class HtmDialogTests
             Assert.Contains("<A NAME=""CALLED""></A>PROCEDURE CALLED;", src)
             Assert.EndsWith("</PRE></BODY></HTML>" & vbCrLf, src)
             Assert.Contains(vbCrLf & "-QUAL*F.ELTC V2 " & vbCrLf, Page(output, "C_ELT.htm"))     ' an ELT listing's "-" line is no compile line
+            Assert.Contains("PROCEDURE TAILP", Page(output, "D_TAIL.htm"))                       ' a header that the file ends before its ";"
         End Using
     End Sub
 

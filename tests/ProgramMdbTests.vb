@@ -14,7 +14,8 @@ Public Class ProgramMdbTests
     Public Sub PLUS_tab_stores_each_procedure_with_its_calls()
         Dim dir As String = Ui.Folder("MAINMOD.PLS",
             "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  CALLED;" & vbCrLf & "END;" & vbCrLf &
-            "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf)
+            "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf,
+            "TAILMOD.PLS", "PROCEDURE MAINT EXPORTED 'TENT';" & vbCrLf & "BEGIN" & vbCrLf & "  LAST;" & vbCrLf & "END;" & vbCrLf & "PROCEDURE LAST" & vbCrLf)
         Using ui As New Ui()
             Dim main As mdlkousei = ProgramTab(ui, 1)
             ui.PickFile(dir, "MAINMOD.PLS")
@@ -23,8 +24,15 @@ Public Class ProgramMdbTests
             main._Cmd_intMDB_insert_0.PerformClick()
             ui.Done()
             Assert.Equal({"テーブルを作成しました MAINMOD", "テーブルに登録しました MAINMOD"}, ui.Messages.Skip(1).ToArray())
+            ui.PickFile(dir, "TAILMOD.PLS")
+            main._Cmd_SEL_FILE_0.PerformClick()
+            main._Cmd_intMDB_cre_0.PerformClick()
+            main._Cmd_intMDB_insert_0.PerformClick()
+            ui.Done()
+            Assert.Equal("内部エラーPROCEDURE LAST", ui.Messages(4))              ' a header that the file ends before its ";"
         End Using
         Assert.Equal({"MAINP|MAINMOD|CALLED", "CALLED|CALLED|"}, ExternalMdbTests.Rows("MAINMOD"))
+        Assert.Equal({"MAINT|TAILMOD|LAST", "LAST|LAST|"}, ExternalMdbTests.Rows("TAILMOD"))
     End Sub
 
     <Fact>
@@ -33,7 +41,7 @@ Public Class ProgramMdbTests
             "       IDENTIFICATION DIVISION." & vbCrLf & "       PROGRAM-ID. CBLPROG." & vbCrLf &
             "       PROCEDURE DIVISION." & vbCrLf & "       MAIN-RTN SECTION." & vbCrLf &
             "           PERFORM P100." & vbCrLf & "           CALL 'SUBPGM'." & vbCrLf & "           STOP RUN." & vbCrLf &
-            "       P100 SECTION." & vbCrLf & "           CALL 'OTHERPG'." & vbCrLf)
+            "       P100 SECTION." & vbCrLf & "           MOVE SECTION-CNT TO B." & vbCrLf & "           CALL 'OTHERPG'." & vbCrLf)
         Using ui As New Ui()
             Dim main As mdlkousei = ProgramTab(ui, 2)
             ui.PickFile(dir, "CBLPROG.COB")
@@ -76,7 +84,8 @@ Public Class ProgramMdbTests
     Public Sub VB_tab_stores_each_procedure_of_the_project_with_its_calls()
         Dim dir As String = Ui.Folder(
             "PRJ.vbp", "Form=Form1.frm" & vbCrLf,
-            "Form1.frm", "Private Sub Command1_Click()" & vbCrLf & "    Calc 1" & vbCrLf & "End Sub" & vbCrLf,
+            "Form1.frm", "Private Sub Command1_Click()" & vbCrLf & "    Calc 1" & vbCrLf & "End Sub" & vbCrLf &
+                         "Private Sub Command2_Click()" & vbCrLf & "    FastCalc 2" & vbCrLf & "End Sub" & vbCrLf,
             "Module1.bas", "Public Function Calc(a As Integer) As Integer" & vbCrLf & "    Calc = a + 1" & vbCrLf & "End Function" & vbCrLf)
         Using ui As New Ui()
             Dim main As mdlkousei = ProgramTab(ui, 3)
@@ -86,7 +95,7 @@ Public Class ProgramMdbTests
             main._Cmd_intMDB_insert_2.PerformClick()
             ui.Done()
         End Using
-        Assert.Equal({"Form1.frm|Command1_Click|Form1.frm__Calc", "Module1.bas|Calc|"}, ExternalMdbTests.Rows("PRJ"))
+        Assert.Equal({"Form1.frm|Command1_Click|Form1.frm__Calc", "Form1.frm|Command2_Click|", "Module1.bas|Calc|"}, ExternalMdbTests.Rows("PRJ"))
     End Sub
 
     <Fact>

@@ -48,7 +48,7 @@ Public Class XlsTests
         Dim input As String = Ui.Folder(
             "MAINMOD.PLS", "PROCEDURE MAINP EXPORTED 'MAINENT';" & vbCrLf & "BEGIN" & vbCrLf & "  CALLED;" & vbCrLf & "END;" & vbCrLf &
                            """* inner step *" & vbCrLf & "PROCEDURE CALLED;" & vbCrLf & "BEGIN" & vbCrLf & "END;" & vbCrLf &
-                           "PROCEDURE OTHERP IMPORTED 'OTHERENT';" & vbCrLf)
+                           "PROCEDURE OTHERP IMPORTED 'OTHERENT';" & vbCrLf & "PROCEDURE TAILP" & vbCrLf)
         Ui.Program().Text_MDB.Text = Path.Combine(Ui.Folder(), "plus.mdb")
         Ui.ModuleTable(MDB_NAME, {"MAINMOD", "MAINENT"}, {"OTHERMOD", "OTHERENT"})
         para_MDB_HTM_PROG = "USE"
@@ -57,7 +57,7 @@ Public Class XlsTests
         Try
             Using ui As New Ui()
                 Dim sheet As String = Path.Combine(MakeSheet(ui, input, False), "MAINMOD.xls")
-                Assert.Equal("NO|PROCEDURE名|タイプ（エレメント名）|説明|1|MAINP|親モジュール||2|CALLED|内部モジュール| INNER STEP|3|OTHERP|OTHERMOD|", Cells(sheet))
+                Assert.Equal("NO|PROCEDURE名|タイプ（エレメント名）|説明|1|MAINP|親モジュール||2|CALLED|内部モジュール| INNER STEP|3|OTHERP|OTHERMOD||4|TAILP||", Cells(sheet))
             End Using
         Finally
             para_MDB_HTM_PROG = ""
