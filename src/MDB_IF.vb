@@ -58,7 +58,7 @@ Module MDB_IF
 ERR_RTN:
         MsgBox("element名のselectでエラーが発生しました   element名=" & in_str)
 PROC_END:
-        rs.Close()
+        If Not rs Is Nothing Then rs.Close()
     End Function
 
     ''' <summary>
@@ -99,7 +99,7 @@ PROC_END:
 ERR_RTN:
         MsgBox("element名のselectでエラーが発生しました   element名=" & in_str)
 PROC_END:
-        rs.Close()
+        If Not rs Is Nothing Then rs.Close()
     End Function
     ''' <summary>
     ''' Returns the element whose export matches in_str. It returns "" when MDB_HTM_USE is not
@@ -218,6 +218,7 @@ PROC_END:
         End If
         If SQL_RS.EOF Then
             eof_flg = 1
+            SQL_RS.Close()
             GoTo PROC_END
         End If
         If IsDBNull(SQL_RS.Fields("element").Value) = False Then
@@ -419,7 +420,7 @@ ERR_RTN:
 
         [step] = 55
         For j = 0 To Import_cnt - 1
-            If j >= 79 Then
+            If j >= 80 Then
                 PrintLine(Filenum_err, "update-mdb: Element_name=" & element_name)
                 PrintLine(Filenum_err, "update-mdb: importが80に達しましたので、ここでmdbへのimport名設定は終了します")
                 Exit For
@@ -693,7 +694,7 @@ ERR_RTN:
         dbWorkspace = DAODBEngine_definst.Workspaces(0)
         dbDatabase = dbWorkspace.OpenDatabase(File_name_mdb)
         dbDatabase.Execute(msg, DAO.RecordsetOptionEnum.dbFailOnError)
-
+        dbDatabase.Close()
         dbDatabase = Nothing
         dbWorkspace = Nothing
 
@@ -819,7 +820,7 @@ ERR_RTN:
             DBexport.Size = 12
             DBsetumei.Size = 10
         Else
-            DBelement_Export.Size = 80
+            DBelement_Export.Size = 122
             DBelement.Size = 60
             DBexport.Size = 60
             DBsetumei.Size = 100
@@ -1007,7 +1008,7 @@ ERR_RTN:
         DBelement.Size = 25
         DBdefine.Size = 50
         DBmsgid.Size = 12
-        DBelement_define_msgid.Size = 87
+        DBelement_define_msgid.Size = 89
         DBxis_comuprt.Size = 12
 
         dbtabledefR.Fields.Append(DBelement)        ' フィールドの追加
@@ -1035,9 +1036,9 @@ ERR_RTN:
         End
     End Sub
     ''' <summary>
-    ''' Opens the file only to list its tables, then sets dbDatabase and dbWorkspace to Nothing, so
-    ''' any connection held there is dropped. There is no error handler, so a failure to open
-    ''' reaches the caller.
+    ''' Opens the file only to list its tables, then closes it and sets dbDatabase and dbWorkspace
+    ''' to Nothing, so any connection held there is dropped. There is no error handler, so a
+    ''' failure to open reaches the caller.
     ''' </summary>
     Public Function Find_Table_mdb(ByRef strTable As String) As Boolean
         '機能:テーブルの有無をチェックする
@@ -1057,6 +1058,7 @@ ERR_RTN:
             End If
         Next dbcTable
         Find_Table_mdb = found
+        dbDatabase.Close()
         dbDatabase = Nothing
         dbWorkspace = Nothing
     End Function
@@ -1204,7 +1206,7 @@ ERR_RTN:
         MSGID_update = ""
         PrintLine(Filenum_log, "***** start update-mdb ********")
         [step] = 40
-        sql = "UPDATE msgid SET define = '" & Sql_str(define) & "'  WHERE element_define_msgid = '" & Sql_str(file_OMIT_KAKU) & "_" & Sql_str(define) & "_" & Sql_str(MSGID) & "' ;"
+        sql = "UPDATE msgid SET define = '" & Sql_str(define) & "', element_define_msgid = '" & Sql_str(file_OMIT_KAKU) & "_" & Sql_str(define) & "_" & Sql_str(MSGID) & "'  WHERE element = '" & Sql_str(file_OMIT_KAKU) & "' AND msgid = '" & Sql_str(MSGID) & "' ;"
         PrintLine(Filenum_log, "sql=" & sql)
         dbDatabase.Execute(sql, DAO.RecordsetOptionEnum.dbFailOnError)
 PROC_END:
@@ -1261,7 +1263,7 @@ ERR_RTN:
         PrintLine(Filenum_err, "Err.Number=" & Err.Number)
         PrintLine(Filenum_err, "sql=" & sql)
 PROC_END:
-        rs.Close()
+        If Not rs Is Nothing Then rs.Close()
     End Function
     ''' <summary>
     ''' Returns one msg per call, in ascending info order. Call with sql_continue = 0 to start a new
@@ -1295,6 +1297,7 @@ PROC_END:
         If MSG_SELECT_RS.EOF Then
             MSG_select = ""
             PrintLine(Filenum_log, "NOT FOUND sql=" & sql)
+            MSG_SELECT_RS.Close()
             GoTo PROC_END
         Else
             MSG_select = Trim(MSG_SELECT_RS.Fields("msg").Value)

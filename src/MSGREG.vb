@@ -491,6 +491,7 @@ define_not_match:
                     ' index goes out of range.
                     fm_MSG(fm_MSG_cnt) = fm_RENKETU_STR & set_wk2
                     fm_MSG_cnt = fm_MSG_cnt + 1
+                    fm_RENKETU_STR = ""
                 End If
             End If
         End If
@@ -627,6 +628,8 @@ define_not_match:
                 If rc = 3022 Then
                 End If
                 PrintLine(Filenum_log, "MSG_other: SQL XQT " & fm_RENKETU_STR)
+                ' The line that ended the message may hold the next ID.
+                MSG_other(str_b, in_file_OMIT_KAKU)
             Else
                 wk_post = InStr(wk_pos, str_b, "'")
                 If wk_post > 0 Then
@@ -647,10 +650,10 @@ define_not_match:
         Dim k, rc As Integer
         Dim wk_startpos As Integer
         MSGID_PARA_CHK = 1
+        fm_MSGID_para_idx_CNT = 0
         For k = 0 To MSGID_PARA_CNT - 1
             If MSGID_PARA_ELT(k) = in_file_OMIT_KAKU Then
-                ' fm_MSGID_para_idx_CNT is set to 0 only at the start of a run in
-                ' xqt_MSGREG_Click.
+                ' fm_MSGID_para_idx_CNT is set to 0 for each element above.
                 If fm_MSGID_para_idx_CNT >= 5 Then
                     MsgBox("MSGIDパラに6つ以上、同じDEFエレメントが定義されています。6つ目以降は無視します")
                     Exit Function

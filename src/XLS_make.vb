@@ -385,6 +385,7 @@ t_SEP = "cls" Then
 		'書式設定
 
 		PrintLine(Filenum_log, "XLS_term:100")
+		On Error GoTo ERR_TRAP
         ' With XLS_DEBUG = 1 nothing is formatted or saved and Excel stays open.
         If XLS_DEBUG = 1 Then Exit Sub
 
@@ -421,6 +422,8 @@ TERM_EXIT:
 ERR_TRAP:
 		MsgBox("書き込みはされませんでした")
 		PrintLine(Filenum_err, "XLS_term: Err.Number=" & Err.Number)
+		exo.Application.Quit()
+		exo = Nothing
 		Resume TERM_EXIT
 	End Sub
 	Private Sub XLS_make_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

@@ -1,7 +1,7 @@
 Public Class XlsTests
     ''' <summary>Runs PLUS/VBプログラム TO XLS from the main window on the input folder.</summary>
-    Private Shared Function MakeSheet(ui As Ui, input As String, vb As Boolean) As String
-        Dim output As String = Ui.Folder()
+    Private Shared Function MakeSheet(ui As Ui, input As String, vb As Boolean, Optional output As String = Nothing) As String
+        If output Is Nothing Then output = Ui.Folder()
         Dim main As mdlkousei = Ui.Program()
         ui.PickFolder(input)
         ui.PickFolder(output)
@@ -40,6 +40,10 @@ Public Class XlsTests
             Dim sheet As String = Path.Combine(MakeSheet(ui, input, True), "PRJ.xls")
             Assert.Equal("NO|ファイル名|sub/function名|説明|1|Form1.frm|Command1_Click|Execute|2|Module1.bas|Calc|    ' adds one", Cells(sheet))
             Assert.Contains("#B4B4B4", File.ReadAllText(sheet))
+            Dim blocked As String = Ui.Folder()
+            Directory.CreateDirectory(Path.Combine(blocked, "PRJ.xls"))          ' the sheet can't be saved there
+            MakeSheet(ui, input, True, blocked)
+            Assert.Contains("書き込みはされませんでした", ui.Messages)
         End Using
     End Sub
 
