@@ -201,7 +201,7 @@ NEXT_READ:
 		' one page.
 		If err_flag = 0 Then
 			If Fileio_in_cnt = 1 Then
-				RC_int = Shell(BRAUZA & "  " & Fileio_out_path & "\" & File_name_out, 1)
+				RC_int = Shell(BRAUZA & "  " & Chr(34) & Fileio_out_path & "\" & File_name_out & Chr(34), 1)
 			Else
 				MsgBox("作成終了しました")
 			End If

@@ -1071,7 +1071,7 @@ NEXT_LINE:
                 Case Else
                     ' ST KEY IN TAG DETECT
 
-                    If Mid$(wk_1line_revstr, 5, 1) = ":" Or Mid$(wk_1line_revstr, 8, 1) = "." Then
+                    If Mid$(wk_1line_revstr, 5, 1) = ":" And Mid$(wk_1line_revstr, 8, 1) = "." Then
                         ' 時分秒、小数  あり　（後の小数点の扱い未定）
                         wk_HMS = Mid$(wk_1line_revstr, 1, 4) & Mid$(wk_1line_revstr, 6, 2)
                         If Mid$(wk_1line_revstr, 39, 4) = " ST " Then

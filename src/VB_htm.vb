@@ -228,6 +228,7 @@ RET1:
         While (Not EOF(Filenum))
             wk_line = LineInput(Filenum)
             wk_line = wk_line & " "
+            wk_line = Replace(wk_line, "&", "&amp;")
 
             '<>でクォートしてしまう為無効
             kekka = InStr(wk_line, "Print #")

@@ -119,8 +119,8 @@ AA_999:
                 GoTo IEx_999
             End If
         End If
-        Dim pid As Short
-        pid = Shell(BRAUZA & "  " & fff, 1)
+        Dim pid As Integer
+        pid = Shell(BRAUZA & "  " & Chr(34) & fff & Chr(34), 1)
 IEx_999:
     End Sub
 
@@ -140,12 +140,14 @@ IEx_999:
 
         File_name_mdb = MDB_NAME
         Dim msg_type, Work_str2, Work_str3 As String
-        Dim fe, lvl_num, ikuko, row_point As Short
+        Dim fe, lvl_num, row_point As Short
+        Dim ikuko As Integer
         Dim MSG_check_cnt As Integer
         msg_type = "MSGID"
         fe = MSG_Open_file_mdb(msg_type)
         If fe <> 0 Then
             MsgBox("MSGIDテーブルがありません")
+            FileClose(Filenum_msg)
             GoTo Msgid_999
         End If
 
@@ -164,6 +166,9 @@ IEx_999:
             Work_str = MSGID_select("SRCH_BY_DEFINE", COMMAND_MSGID_define, "")
             If Work_str = "" Then
                 MsgBox("DEFINE名がMSGIDテーブルにありません " & COMMAND_MSGID_define)
+                FileClose(Filenum_msg)
+                dbTable.Close()
+                dbDatabase.Close()
                 GoTo Msgid_999
             End If
 
@@ -180,6 +185,7 @@ IEx_999:
         fe = MSG_Open_file_mdb(msg_type)
         If fe <> 0 Then
             MsgBox("MSGテーブルがありません")
+            FileClose(Filenum_msg)
             GoTo Msgid_999
         End If
 
@@ -274,7 +280,8 @@ IACULL_999:
         Dim ans1_str As String
         Dim Work_str, Work_str2, Work_str3 As String
         Dim i, p As Integer
-        Dim IACULL_ON, kako_MODEL_find, chg, conti_flug As Short
+        Dim IACULL_ON, kako_MODEL_find, conti_flug As Short
+        Dim chg As Integer
         Dim pt1 As Integer
         ' This links to the LAST$$ anchor written after the loop, which heads the list of update
         ' lines.
@@ -412,11 +419,11 @@ iacullfin_00:
 
                     bs_element(bs_element_cnt) = element_ttt
                     bs_element_cnt = bs_element_cnt + 1
-                    ' Reaching a cap jumps straight to IACULL_250, so no closing list is written
-                    ' and no browser is opened.
+                    ' Reaching a cap ends the reading; the closing list is written and the
+                    ' browser opened as at the end of the file.
                     If bs_element_cnt >= df_max_ELEMENT Then
                         MsgBox("too many IACULL ENTRY (ELEMENT CNT) ")
-                        GoTo IACULL_250
+                        Exit Do
                     End If
                 Next
 
@@ -458,7 +465,7 @@ iacullfin_00:
                 bs_HDR_cnt = bs_HDR_cnt + 1
                 If bs_HDR_cnt >= df_max_HDR Then
                     MsgBox("too many IACULL ENTRY (HDR) ")
-                    GoTo IACULL_250
+                    Exit Do
                 End If
                 GoTo last_lnk_plus1
                 '   1-3 unit_guaranty
@@ -486,7 +493,7 @@ last_lnk_plus2:
                 bs_update_LNO_cnt = bs_update_LNO_cnt + 1
                 If bs_update_LNO_cnt >= df_max_update Then
                     MsgBox("too many IACULL ENTRY (UPDATE CNT) ")
-                    GoTo IACULL_250
+                    Exit Do
                 End If
             End If
 last_lnk_plus1:
@@ -506,7 +513,7 @@ last_lnk_plus1:
         FileClose(Filenum_out)
         ' Both files are closed before the browser opens the report.
         FileClose(Filenum)
-        chg = Shell(BRAUZA & "  " & Fileio_out_path & "\" & File_name_out, 1)
+        chg = Shell(BRAUZA & "  " & Chr(34) & Fileio_out_path & "\" & File_name_out & Chr(34), 1)
 IACULL_250:
     End Sub
 

@@ -1087,7 +1087,7 @@ Label_COMP_NEST_LINE_exit:
             End If
 
         End If
-        COMP_ccf_chg_LINE = wk_ccf_line
+        If wk_VERSION_str <> "" Then COMP_ccf_chg_LINE = wk_ccf_line
 
     End Function
 
