@@ -26,14 +26,10 @@ Friend Class ClassVbRD
     'vb_event list
     Public VB_event_cnt As Integer 'イベント数
     Public Function get_vb_caption(ByRef in_idx As Integer) As String
-        Dim ESW_TMP100 As String
-        ESW_TMP100 = root_SubFunc_event_Caption(in_idx)
-        get_vb_caption = ESW_TMP100
+        get_vb_caption = root_SubFunc_event_Caption(in_idx)
     End Function
     Public Function get_vb_comment(ByRef in_idx As Integer) As String
-        Dim ESW_TMP100 As String
-        ESW_TMP100 = root_SubFunc_comment(in_idx)
-        get_vb_comment = ESW_TMP100
+        get_vb_comment = root_SubFunc_comment(in_idx)
     End Function
     Public Sub Set_vb_comment(ByRef in_idx As Integer, ByRef in_str As String)
         root_SubFunc_comment(in_idx) = in_str
@@ -60,34 +56,30 @@ Friend Class ClassVbRD
         Next svc
     End Sub
     Public Function Event_chk(ByRef in_proc As String) As Short
-        Dim ESW_TMP100 As Short
-        ESW_TMP100 = InStr(in_proc, "_Click")
-        Event_chk = ESW_TMP100
+        Event_chk = InStr(in_proc, "_Click")
     End Function
     Public Function comment_chk(ByRef in_line As String, ByRef pos As Short) As Short
-        Dim ESW_TMP100 As Short
-        ESW_TMP100 = InStr(pos, in_line, "'")
-        comment_chk = ESW_TMP100
+        comment_chk = InStr(pos, in_line, "'")
     End Function
     Public Function Find_event(ByRef in_line As String, ByRef IN_FILE As String, ByRef out_event As String, ByRef in_update_event As Short) As String
         Dim Work_str As String
         Dim pos2 As Short
         Dim pos As Short
-        Dim multivar As String
+        Dim first_word As String
         Work_str = ""
         pos = InStr(in_line, "Begin VB.OptionButton ")
         If pos <> 0 Then
-            pos = pos + Microsoft.VisualBasic.Len("Begin VB.OptionButton ")
+            pos = pos + Len("Begin VB.OptionButton ")
             VB_event_type(VB_event_cnt) = "Option"
         Else
             pos = InStr(in_line, "Begin VB.Menu ")
             If pos <> 0 Then
-                pos = pos + Microsoft.VisualBasic.Len("Begin VB.Menu ")
+                pos = pos + Len("Begin VB.Menu ")
                 VB_event_type(VB_event_cnt) = "Menu"
             Else
                 pos = InStr(in_line, "Begin VB.CommandButton ")
                 If pos <> 0 Then
-                    pos = pos + Microsoft.VisualBasic.Len("Begin VB.CommandButton ")
+                    pos = pos + Len("Begin VB.CommandButton ")
                     VB_event_type(VB_event_cnt) = "Command"
                 Else
                     GoTo Exit_Function
@@ -95,8 +87,8 @@ Friend Class ClassVbRD
             End If
         End If
         pos2 = 1
-        multivar = Trim(th.Field_get(in_line, pos2))
-        If multivar <> "Begin" Then
+        first_word = Trim(th.Field_get(in_line, pos2))
+        If first_word <> "Begin" Then
             GoTo Exit_Function
         End If
 
@@ -127,7 +119,7 @@ Exit_Function:
         If pos = 0 Then
             GoTo Exit_Function
         End If
-        pos = pos + Microsoft.VisualBasic.Len("Caption")
+        pos = pos + Len("Caption")
         Setcap = th.Field_get(in_line, pos)
 
         Work_str = th.Field_get(in_line, pos)
@@ -180,7 +172,7 @@ Exit_Function:
             GoTo Exit_Function
         End If
         '文字列後の確認
-        pos2 = pos + Microsoft.VisualBasic.Len(srch_proc)
+        pos2 = pos + Len(srch_proc)
 
         ' A name at the very end of the line gives an empty Mid result and is rejected. Example:
         ' in "Call Foo(1)" with "Foo", pos is 6, the next character "(" and the previous " " both
@@ -310,7 +302,7 @@ Exit_Function:
         Dim start_find_idx As Integer
         Dim loopvar As Integer
         Dim pos As Short
-        Dim setvarfnc As Short
+        Dim caller_fnd As Short
         Work_str = ""
         out_file = ""
         'SUB §口?与エラ?対策
@@ -331,7 +323,7 @@ Exit_Function:
         '.showは１種のROUTINE/EVENT CALLと看做す。
         pos = InStr(in_str, ".Show")
         If pos <> 0 Then
-            setvarfnc = 1
+            caller_fnd = 1
             ' Text before ".Show" is returned as the callee, marked by "$show$" instead of a file.
             Work_str = Trim(Mid(in_str, 1, pos - 1))
             ' "$show$" は VB 用
@@ -356,8 +348,8 @@ Exit_Function:
                 ' Only entries of the same file are searched here, from its first entry until the
                 ' file changes, so this relies on each file's procedures being stored
                 ' contiguously. The current procedure is skipped, so a self-call is not reported.
-                setvarfnc = Chk_subfunc_caller(in_str, root_SubFunc(loopvar))
-                If setvarfnc <> 0 And cur_func_sub <> root_SubFunc(loopvar) Then
+                caller_fnd = Chk_subfunc_caller(in_str, root_SubFunc(loopvar))
+                If caller_fnd <> 0 And cur_func_sub <> root_SubFunc(loopvar) Then
                     out_file = root_SubFunc_file(loopvar)
                     Work_str = root_SubFunc(loopvar)
                     GoTo Exit_Function
@@ -365,8 +357,8 @@ Exit_Function:
             Next loopvar
             'Private以外の関数/sub検索
             For loopvar = 0 To root_SubFunc_cnt - 1
-                setvarfnc = Chk_subfunc_caller(in_str, root_SubFunc(loopvar))
-                If setvarfnc <> 0 And cur_func_sub <> root_SubFunc(loopvar) And root_SubFunc_pripub(loopvar) <> "Private" Then
+                caller_fnd = Chk_subfunc_caller(in_str, root_SubFunc(loopvar))
+                If caller_fnd <> 0 And cur_func_sub <> root_SubFunc(loopvar) And root_SubFunc_pripub(loopvar) <> "Private" Then
                     out_file = root_SubFunc_file(loopvar)
                     Work_str = root_SubFunc(loopvar)
                     Exit For
@@ -487,20 +479,20 @@ Exit_Function:
 Exit_Function:
 
     End Function
-    Private Sub Class_Initialize_Renamed()
+    Private Sub Class_Initialize()
         th = New NorberiaTxtHdl
         root_SubFunc_cnt = 0
         VB_event_cnt = 0
     End Sub
     Public Sub New()
         MyBase.New()
-        Class_Initialize_Renamed()
+        Class_Initialize()
     End Sub
-    Private Sub Class_Terminate_Renamed()
+    Private Sub Class_Terminate()
         th = Nothing
     End Sub
     Protected Overrides Sub Finalize()
-        Class_Terminate_Renamed()
+        Class_Terminate()
         MyBase.Finalize()
     End Sub
 End Class
