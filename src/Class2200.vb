@@ -214,7 +214,7 @@ ASC_TO_FD_NEXT:
     Public Function get_procedure_type(ByRef first_str As String, ByRef export_import_name As String, ByRef repeat_flg As Short) As String
         Dim ImportEtcName, ExportEtcName, ret_str As String
         Dim in_str As String
-        Dim Export_Import_Length As Short
+        Dim name_sts As Short
         Dim pos As Short
         Dim pos_r As Short
         repeat_flg = 0
@@ -227,19 +227,19 @@ ASC_TO_FD_NEXT:
         ' export_import_name changes only when a quoted name was found (status 2).
         If th.Text_find(in_str, " EXPORTED", pos) <> 0 Then
             get_procedure_type = "EXPORTED"
-            ExportEtcName = get_export_name(in_str, Export_Import_Length)
-            If Export_Import_Length = 2 Then
+            ExportEtcName = get_export_name(in_str, name_sts)
+            If name_sts = 2 Then
                 export_import_name = ExportEtcName
-            ElseIf Export_Import_Length = 1 Then
+            ElseIf name_sts = 1 Then
             End If
         Else  ' not export
             pos = 1
             If th.Text_find(in_str, " IMPORTED", pos) <> 0 Then
                 get_procedure_type = "IMPORTED"
-                ImportEtcName = get_import_name(in_str, Export_Import_Length)
-                If Export_Import_Length = 2 Then
+                ImportEtcName = get_import_name(in_str, name_sts)
+                If name_sts = 2 Then
                     export_import_name = ImportEtcName
-                ElseIf Export_Import_Length = 1 Then
+                ElseIf name_sts = 1 Then
                 End If
             Else  'internal processa
                 pos_r = InStr(in_str, ";")
@@ -1206,25 +1206,24 @@ keep_comment_EXIT:
 TASK_TYPE_set_EXIT:
         TASK_TYPE_set = TASK_TYPE
     End Function
-    Public Function tdate_edit(ByRef str_Renamed As String, ByRef yyyy As Integer, ByRef month_Renamed As Short, ByRef dd As Short, ByRef hh As Short, ByRef mm As Short, ByRef ss As Short) As String
+    Public Function tdate_edit(ByRef oct_str As String, ByRef yyyy As Integer, ByRef mon As Short, ByRef dd As Short, ByRef hh As Short, ByRef mm As Short, ByRef ss As Short) As String
         Dim a As Short
-        Dim year_Renamed As String
         Dim w_str, dec_str As String
         Dim w_date, w_time As Double
         Dim out_str As String
         out_str = ""
         ' Returns "" on success and a message otherwise. On error the output arguments are left as
         ' they were.
-        If Not IsNumeric(str_Renamed) Then
+        If Not IsNumeric(oct_str) Then
             out_str = "数値ではありません"
             GoTo TDATE_EDIT_RET
         End If
-        If Len(str_Renamed) <> 12 Then
+        If Len(oct_str) <> 12 Then
             out_str = "12桁で入力してください"
             GoTo TDATE_EDIT_RET
         End If
         For a = 1 To 12
-            w_str = Mid(str_Renamed, a, 1)
+            w_str = Mid(oct_str, a, 1)
             If w_str > "7" Then
                 out_str = "８進ではありません"
                 GoTo TDATE_EDIT_RET
@@ -1233,9 +1232,9 @@ TASK_TYPE_set_EXIT:
         '  日付変換
         Dim tmp1, tmp2, tmp3 As Short
         ' Three two-digit octal fields. Each holds 0..63, so the year offset spans 1964..2027.
-        tmp1 = CShort("&O" & Mid(str_Renamed, 1, 2))
-        tmp2 = CShort("&O" & Mid(str_Renamed, 3, 2))
-        tmp3 = CInt("&O" & Mid(str_Renamed, 5, 2))
+        tmp1 = CShort("&O" & Mid(oct_str, 1, 2))
+        tmp2 = CShort("&O" & Mid(oct_str, 3, 2))
+        tmp3 = CInt("&O" & Mid(oct_str, 5, 2))
         ' A first field of 1..12 means the order is month, day, year. Otherwise the order is year,
         ' month, day. Example: "011702" gives month 1, day 15, year 2 → 1966.
         If tmp1 > 0 And tmp1 < 13 Then
@@ -1243,7 +1242,7 @@ TASK_TYPE_set_EXIT:
                 out_str = "正しいtdate$の時間ではありません（日）"
                 GoTo TDATE_EDIT_RET
             End If
-            month_Renamed = tmp1
+            mon = tmp1
             dd = tmp2
             yyyy = tmp3
         Else
@@ -1255,7 +1254,7 @@ TASK_TYPE_set_EXIT:
                 out_str = "正しいtdate$の時間ではありません（日）"
                 GoTo TDATE_EDIT_RET
             End If
-            month_Renamed = tmp2
+            mon = tmp2
             dd = tmp3
             yyyy = tmp1
         End If
@@ -1264,7 +1263,7 @@ TASK_TYPE_set_EXIT:
 
         ' The last six octal digits are seconds since midnight. Example: "103240" = 34464 s →
         ' 09:34:24.
-        tmp_sec = CInt("&O" & Mid(str_Renamed, 7, 6))
+        tmp_sec = CInt("&O" & Mid(oct_str, 7, 6))
 
         yyyy = yyyy + 1964
         hh = tmp_sec \ 3600
@@ -1274,23 +1273,23 @@ TASK_TYPE_set_EXIT:
 TDATE_EDIT_RET:
         tdate_edit = out_str
     End Function
-    Public Function time_edit(ByRef str_Renamed As String, ByRef hh As Short, ByRef mm As Short, ByRef ss As Short, ByRef msec As Short) As String
+    Public Function time_edit(ByRef oct_str As String, ByRef hh As Short, ByRef mm As Short, ByRef ss As Short, ByRef msec As Short) As String
         Dim a As Short
         Dim w_str As String
 
         Dim w_time As Double
         Dim out_str As String
         out_str = ""
-        If Not IsNumeric(str_Renamed) Then
+        If Not IsNumeric(oct_str) Then
             out_str = "数値ではありません"
             GoTo TIME_EDIT_RET
         End If
-        If Len(str_Renamed) <> 12 Then
+        If Len(oct_str) <> 12 Then
             out_str = "12桁で入力してください"
             GoTo TIME_EDIT_RET
         End If
         For a = 1 To 12
-            w_str = Mid(str_Renamed, a, 1)
+            w_str = Mid(oct_str, a, 1)
             If w_str > "7" Then
                 out_str = "８進ではありません"
                 GoTo TIME_EDIT_RET
@@ -1298,7 +1297,7 @@ TDATE_EDIT_RET:
         Next
         ' Both strings are twelve digits, so the text comparison orders them like numbers.
         ' &O511455777 = 86,399,999 ms, the last millisecond before 24:00.
-        If str_Renamed > "000511455777" Then
+        If oct_str > "000511455777" Then
             out_str = "大きすぎる数値が指定されています"
             GoTo TIME_EDIT_RET
         End If
@@ -1306,7 +1305,7 @@ TDATE_EDIT_RET:
         Dim tmp_msec, tmp_sec As Double
         ' The whole 12-digit octal value is milliseconds. Example: "000000002000" = 1024 ms,
         ' giving ss 1 and msec 24.
-        tmp_msec = CDbl("&o" + str_Renamed)
+        tmp_msec = CDbl("&o" + oct_str)
         tmp_sec = tmp_msec \ 1000
         If tmp_sec > 86400 Then
             out_str = "入力誤り、２４時をオーバーしています"
@@ -1323,13 +1322,13 @@ TIME_EDIT_RET:
     Public Function month_string_edit(ByRef inpstr As String) As String
         Dim out_str As String
         Dim wk_str As String
-        Dim month_Renamed As Short
+        Dim mon As Short
         Dim outstr As String
         wk_str = UCase(inpstr)
         out_str = "00"
         ' Only exact three-letter English months match after upper-casing. Anything else gives
         ' "00".
-        For month_Renamed = 1 To 12
+        For mon = 1 To 12
             Select Case wk_str
                 Case "JAN"
                     out_str = "01"
@@ -1467,7 +1466,7 @@ DEFINE_GET_N_Search:
     End Sub
 
 
-    'ＯＣＴからＤＥＣ
+    'ＤＥＣからＯＣＴ
     Public Function DEC_TO_OCT(ByRef in_DEC As String, ByRef out_OCT As String) As String
         Dim wk_str, res_str As String
         Dim ret, wk_tmp, number, tmp1 As Integer
@@ -1511,7 +1510,7 @@ DEC_TO_OCT_EXIT:
     'ＯＣＴチェック
     Public Function OCT_chk(ByRef in_oct As String) As Short
         Dim res As Short
-        Dim i, pos, LEN_Renamed As Integer
+        Dim i, pos As Integer
 
         res = -1
         If Not IsNumeric(in_oct) Then
@@ -1562,7 +1561,6 @@ OCT_TO_DECT_EXIT:
         Dim wk_oct As String
         Dim number, w_bit_val As Double
         Dim w_pos As Short
-        Dim LEN_Renamed As Short
         wk_str = in_org_oct
         res_str = ""
         If (Mid(wk_str, 1, 2) = "&o") Or (Mid(wk_str, 1, 2) = "&O") Then
@@ -2065,12 +2063,15 @@ koumoku_find_next:
     End Function
 
     '*****************************************************************************
-    Public Sub Class_Initialize_Renamed()
+    Public Sub Class_Initialize()
         ' Every parser calls th, so the class cannot work before this runs.
         th = New NorberiaTxtHdl
         'ＡＳＣＩＩ--->2200    ")"区切り
         '2200->ＡＳＩＣＩコード "&o" 区切り
         Dim fd_tmp, asc_tmp As Integer
+        ' Builds the parallel code tables. Entries live at indices 1..fd_code_cnt (index 0 is
+        ' unused), fd_code as two-digit octal strings and asc_code as three-digit octal strings.
+        ' For fd_tmp = 1 the loop stores fd "06" with asc Oct(65) = "101".
         fd_tmp = 1
         Do While fd_tmp <= 26
             asc_tmp = fd_tmp + 5
@@ -2084,7 +2085,7 @@ koumoku_find_next:
         Loop
         fd_tmp = 0
         Do While fd_tmp <= 9
-            ' For k = 0 this stores fd "60" with asc "060", so the asc side is the fd code with a
+            ' For fd_tmp = 0 this stores fd "60" with asc "060", so the asc side is the fd code with a
             ' leading zero.
             fd_code(27 + fd_tmp) = Oct(48 + fd_tmp)
             asc_code(27 + fd_tmp) = "0" & fd_code(27 + fd_tmp)
@@ -2096,9 +2097,6 @@ koumoku_find_next:
         fd_code_cnt = 37
         fd_code(fd_code_cnt) = "05"
         asc_code(fd_code_cnt) = "040"
-        ' Builds the parallel code tables. Entries live at indices 1..fd_code_cnt (index 0 is
-        ' unused), fd_code as two-digit octal strings and asc_code as three-digit octal strings.
-        ' For n = 1 the loop stores fd "06" with asc Oct(65) = "101".
         fd_code_cnt = fd_code_cnt + 1
         fd_code(fd_code_cnt) = "00"
         asc_code(fd_code_cnt) = "100"
@@ -2207,10 +2205,10 @@ koumoku_find_next:
     End Sub
     Public Sub New()
         MyBase.New()
-        Class_Initialize_Renamed()
+        Class_Initialize()
     End Sub
 
-    Private Sub Class_Terminate_Renamed()
+    Private Sub Class_Terminate()
         th = Nothing
     End Sub
 End Class

@@ -13,13 +13,13 @@ Imports System
     Public DF_LANG_SKEL As String        '2013.08.02
     Public DF_LANG_VB As String          '2013.08.02
     '-----------プライべート処理----------------
-    Private Sub log_rtn(ByRef str_Renamed As String)
+    Private Sub log_rtn(ByRef log_str As String)
         If txthdllog_fno <> 0 Then
-            PrintLine(txthdllog_fno, str_Renamed)
+            PrintLine(txthdllog_fno, log_str)
         End If
     End Sub
 
-    Private Sub Class_Initialize_Renamed()
+    Private Sub Class_Initialize()
         Adjust_POS = 24
         txthdllog_fno = 0 '非０をセットするとログファイルに出力
 
@@ -28,7 +28,7 @@ Imports System
     End Sub
     Public Sub New()
         MyBase.New()
-        Class_Initialize_Renamed()
+        Class_Initialize()
     End Sub
 
 
