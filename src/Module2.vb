@@ -514,7 +514,7 @@ Module Module2
         get_kinou_from_htm = ""
         eof_flg = 0
         Dim kashoindex As Integer
-        Dim TYPE_name As String
+        Dim htm_line As String
         Dim tag_index As Integer
         Dim kinou_name As String
         Dim wk_init_char_of_e_NAME As String
@@ -545,13 +545,13 @@ Module Module2
                 eof_flg = 1
                 Exit For
             End If
-            TYPE_name = LineInput(in_f_num)
-            tag_index = InStr(TYPE_name, "</")
+            htm_line = LineInput(in_f_num)
+            tag_index = InStr(htm_line, "</")
             If tag_index = 0 Then
-                tag_index = InStr(TYPE_name, "@ED")
+                tag_index = InStr(htm_line, "@ED")
             End If
             '
-            kinou_name = cls2200.comment_cut(TYPE_name)
+            kinou_name = cls2200.comment_cut(htm_line)
 
             ' A line that is empty once comments are cut counts as a terminator, like "</" or
             ' "@ED".
@@ -566,17 +566,17 @@ Module Module2
             ' In repeat mode the line is returned untrimmed; only the first match line below is
             ' trimmed.
             If repeat_flg <> 0 Then
-                get_kinou_from_htm = TYPE_name
+                get_kinou_from_htm = htm_line
                 Exit For
             End If
-            tag_index = InStr(TYPE_name, ">" & e_NAME & "<")
+            tag_index = InStr(htm_line, ">" & e_NAME & "<")
             If tag_index <> 0 Then
                 If EOF(in_f_num) Then
                     eof_flg = 1
                     Exit For
                 End If
-                TYPE_name = LineInput(in_f_num)
-                get_kinou_from_htm = Trim(TYPE_name)
+                htm_line = LineInput(in_f_num)
+                get_kinou_from_htm = Trim(htm_line)
                 repeat_flg = 1
                 Exit For
             End If
@@ -594,22 +594,22 @@ Module Module2
     ''' Only PLUS, SKEL and MASM elements are scanned; others jump to the closing log lines.
     ''' </summary>
     Public Function read_procedure(ByRef IN_FILE As String, ByRef IN_ELT_TYP As String) As Integer
-        Dim comma_width As Short
-        Dim comma_point As Short
-        Dim edit_string As String
-        Dim label_string As String
+        Dim jump_st_pos As Short
+        Dim jump_end_pos As Short
+        Dim jump_typ As String
+        Dim label_typ As String
 
-        Dim name_reat_point As Short
+        Dim label_end_pos As Short
 
 
         Dim lvlwk As Short
-        Dim level_user As Integer
-        Dim proc_level As Short
+        Dim gen_line As Integer
+        Dim repeat_flg As Short
         Dim line_wk As String
         Dim line_wk_2 As String
         Dim PROCEDURE_get As String
 
-        Dim level_max As Integer
+        Dim gen_level As Integer
 
         proc_cnt = 0
         proc_list_UPLS_START = 0
@@ -679,12 +679,10 @@ Module Module2
                 If (cls2200.Elt_MASM_chk(IN_ELT_TYP) = 1) And (cls2200.MASM_CODE_END = 1) Then
                 End If
 
-                ' These literals are the same text as DF_PLS_REFER and DF_UPLS_REFER; change them
-                ' together. The header line itself is still scanned, and every later non-"@" line
-                ' is skipped.
-                reflist_pos = InStr(line_wk, "########    CROSS   REFERENCE   ENTRY   LISTING    #########")
+                ' The header line itself is still scanned, and every later non-"@" line is skipped.
+                reflist_pos = InStr(line_wk, DF_PLS_REFER)
                 If reflist_pos = 0 Then
-                    reflist_pos = InStr(line_wk, "C R O S S   R E F E R E N C E   L I S T I N G")
+                    reflist_pos = InStr(line_wk, DF_UPLS_REFER)
                 End If
                 If reflist_pos <> 0 Then
                     MASM_list_sub = 1
@@ -694,8 +692,8 @@ Module Module2
                 ElseIf cls2200.Elt_SKEL_chk(IN_ELT_TYP) = 1 Then
                     PROCEDURE_get = cls2200.SKEL_get_DEFINE_name("make", line_wk)
                 ElseIf cls2200.Elt_MASM_chk(IN_ELT_TYP) = 1 Then
-                    Call cls2200.MSM_phase_label("make", line_wk, name_reat_point, label_string)
-                    Call cls2200.MSM_phase_instruction("make", line_wk, comma_width, comma_point, edit_string)
+                    Call cls2200.MSM_phase_label("make", line_wk, label_end_pos, label_typ)
+                    Call cls2200.MSM_phase_instruction("make", line_wk, jump_st_pos, jump_end_pos, jump_typ)
                     PROCEDURE_get = ""
                 Else
                     PROCEDURE_get = ""
@@ -707,8 +705,8 @@ Module Module2
                     If LANG_PRCS_type = Def_lang_prcs_Plus_COMP Then
                         ' reflist_pos is reused as scratch here; the cross-reference flag was
                         ' already taken from it above.
-                        reflist_pos = cls2200.GET_LEVEL_and_GENLINE(line_wk, level_max, level_user)
-                        proc_Line(proc_cnt) = level_user
+                        reflist_pos = cls2200.GET_LEVEL_and_GENLINE(line_wk, gen_level, gen_line)
+                        proc_Line(proc_cnt) = gen_line
                         proc_Page(proc_cnt) = CUR_PAGE_CNT
 
                     End If
@@ -719,8 +717,8 @@ Module Module2
                         For lvlwk = 1 To 20
 
                             line_wk_2 = ""
-                            proc_type(proc_cnt) = cls2200.get_procedure_type(line_wk, line_wk_2, proc_level)
-                            If proc_level = 0 Or EOF(Filenum) Then
+                            proc_type(proc_cnt) = cls2200.get_procedure_type(line_wk, line_wk_2, repeat_flg)
+                            If repeat_flg = 0 Or EOF(Filenum) Then
                                 'STD の中は
                                 Exit For
                             End If
@@ -791,11 +789,11 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
         Dim found_procedure As Short
         Dim found_element As Short
         Dim lvlwk As Short
-        Dim level_user As Short
+        Dim repeat_flg As Short
         Dim PROCEDURE_type As String
         Dim LABEL_check_good As Short
         Dim count As Short
-        Const wk_type As String = "IMPORTED"
+        Const wk_IMPORT As String = "IMPORTED"
         Const wk_EXPORT As String = "EXPORTED"
 
         line_wk = ""
@@ -862,7 +860,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                     Else
                         cc_str = cls2200.CBL_get_CALL_name("make", line_wk)
                         If cc_str <> "" Then
-                            PROCEDURE_type = wk_type
+                            PROCEDURE_type = wk_IMPORT
                         End If
                     End If
                     If cc_str <> "" Then
@@ -909,9 +907,9 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                             ' success_get is reset to cc_str on each pass because
                             ' get_procedure_type may replace it with the exported or imported
                             ' name.
-                            PROCEDURE_type = cls2200.get_procedure_type(line_wk, success_get, level_user)
+                            PROCEDURE_type = cls2200.get_procedure_type(line_wk, success_get, repeat_flg)
 
-                            If level_user = 0 Or EOF(Filenum) Then
+                            If repeat_flg = 0 Or EOF(Filenum) Then
                                 'STD の中は
                                 Exit For
                             End If
@@ -934,7 +932,7 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                             Export_name_hairetu(Export_name_cnt) = success_get
                             Export_name_cnt = Export_name_cnt + 1
                         End If
-                    ElseIf PROCEDURE_type = wk_type And Import_cnt <= df_Import_max Then
+                    ElseIf PROCEDURE_type = wk_IMPORT And Import_cnt <= df_Import_max Then
                         Import_hairetu(Import_cnt) = success_get
                         Import_cnt = Import_cnt + 1
                     End If
@@ -1144,12 +1142,12 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
     End Sub
 
     Public Sub Reload_Color_ini_para()
-        Dim res4 As Short
+        Dim pick_pos As Short
         Dim LINE_IMAGE As String
         Dim wkimg As String
         Dim LANG_color As Integer
         Dim color_wk As String
-        Dim hairetu_idx_notfound_loop As Integer
+        Dim color_idx As Integer
         Dim COLOR_item As String
         Dim string_item As String
 
@@ -1161,22 +1159,22 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
 
         ' Defaults are restored for every language slot on each reload, so a slot with no entry in
         ' the file gets these colours.
-        For hairetu_idx_notfound_loop = 0 To df_max_color_idx
-            STRING_color_CNT(hairetu_idx_notfound_loop) = 0
-            COLOR_BGCOLOR(hairetu_idx_notfound_loop) = "BLACK"
-            COLOR_TEXT(hairetu_idx_notfound_loop) = "WHITE"
+        For color_idx = 0 To df_max_color_idx
+            STRING_color_CNT(color_idx) = 0
+            COLOR_BGCOLOR(color_idx) = "BLACK"
+            COLOR_TEXT(color_idx) = "WHITE"
 
-            COLOR_LINK(hairetu_idx_notfound_loop) = "RED"
-            COLOR_VLINK(hairetu_idx_notfound_loop) = "orange"
-            COLOR_ALINK(hairetu_idx_notfound_loop) = "lightblue"
-            COLOR_EXTERNAL_UNDEF(hairetu_idx_notfound_loop) = "YELLOW"
+            COLOR_LINK(color_idx) = "RED"
+            COLOR_VLINK(color_idx) = "orange"
+            COLOR_ALINK(color_idx) = "lightblue"
+            COLOR_EXTERNAL_UNDEF(color_idx) = "YELLOW"
 
-            COLOR_INSIDE(hairetu_idx_notfound_loop) = "HOTPINK"
+            COLOR_INSIDE(color_idx) = "HOTPINK"
 
         Next
         Filenum_color = FreeFile()
         FileOpen(Filenum_color, File_name_color, OpenMode.Input)
-        res4 = 0
+        pick_pos = 0
         Dim DEF_VAL As String
         Dim DEF_item2 As String
         Do While EOF(Filenum_color) = False  '次のフィールドへ
@@ -1190,13 +1188,13 @@ LANG_PRCS_COB_and_VB_PRG_level_get:
                 wkimg = LINE_IMAGE
                 'COLOR = BGCOLOR
                 LINE_IMAGE = LINE_IMAGE & " ."
-                res4 = 1
-                COLOR_item = th.Text_pick(LINE_IMAGE, "=", res4)
+                pick_pos = 1
+                COLOR_item = th.Text_pick(LINE_IMAGE, "=", pick_pos)
                 DEF_VAL = COLOR_item
                 COLOR_item = Trim(COLOR_item)
                 COLOR_item = UCase(COLOR_item)
 
-                DEF_item2 = th.Text_pick(LINE_IMAGE, " .", res4)
+                DEF_item2 = th.Text_pick(LINE_IMAGE, " .", pick_pos)
                 DEF_item2 = Trim(DEF_item2)
 
                 ' Every later item applies to the language slot chosen by the last COLOR= line.
@@ -1361,9 +1359,9 @@ next_para_read:
     Public Function GET_TANKA_COLOR(ByRef JCLSYM_OR_JCLRSLT As Short, ByRef TANKA As String) As String
         Dim comp_idx As Integer
 
-        ' A selector of 3 (the same value as df_color_JCL_idx) searches the symbolic table; any
-        ' other value searches the result table. Returns "" when nothing matches.
-        If JCLSYM_OR_JCLRSLT = 3 Then
+        ' df_color_JCL_idx searches the symbolic table; any other value searches the result
+        ' table. Returns "" when nothing matches.
+        If JCLSYM_OR_JCLRSLT = df_color_JCL_idx Then
 
             For comp_idx = 0 To TANKA_SYM_color_CNT - 1
                 If COLOR_TANKA_JCL_SYM(comp_idx) = TANKA Then
@@ -1449,7 +1447,7 @@ next_para_read:
                                         ) As String
         Dim wk_com_cnt As Integer
         Dim wk_string As String
-        Dim sml, str_enter, colorwk_str, green_COBOL As String
+        Dim sml, str_enter, colorwk_str, wk_srch_str As String
         Dim retcode As Short
         Dim s_kaku_idx, e_kaku_idx, wk_kaku_idx As Short
         Dim close_kaku_idx As Short
@@ -1462,10 +1460,10 @@ next_para_read:
         s_kaku_idx = 1
         sml = ""
         For wk_com_cnt = 1 To Len(colorwk_str)
-            ' green_COBOL is reset from inp_srch_str on every pass because the "*" handling below
+            ' wk_srch_str is reset from inp_srch_str on every pass because the "*" handling below
             ' rewrites it per segment. inp_srch_str must not be empty, since Mid with start 0
             ' throws.
-            green_COBOL = inp_srch_str
+            wk_srch_str = inp_srch_str
             If s_kaku_idx > Len(colorwk_str) Then Exit For
             e_kaku_idx = InStr(s_kaku_idx, colorwk_str, "<")
             If e_kaku_idx <> 0 Then
@@ -1487,14 +1485,14 @@ next_para_read:
                     If Trim(wk_string) = "" Then
                         GoTo next_to
                     End If
-                    If Mid(green_COBOL, Len(green_COBOL), 1) = "*" Then
-                        Mid(green_COBOL, Len(green_COBOL), 1) = " "
-                        green_COBOL = Trim(green_COBOL)
-                        green_COBOL = cls2200.koumoku_find(inp_LANG, str_enter, green_COBOL)
+                    If Mid(wk_srch_str, Len(wk_srch_str), 1) = "*" Then
+                        Mid(wk_srch_str, Len(wk_srch_str), 1) = " "
+                        wk_srch_str = Trim(wk_srch_str)
+                        wk_srch_str = cls2200.koumoku_find(inp_LANG, str_enter, wk_srch_str)
                     End If
 
                     wk_kaku_idx = 1
-                    str_enter = th.HTM_Tag_FONT_COLOR(wk_kaku_idx, str_enter, inp_COLOR, inp_except_color, green_COBOL)
+                    str_enter = th.HTM_Tag_FONT_COLOR(wk_kaku_idx, str_enter, inp_COLOR, inp_except_color, wk_srch_str)
                     converted_flg = 1
 
                     sml = sml & str_enter
@@ -1523,14 +1521,14 @@ next_to:
             Else
                 ' With no "<" left, the rest of the line is the last text run and the loop ends.
                 str_enter = Mid(colorwk_str, s_kaku_idx, Len(colorwk_str) - s_kaku_idx + 1)
-                If Mid(green_COBOL, Len(green_COBOL), 1) = "*" Then
-                    Mid(green_COBOL, Len(green_COBOL), 1) = " "
-                    green_COBOL = Trim(green_COBOL)
-                    green_COBOL = cls2200.koumoku_find(inp_LANG, str_enter, green_COBOL)
+                If Mid(wk_srch_str, Len(wk_srch_str), 1) = "*" Then
+                    Mid(wk_srch_str, Len(wk_srch_str), 1) = " "
+                    wk_srch_str = Trim(wk_srch_str)
+                    wk_srch_str = cls2200.koumoku_find(inp_LANG, str_enter, wk_srch_str)
 
                 End If
                 wk_kaku_idx = 1
-                str_enter = th.HTM_Tag_FONT_COLOR(wk_kaku_idx, str_enter, inp_COLOR, inp_except_color, green_COBOL)
+                str_enter = th.HTM_Tag_FONT_COLOR(wk_kaku_idx, str_enter, inp_COLOR, inp_except_color, wk_srch_str)
                 sml = sml & str_enter
                 retcode = LOG_high(50, "ADD font_color_TAG: wk_conv_str=", str_enter)
 
