@@ -122,7 +122,7 @@ PROC_END:
         Dim j As Integer, sql As String
         Dim Bmem As String
         SQL_sel_by_export = ""
-        If MDB_HTM_USE = "USE" Then
+        If MDB_HTM_USE = DF_MDB_USE Then
             ' 欧文入力でＮＣの処理
 
             If Rename_ENTRY_TOP_chr_CNT <> 0 Then
@@ -246,7 +246,7 @@ PROC_END:
         ' setumei, other and ElementExport first, which puts import1 at ordinal 7 in either table.
         ' Reading stops at the first null or blank column, so imports must be packed from import1
         ' with no gaps.
-        For Ik = 0 To 79
+        For Ik = 0 To df_DBimport_max - 1
             If IsDBNull(SQL_RS.Fields(Ik + DBimport_start_colum).Value) = True Then
                 Exit For
             End If
@@ -420,7 +420,7 @@ ERR_RTN:
 
         [step] = 55
         For j = 0 To Import_cnt - 1
-            If j >= 80 Then
+            If j >= df_DBimport_max Then
                 PrintLine(Filenum_err, "update-mdb: Element_name=" & element_name)
                 PrintLine(Filenum_err, "update-mdb: importが80に達しましたので、ここでmdbへのimport名設定は終了します")
                 Exit For
@@ -510,7 +510,7 @@ ERR_RTN:
 
         [step] = 55
         For j = 0 To Import_cnt - 1
-            If j >= 80 Then
+            If j >= df_DBimport_max Then
                 PrintLine(Filenum_err, "update-mdb: Element_name=" & element_name)
                 PrintLine(Filenum_err, "update-mdb: importが80に達しましたので、ここでmdbへのimport名設定は終了します")
                 Exit For
@@ -607,10 +607,10 @@ ERR_RTN:
         For j = 0 To Import_cnt - 1
             ' At the 81st name, import1 is overwritten with *TOOMANY* to flag the row, and the
             ' remaining names are not written.
-            If j >= 80 Then
+            If j >= df_DBimport_max Then
                 PrintLine(Filenum_err, "Update-RVS-mdb: Element_name=" & element_name)
                 PrintLine(Filenum_err, "Update-RVS-mdb: importが80を超過しました。ここでmdbへのimport名設定は終了します")
-                sql = "UPDATE " & tblnam & " SET import1 = " & th.Literal_add("*TOOMANY*") & " WHERE element = " & th.Literal_add(element_name) & " AND  export = " & th.Literal_add(export_name) & " ;"
+                sql = "UPDATE " & tblnam & " SET import1 = " & th.Literal_add(df_import_OVERFLOW) & " WHERE element = " & th.Literal_add(element_name) & " AND  export = " & th.Literal_add(export_name) & " ;"
                 PrintLine(Filenum_log, "sql=" & sql)
 
                 dbDatabase.Execute(sql, DAO.RecordsetOptionEnum.dbFailOnError)
@@ -724,7 +724,7 @@ ERR_RTN:
         dbWorkspace = DAODBEngine_definst.Workspaces(0)            ' ワークスペースオブジェクトを取得
         dbDatabase = dbWorkspace.OpenDatabase(File_name_mdb)
         If tbl_name = "" Then
-            dbTable = dbDatabase.OpenRecordset("mdllist")
+            dbTable = dbDatabase.OpenRecordset(df_mdllist)
         Else
             dbTable = dbDatabase.OpenRecordset(tbl_name)
         End If
@@ -750,7 +750,7 @@ ERR_RTN:
             dbWorkspace = DAODBEngine_definst.Workspaces(0)            ' ワークスペースオブジェクトを取得
             dbDatabase = dbWorkspace.OpenDatabase(File_name_mdb)
         End If
-        dbTableR = dbDatabase.OpenRecordset("reverse")         ' テーブルreverseのオープン
+        dbTableR = dbDatabase.OpenRecordset(df_RVS)         ' テーブルreverseのオープン
 
 PROC_END:
         Exit Sub
@@ -781,7 +781,7 @@ ERR_RTN:
         End If
 
         If tblname = "" Then
-            dbtabledef = dbDatabase.CreateTableDef("mdllist")
+            dbtabledef = dbDatabase.CreateTableDef(df_mdllist)
         Else
             dbtabledef = dbDatabase.CreateTableDef(tblname)
         End If
@@ -795,9 +795,9 @@ ERR_RTN:
         DBother = dbtabledef.CreateField("other", DAO.DataTypeEnum.dbText)
         DBelement_Export = dbtabledef.CreateField("ElementExport", DAO.DataTypeEnum.dbText)
 
-        For j = 0 To 79
+        For j = 0 To df_DBimport_max - 1
             DBimport(j) = dbtabledef.CreateField("import" & j + 1, DAO.DataTypeEnum.dbText)
-            If LANG_PRCS_type = "plus_ext" Then
+            If LANG_PRCS_type = Def_lang_prcs_Plus_ext Then
                 DBimport(j).Size = 15
             Else
                 DBimport(j).Size = 60
@@ -814,7 +814,7 @@ ERR_RTN:
         DBsetumei.AllowZeroLength = True
         ' In plus_ext mode, element 25 plus "__" 2 plus export 12 gives 39 characters, which fits
         ' ElementExport's 40.
-        If LANG_PRCS_type = "plus_ext" Then
+        If LANG_PRCS_type = Def_lang_prcs_Plus_ext Then
             DBelement_Export.Size = 40
             DBelement.Size = 25
             DBexport.Size = 12
@@ -836,7 +836,7 @@ ERR_RTN:
         dbtabledef.Fields.Append(DBsetumei)
         dbtabledef.Fields.Append(DBother)
         dbtabledef.Fields.Append(DBelement_Export)
-        For j = 0 To 79
+        For j = 0 To df_DBimport_max - 1
             dbtabledef.Fields.Append(DBimport(j))
         Next
         ' テーブルの作成
@@ -871,7 +871,7 @@ ERR_RTN:
         Dim j As Short
         dbWorkspace = DAODBEngine_definst.Workspaces(0)
         dbDatabase = dbWorkspace.OpenDatabase(File_name_mdb)
-        dbtabledefR = dbDatabase.CreateTableDef("reverse")
+        dbtabledefR = dbDatabase.CreateTableDef(df_RVS)
 
         ' define/フィールドの設定
         DBno = dbtabledefR.CreateField("no", DAO.DataTypeEnum.dbLong)
@@ -882,7 +882,7 @@ ERR_RTN:
         DBother = dbtabledefR.CreateField("other", DAO.DataTypeEnum.dbText)
         DBelement_Export = dbtabledefR.CreateField("ElementExport", DAO.DataTypeEnum.dbText)
 
-        For j = 0 To 79
+        For j = 0 To df_DBimport_max - 1
             DBimport(j) = dbtabledefR.CreateField("import" & j + 1, DAO.DataTypeEnum.dbText)
             DBimportElement(j) = dbtabledefR.CreateField("importelement" & j + 1, DAO.DataTypeEnum.dbText)
             DBimport(j).Size = 20
@@ -906,11 +906,11 @@ ERR_RTN:
         dbtabledefR.Fields.Append(DBsetumei)
         dbtabledefR.Fields.Append(DBother)
         dbtabledefR.Fields.Append(DBelement_Export)
-        For j = 0 To 79
+        For j = 0 To df_DBimport_max - 1
             dbtabledefR.Fields.Append(DBimport(j))
         Next
 
-        For j = 0 To 79
+        For j = 0 To df_DBimport_max - 1
             dbtabledefR.Fields.Append(DBimportElement(j))
         Next j
 
@@ -947,7 +947,7 @@ ERR_RTN:
 
         dbWorkspace = DAODBEngine_definst.Workspaces(0)
         dbDatabase = dbWorkspace.OpenDatabase(File_name_mdb)
-        dbtabledefR = dbDatabase.CreateTableDef("msg")
+        dbtabledefR = dbDatabase.CreateTableDef(df_MSG)
 
         DBelement = dbtabledefR.CreateField("element", DAO.DataTypeEnum.dbText)
         DBmsgid = dbtabledefR.CreateField("msgid", DAO.DataTypeEnum.dbText)
@@ -997,7 +997,7 @@ ERR_RTN:
 
         dbWorkspace = DAODBEngine_definst.Workspaces(0)
         dbDatabase = dbWorkspace.OpenDatabase(File_name_mdb)
-        dbtabledefR = dbDatabase.CreateTableDef("msgid")
+        dbtabledefR = dbDatabase.CreateTableDef(df_MSGID)
 
         DBelement = dbtabledefR.CreateField("element", DAO.DataTypeEnum.dbText)
         DBdefine = dbtabledefR.CreateField("define", DAO.DataTypeEnum.dbText)
@@ -1117,7 +1117,7 @@ PROC_END:
 ERR_RTN:
         MSG_insert = Err.Number
         PrintLine(Filenum_err, "insert-mdb: Err.Number=" & Err.Number)
-        If Err.Number = 3022 Then
+        If Err.Number = df_mdb_conflict Then
             PrintLine(Filenum_err, "insert-mdb: 3022=重複エラー")
         End If
         mdb_err_cnt = mdb_err_cnt + 1
@@ -1186,7 +1186,7 @@ PROC_END:
 ERR_RTN:
         MSGID_insert = Err.Number
         PrintLine(Filenum_err, "insert-mdb: Err.Number=" & Err.Number)
-        If Err.Number = 3022 Then
+        If Err.Number = df_mdb_conflict Then
             PrintLine(Filenum_err, "insert-mdb: 3022=重複エラー")
         End If
         mdb_err_cnt = mdb_err_cnt + 1
