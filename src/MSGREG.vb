@@ -35,7 +35,7 @@ Friend Class MSGREG
     Private Sub Command_cre_msg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command_cre_msg.Click
         Dim ret As String
         MDB_Internal = False
-        MDB_tbl_NAME = "msg"
+        MDB_tbl_NAME = df_MSG
         ret = Set_mdb_name()
         Call Create_MSG_mdb()
         MsgBox("mdb内にmsgのレイアウトを作りました。")
@@ -43,7 +43,7 @@ Friend Class MSGREG
     Private Sub Command_cre_msgid_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command_cre_msgid.Click
         Dim ret As String
         MDB_Internal = False
-        MDB_tbl_NAME = "msgid"
+        MDB_tbl_NAME = df_MSGID
         ret = Set_mdb_name()
         Call Create_MSGID_mdb()
         MsgBox("mdb内にmsgidのレイアウトを作りました。")
@@ -63,8 +63,8 @@ Friend Class MSGREG
         fileio_f.ShowDialog()
     End Sub
     Private Sub Option_MSG_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option_MSG.CheckedChanged
-        Dim Cancel As Boolean = eventSender.Checked
-        If Cancel Then
+        Dim is_checked As Boolean = eventSender.Checked
+        If is_checked Then
             Frame_detail.Visible = False
         End If
     End Sub
@@ -73,8 +73,8 @@ Friend Class MSGREG
     ''' checked by default.
     ''' </summary>
     Private Sub Option_MSGID_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option_MSGID.CheckedChanged
-        Dim Cancel As Boolean = eventSender.Checked
-        If Cancel Then
+        Dim is_checked As Boolean = eventSender.Checked
+        If is_checked Then
             Frame_detail.Visible = True
         End If
     End Sub
@@ -91,7 +91,7 @@ Friend Class MSGREG
         Call reOPEN_log()
         th.txthdllog_fno = Filenum_log
         sql_insert_cnt = 0
-        cls2200.TASK_TYPE = "ELT"
+        cls2200.TASK_TYPE = DF_Task_ELT
         fm_MSGID_para_idx_CNT = 0
         If Fileio_in_path = "" Then
             MsgBox("フォルダを選択してください")
@@ -134,16 +134,16 @@ Friend Class MSGREG
                 mdb_first = 1
                 ' Only the OTHER format needs a MSG parameter entry. If that entry is missing, the
                 ' file is skipped and counted as an error.
-                If PGM_NAME = "XIS$COMUPRT" Then
-                    MSGREG_FORMAT = "XIS$COMUPRT"
-                ElseIf PGM_NAME = "XIS$OPRMSG" Then
-                    MSGREG_FORMAT = "XIS$OPRMSG"
-                ElseIf PGM_NAME = "CCTUMG" Then
-                    MSGREG_FORMAT = "CCTUMG"
+                If PGM_NAME = Df_MSG_XIS_COMUPRT Then
+                    MSGREG_FORMAT = Df_MSG_XIS_COMUPRT
+                ElseIf PGM_NAME = Df_MSG_XIS_OPRMSG Then
+                    MSGREG_FORMAT = Df_MSG_XIS_OPRMSG
+                ElseIf PGM_NAME = Df_MSG_CCTUMG Then
+                    MSGREG_FORMAT = Df_MSG_CCTUMG
                 Else
-                    MSGREG_FORMAT = "OTHER"
+                    MSGREG_FORMAT = Df_MSG_OTHER
                 End If
-                If MSGREG_FORMAT = "OTHER" Then
+                If MSGREG_FORMAT = Df_MSG_OTHER Then
                     rc = MSG_PARA_CHK(PGM_NAME, fm_MSG_para_idx)
                 Else
                     rc = 0
@@ -244,7 +244,7 @@ Friend Class MSGREG
             fm_MSGID = DEFINE_VAL_COMUPRT_MSGID_CHK(val_wk)
             If fm_MSGID <> "" Then
                 rcs = MSGID_insert(fm_MSGID, define_wk, in_file_OMIT_KAKU, "YES")
-                If rcs = 3022 Then
+                If rcs = df_mdb_conflict Then
                 End If
             End If
 
@@ -327,20 +327,20 @@ define_not_match:
                 fm_TASK_TYPE = task_wk
                 fm_START_column = cls2200.GET_Start_Column
                 ' End stops the whole application at once, not only this file.
-                If fm_TASK_TYPE <> "ELT" Then 'I MAKE IT ELT
+                If fm_TASK_TYPE <> DF_Task_ELT Then 'I MAKE IT ELT
                     MsgBox("入力ファイルは@ELT結果でなければなりません")
                     End
                 End If
             End If
 
             '' each check  start 
-            If MSGREG_FORMAT = "XIS$COMUPRT" Then
+            If MSGREG_FORMAT = Df_MSG_XIS_COMUPRT Then
                 rc3 = MSG_XIS_COMUPRT(b, in_file_OMIT_KAKU)
-            ElseIf MSGREG_FORMAT = "OTHER" Then
+            ElseIf MSGREG_FORMAT = Df_MSG_OTHER Then
                 rc3 = MSG_other(b, in_file_OMIT_KAKU)
-            ElseIf MSGREG_FORMAT = "XIS$OPRMSG" Then
+            ElseIf MSGREG_FORMAT = Df_MSG_XIS_OPRMSG Then
                 rc3 = MSG_XIS_OPRMSG(b, in_file_OMIT_KAKU)
-            ElseIf MSGREG_FORMAT = "CCTUMG" Then
+            ElseIf MSGREG_FORMAT = Df_MSG_CCTUMG Then
                 rc3 = MSG_CCTUMG(b, in_file_OMIT_KAKU)
             End If
         End While
@@ -375,7 +375,7 @@ define_not_match:
             ' under the previous ID.
             If fm_RENKETU_STR <> "" Then 'SQL_XQT MSG INSERT 
                 rc = MSG_insert(fm_MSGID, "ENG", fm_RENKETU_STR, in_file_OMIT_KAKU)
-                If rc = 3022 Then
+                If rc = df_mdb_conflict Then
                 End If
             End If
 
@@ -394,7 +394,7 @@ define_not_match:
                     ' This stores the text gathered since JPN= under the current ID before
                     ' fm_RENKETU_STR is reused for the English text.
                     rc = MSG_insert(fm_MSGID, "JPN", fm_RENKETU_STR, in_file_OMIT_KAKU)
-                    If rc = 3022 Then
+                    If rc = df_mdb_conflict Then
                     End If
                     fm_RENKETU_STR = th.Text_pick(str_b, fm_end_mark, pos_wk)
                 ElseIf Mid(str_b, 1, 1) = " " And fm_RENKETU_STR <> "" Then  ' 行またがり場合の処理
@@ -403,7 +403,7 @@ define_not_match:
                     PrintLine(Filenum_log, "行またがりFOUND  " & fm_RENKETU_STR)
                 ElseIf Mid(str_b, 1, 7) = "END ELT" And fm_RENKETU_STR <> "" Then 'SQL_XQT MSG INSERT 
                     rc = MSG_insert(fm_MSGID, "ENG", fm_RENKETU_STR, in_file_OMIT_KAKU)
-                    If rc = 3022 Then
+                    If rc = df_mdb_conflict Then
                     End If
                     fm_RENKETU_STR = ""
                 End If
@@ -546,7 +546,7 @@ define_not_match:
                 'insert
                 set_wk = Trim(set_wk)
                 el_pos = MSG_insert(fm_MSGID, in_file_OMIT_KAKU, set_wk, in_file_OMIT_KAKU)
-                If el_pos = 3022 Then
+                If el_pos = df_mdb_conflict Then
                 End If
             End If
             fm_CCTUMG_LITERAL_FOUND_CNT = fm_CCTUMG_LITERAL_FOUND_CNT + 1
@@ -567,7 +567,7 @@ define_not_match:
         Dim fm_start_col As Short
 
         ' This always uses the ELT start column, not fm_START_column.
-        cls2200.TASK_TYPE = "ELT"
+        cls2200.TASK_TYPE = DF_Task_ELT
         fm_start_col = cls2200.GET_Start_Column
 
         PrintLine(Filenum_log, "MSG_other: INPUT ")
@@ -625,7 +625,7 @@ define_not_match:
                 fm_MSGID_FOUND_FLG = 0 '次のMSGID
                 'MSGID SAVE
                 rc = MSG_insert(fm_MSGID, in_file_OMIT_KAKU, fm_RENKETU_STR, in_file_OMIT_KAKU)
-                If rc = 3022 Then
+                If rc = df_mdb_conflict Then
                 End If
                 PrintLine(Filenum_log, "MSG_other: SQL XQT " & fm_RENKETU_STR)
                 ' The line that ended the message may hold the next ID.
