@@ -111,22 +111,22 @@ Public exo As Object
 		cnt_X = 2
 
 		' Input list entries are opened relative to the input folder.
-		ChDrive((Fileio_in_path))
-		ChDir((Fileio_in_path))
-		PrintLine((Filenum_log), "XLS_vb  " & Fileio_in_path)
-		Dim prg_only, t_PATH, t_SEP As String
+		ChDrive(Fileio_in_path)
+		ChDir(Fileio_in_path)
+		PrintLine(Filenum_log, "XLS_vb  " & Fileio_in_path)
+		Dim prg_only, t_FILE, t_KAKU As String
         '処理選択リストにあるファイルの名称を選ぶ
         For i = 0 To Fileio_in_cnt - 1
             File_name = Fileio_in_list(i)
-            res = th.Phase_file_name(File_name, t_PATH, t_SEP)
+            res = th.Phase_file_name(File_name, t_FILE, t_KAKU)
             ' The .vbp entry's name becomes the workbook name; only frm, bas and cls files are
             ' scanned.
-            If t_SEP = "vbp" Then
-                prg_only = t_PATH
+            If t_KAKU = "vbp" Then
+                prg_only = t_FILE
             End If
-            If t_SEP = "frm" Or
-t_SEP = "bas" Or
-t_SEP = "cls" Then
+            If t_KAKU = "frm" Or
+t_KAKU = "bas" Or
+t_KAKU = "cls" Then
                 res = XLS_vb_out(File_name, cnt_X)
             End If
         Next i
@@ -158,12 +158,12 @@ t_SEP = "cls" Then
 		Dim DCL_type, PGM_ID, kakko_PGM_ID As String
 		Dim DEF_DCL As String
 		Dim KINOU As String
-		Dim PROG_END As String
+		Dim proc_kind As String
 		Dim t_NAME As String
 		Dim e_NAME As String
 		Dim sl As Short
-		Dim st_sl As Short
-        Dim i_mdl As Short
+		Dim repeat_flg As Short
+        Dim skip_pos As Short
         Dim ret As Short
         max_write_kinou_len = 0
         max_write_proc_len = 0
@@ -179,8 +179,8 @@ t_SEP = "cls" Then
 		res = XLS_write(1, 4, "説明")
 		XLS_range_color(1, 1, 1, 4, 255, 200, 10)
 		X = 2
-		ChDrive((Fileio_in_path))
-		ChDir((Fileio_in_path))
+		ChDrive(Fileio_in_path)
+		ChDir(Fileio_in_path)
 		Filenum = FreeFile()
 		' File_name is set by the caller's loop before each call.
 		FileOpen(Filenum, File_name, OpenMode.Input)
@@ -192,7 +192,7 @@ t_SEP = "cls" Then
 		sl = 1
 		cls2200.root_PLUS_procedure_cnt = 0
         cls2200.TASK_TYPE = ""
-        i_mdl = 1
+        skip_pos = 1
         Do While EOF(Filenum) = False
 
             ex_word = LineInput(Filenum)
@@ -203,25 +203,25 @@ t_SEP = "cls" Then
             ' Once an "@ELT" line is seen the rest of the file is treated as ELT and keep_comment
             ' gets the ELT skip position.
             If Mid(ex_word, 1, 4) = "@ELT" Then
-                cls2200.TASK_TYPE = "ELT"
-                i_mdl = cls2200.ELT_SKIP_POS
+                cls2200.TASK_TYPE = DF_Task_ELT
+                skip_pos = cls2200.ELT_SKIP_POS
             End If
             DCL_type = Mid(ex_word, 1, 1)
             ' Lines starting with "@" are skipped for comment and procedure handling.
             If DCL_type = "@" Then
 
             Else
-                ret = cls2200.keep_comment(ex_word, KINOU, DEF_DCL, i_mdl)
+                ret = cls2200.keep_comment(ex_word, KINOU, DEF_DCL, skip_pos)
 
                 PGM_ID = cls2200.get_procedure_Name("make", ex_word)
                 If Not (PGM_ID = "") Then
                     Dim s_cnt As Short = 1
-                    ' Reads ahead until get_procedure_type reports st_sl = 0, so a header split
+                    ' Reads ahead until get_procedure_type reports repeat_flg = 0, so a header split
                     ' over several lines is read whole; the 20-line cap stops a runaway read,
-                    ' leaving PROG_END from the last line tried.
+                    ' leaving proc_kind from the last line tried.
                     Do
-                        PROG_END = cls2200.get_procedure_type(ex_word, kakko_PGM_ID, st_sl)
-                        If st_sl = 0 Or EOF(Filenum) Then
+                        proc_kind = cls2200.get_procedure_type(ex_word, kakko_PGM_ID, repeat_flg)
+                        If repeat_flg = 0 Or EOF(Filenum) Then
                             Exit Do
                         End If
                         ex_word = LineInput(Filenum)
@@ -239,7 +239,7 @@ t_SEP = "cls" Then
                     t_NAME = "  "
                     e_NAME = ""
 
-                    Select Case PROG_END
+                    Select Case proc_kind
                         Case "EXPORTED"
                             e_NAME = "親モジュール"
 
@@ -336,8 +336,8 @@ t_SEP = "cls" Then
 		DATA_END = 0
 
 
-		ChDrive((My.Application.Info.DirectoryPath))
-		ChDir((My.Application.Info.DirectoryPath))
+		ChDrive(My.Application.Info.DirectoryPath)
+		ChDir(My.Application.Info.DirectoryPath)
 
 		I_O_DAT = get_kinou_from_htm(e_NAME, I_O_mode, HED_SEL, DATA_END)
         ' At most 101 more reads; the text is joined with spaces, so a non-empty result starts
@@ -405,8 +405,8 @@ t_SEP = "cls" Then
 
 		'%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%
 		' ファイル処理
-		ChDrive((Fileio_out_path))
-		ChDir((Fileio_out_path))
+		ChDrive(Fileio_out_path)
+		ChDir(Fileio_out_path)
 
 		'It Saves the spreadsheet in the sub-directory
 		' XLSにファイル名は 「プログラム名.xls」であること
@@ -428,14 +428,14 @@ ERR_TRAP:
 	End Sub
 	Private Sub XLS_make_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-		Combo_other.Items.Add(("EM"))
-		Combo_other.Items.Add(("BM"))
+		Combo_other.Items.Add("EM")
+		Combo_other.Items.Add("BM")
 
 		Choufuku_Sentaku = "EM"
-		If para_MDB_HTM_PROG = "USE" Then
-			MDB_HTM_USE = "USE"
+		If para_MDB_HTM_PROG = DF_MDB_USE Then
+			MDB_HTM_USE = DF_MDB_USE
 		Else
-			MDB_HTM_USE = "NOTUSE"
+			MDB_HTM_USE = DF_MDB_NOTUSE
 		End If
 	End Sub
 	Private Sub XLS_make_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
