@@ -27,7 +27,7 @@ Module htm_etc
         ChDrive(My.Application.Info.DirectoryPath)
         ChDir(My.Application.Info.DirectoryPath)
         Call set_Fileio_out_path()
-        If COMMAND_FUNC = "IACULL" Then
+        If COMMAND_FUNC = DF_CMD_FUNC_IACULL Then
             If Fileio_in_path = "" Then
                 MsgBox("入力ファイルを選択してください(IACULL)")
                 GoTo AA_999
@@ -39,15 +39,15 @@ Module htm_etc
                 GoTo AA_999
             End If
         End If
-        If COMMAND_FUNC = "JUMPEXPORT" Or COMMAND_FUNC = "MSGIDDEF" Or COMMAND_FUNC = "MSGID" Then
-            If para_MDB_HTM_PROG <> "USE" Then
+        If COMMAND_FUNC = DF_CMD_FUNC_JumpExport Or COMMAND_FUNC = DF_CMD_FUNC_MSGIDDEF Or COMMAND_FUNC = DF_CMD_FUNC_MSGID Then
+            If para_MDB_HTM_PROG <> DF_MDB_USE Then
                 MsgBox("このFUNCは、mdbが使うように設定する必要があります")
                 GoTo AA_999
             End If
-            MDB_HTM_USE = "USE"
+            MDB_HTM_USE = DF_MDB_USE
             Dim wk_mdb_name As String
             Dim mdb_lvl As String
-            mdb_lvl = "BATCH-MDB-FILE"
+            mdb_lvl = DF_BATCH_MDB_FILE
             Dim lvl_num As Short
             lvl_num = get_para_each_LEVEL(mdb_lvl)
             ' A missing level entry ends the whole process with End, not just this function.
@@ -63,12 +63,12 @@ Module htm_etc
             End If
         End If
         Call reOPEN_log()
-        If COMMAND_FUNC = "IACULL" Then
+        If COMMAND_FUNC = DF_CMD_FUNC_IACULL Then
             '   from IACULL file -> select element -> make update program
             Call IACULL_htm()
-        ElseIf COMMAND_FUNC = "JUMPEXPORT" Then
+        ElseIf COMMAND_FUNC = DF_CMD_FUNC_JumpExport Then
             Call IExplorer_call_by_MDL_NAME()
-        ElseIf COMMAND_FUNC = "MSGIDDEF" Or COMMAND_FUNC = "MSGID" Then
+        ElseIf COMMAND_FUNC = DF_CMD_FUNC_MSGIDDEF Or COMMAND_FUNC = DF_CMD_FUNC_MSGID Then
             Call XIS_MSGID_DISP()
         End If
 AA_900:
@@ -102,34 +102,34 @@ AA_999:
         End If
         Dim lvl_num As Short
         Dim mdb_lvl As String
-        mdb_lvl = "HTTP-EXPORT-PATH"
+        mdb_lvl = DF_EXPORT_http_Path
         lvl_num = get_para_each_LEVEL(mdb_lvl)
         If lvl_num < 0 Then
             MsgBox("コマンドラインのLEVELに応じた指定がありません HTTP-EXPORT-PATH")
             End
         End If
-        Dim fff As String
-        fff = EXPORT_http_Path_PATH(lvl_num) & tmpmdl & "." & EXPORT_http_Path_KAKU(lvl_num)
+        Dim jump_path As String
+        jump_path = EXPORT_http_Path_PATH(lvl_num) & tmpmdl & "." & EXPORT_http_Path_KAKU(lvl_num)
         ' Only file paths are checked with Dir, and an HTTP address goes to the browser unchecked.
         ' For example, path X\, module M1 and extension htm give X\M1.htm.
         If EXPORT_http_Path_TYPE(lvl_num) <> "HTTP" Then
-            Work_str = Dir(fff)
+            Work_str = Dir(jump_path)
             If Work_str = "" Then
-                MsgBox("指定されたパスにELEMENTがみつかりません パス=" & fff)
+                MsgBox("指定されたパスにELEMENTがみつかりません パス=" & jump_path)
                 GoTo IEx_999
             End If
         End If
         Dim pid As Integer
-        pid = Shell(BRAUZA & "  " & Chr(34) & fff & Chr(34), 1)
+        pid = Shell(BRAUZA & "  " & Chr(34) & jump_path & Chr(34), 1)
 IEx_999:
     End Sub
 
     Public Sub XIS_MSGID_DISP()
-        If COMMAND_FUNC = "MSGIDDEF" And COMMAND_MSGID_define = "" Then
+        If COMMAND_FUNC = DF_CMD_FUNC_MSGIDDEF And COMMAND_MSGID_define = "" Then
             MsgBox("MSGIDDEF値が指定されていません")
             GoTo Msgid_999
         End If
-        If COMMAND_FUNC = "MSGID" And COMMAND_MSGID_val = "" Then
+        If COMMAND_FUNC = DF_CMD_FUNC_MSGID And COMMAND_MSGID_val = "" Then
             MsgBox("MSGID値が指定されていません")
             GoTo Msgid_999
         End If
@@ -140,19 +140,19 @@ IEx_999:
 
         File_name_mdb = MDB_NAME
         Dim msg_type, Work_str2, Work_str3 As String
-        Dim fe, lvl_num, row_point As Short
+        Dim open_rc, lvl_num, row_point As Short
         Dim ikuko As Integer
         Dim MSG_check_cnt As Integer
         msg_type = "MSGID"
-        fe = MSG_Open_file_mdb(msg_type)
-        If fe <> 0 Then
+        open_rc = MSG_Open_file_mdb(msg_type)
+        If open_rc <> 0 Then
             MsgBox("MSGIDテーブルがありません")
             FileClose(Filenum_msg)
             GoTo Msgid_999
         End If
 
         '  id -> get define
-        If COMMAND_FUNC = "MSGID" Then
+        If COMMAND_FUNC = DF_CMD_FUNC_MSGID Then
             ' get define name
             Work_str = COMMAND_MSGID_val
             define_val = MSGID_select("SRCH_BY_MSGID", Work_str, "")
@@ -182,8 +182,8 @@ IEx_999:
         dbDatabase.Close()
 
         msg_type = "MSG"
-        fe = MSG_Open_file_mdb(msg_type)
-        If fe <> 0 Then
+        open_rc = MSG_Open_file_mdb(msg_type)
+        If open_rc <> 0 Then
             MsgBox("MSGテーブルがありません")
             FileClose(Filenum_msg)
             GoTo Msgid_999
@@ -263,8 +263,8 @@ IACULL_999:
     End Sub
     '////////////////////////////////////////////////////////////////////////////////////
     Sub IACULL_BY_1FILE()
-        Dim stk, matching_ttt, etc_str, text_color_msg As String
-        Dim Work_str4, MODEL_val, element_ttt As String
+        Dim hdr_lno, hdr_element, etc_str, text_color_msg As String
+        Dim Work_str4, MODEL_val, cur_element As String
         Dim y As Integer
         File_name_out = bs_IACULL_FILE & ".htm"
         ' Open file
@@ -279,10 +279,10 @@ IACULL_999:
         PrintLine(Filenum_out, "<PRE>")
         Dim ans1_str As String
         Dim Work_str, Work_str2, Work_str3 As String
-        Dim i, p As Integer
-        Dim IACULL_ON, kako_MODEL_find, conti_flug As Short
+        Dim i, model_pos As Integer
+        Dim IACULL_ON, fld_pos, conti_flug As Short
         Dim chg As Integer
-        Dim pt1 As Integer
+        Dim assign_pos As Integer
         ' This links to the LAST$$ anchor written after the loop, which heads the list of update
         ' lines.
         ans1_str = "<A HREF=" & Chr(34) & "#LAST$$" & Chr(34) & ">PLUS更新リンク</A> "
@@ -345,10 +345,10 @@ IACULL_999:
             End If
 
             '   CULL-MODEL_name
-            kako_MODEL_find = 1
-            Work_str2 = th.Field_get(Work_str, kako_MODEL_find)
+            fld_pos = 1
+            Work_str2 = th.Field_get(Work_str, fld_pos)
             If IACULL_ON = 1 And Work_str2 = "CULL" Then
-                MODEL_val = th.Field_get(Work_str, kako_MODEL_find)
+                MODEL_val = th.Field_get(Work_str, fld_pos)
                 If MODEL_val <> "" Then
                     IACULL_ON = 2
                     GoTo last_lnk_plus1
@@ -356,21 +356,21 @@ IACULL_999:
             End If
             '   <HDR... -<element> *-----CULL PROG--- <name>
             If IACULL_ON = 2 Then
-                kako_MODEL_find = 1
-                Work_str2 = th.Field_get(Work_str, kako_MODEL_find)
+                fld_pos = 1
+                Work_str2 = th.Field_get(Work_str, fld_pos)
                 If Work_str2 = "" Then
                     GoTo iacullfin_00
                 End If
                 If IsNumeric(Work_str2) = False Then
                     GoTo iacullfin_00
                 End If
-                Work_str2 = th.Field_get(Work_str, kako_MODEL_find)
+                Work_str2 = th.Field_get(Work_str, fld_pos)
                 ' srch element in IACULLfile
                 chg = srch_IACULL_element(Work_str2)
                 If chg <> 0 Then
                     GoTo iacullfin_00
                 End If
-                Work_str2 = th.Field_get(Work_str, kako_MODEL_find)
+                Work_str2 = th.Field_get(Work_str, fld_pos)
                 If Work_str2 = "" Then
                     GoTo iacullfin_00
                 End If
@@ -385,13 +385,13 @@ IACULL_999:
 iacullfin_00:
             '   1-2. iacull on, get element check
             If IACULL_ON = 2 Then
-                kako_MODEL_find = 1
-                Work_str2 = th.Field_get(Work_str, kako_MODEL_find)
+                fld_pos = 1
+                Work_str2 = th.Field_get(Work_str, fld_pos)
                 If Mid(Work_str, 1, 1) = " " Then
-                    kako_MODEL_find = 1
+                    fld_pos = 1
                 Else
                     PrintLine(Filenum_out, Work_str2)
-                    element_ttt = Work_str2
+                    cur_element = Work_str2
                 End If
                 ' conti_flug stops the raw line from being echoed at last_lnk_plus1, because the
                 ' links written here replace it.
@@ -399,7 +399,7 @@ iacullfin_00:
 
                 ' Len(Work_str) only bounds the loop, which ends at the first empty field.
                 For y = 0 To Len(Work_str)
-                    Work_str4 = th.Field_get(Work_str, kako_MODEL_find)
+                    Work_str4 = th.Field_get(Work_str, fld_pos)
                     If Work_str4 = "" Then
                         Exit For
                     End If
@@ -409,15 +409,15 @@ iacullfin_00:
 
                         Mid(Work_str4, Len(Work_str4), 1) = " "
                         Work_str4 = Trim(Work_str4)
-                        Work_str3 = Work_str4 & " " & element_ttt
+                        Work_str3 = Work_str4 & " " & cur_element
                         Work_str4 = Work_str4 & "V"
                     Else
-                        Work_str3 = Work_str4 & " " & element_ttt
+                        Work_str3 = Work_str4 & " " & cur_element
                     End If
                     ans1_str = "<A HREF=" & Chr(34) & "#" & Work_str3 & Chr(34) & ">" & Work_str4 & "</A> "
                     Print(Filenum_out, ans1_str & "  ")
 
-                    bs_element(bs_element_cnt) = element_ttt
+                    bs_element(bs_element_cnt) = cur_element
                     bs_element_cnt = bs_element_cnt + 1
                     ' Reaching a cap ends the reading; the closing list is written and the
                     ' browser opened as at the end of the file.
@@ -431,8 +431,8 @@ iacullfin_00:
                 '   <HDR... -<element> *-----CULL PROG--- <name>
             ElseIf IACULL_ON = 3 Then
                 '   recovery element_revice name
-                kako_MODEL_find = 1
-                Work_str2 = th.Field_get(Work_str, kako_MODEL_find)
+                fld_pos = 1
+                Work_str2 = th.Field_get(Work_str, fld_pos)
                 If Work_str2 = "" Then
                     GoTo last_lnk_plus2
                 End If
@@ -440,14 +440,14 @@ iacullfin_00:
                     GoTo last_lnk_plus2
                 End If
                 Work_str4 = Work_str2
-                kako_MODEL_find = 8
-                Work_str2 = th.Field_get(Work_str, kako_MODEL_find)
+                fld_pos = 8
+                Work_str2 = th.Field_get(Work_str, fld_pos)
                 chg = srch_IACULL_element(Work_str2)
                 If chg <> 0 Then
                     GoTo last_lnk_plus2
                 End If
-                element_ttt = Work_str2
-                Work_str2 = th.Field_get(Work_str, kako_MODEL_find)
+                cur_element = Work_str2
+                Work_str2 = th.Field_get(Work_str, fld_pos)
                 If Work_str2 = "" Then
                     GoTo last_lnk_plus2
                 End If
@@ -455,11 +455,11 @@ iacullfin_00:
                     GoTo last_lnk_plus2
                 End If
 
-                stk = Work_str4
-                matching_ttt = element_ttt
+                hdr_lno = Work_str4
+                hdr_element = cur_element
                 ' This is the anchor that the element links point to, so it must be built the same
                 ' way: line number, one space, element.
-                Work_str3 = Work_str4 & " " & element_ttt
+                Work_str3 = Work_str4 & " " & cur_element
                 etc_str = "<A NAME=" & Chr(34) & Work_str3 & Chr(34) & "></A>"
                 Work_str = etc_str & th.HTM_Tag_font_color_add(Work_str, "YELLOW")
                 bs_HDR_cnt = bs_HDR_cnt + 1
@@ -470,26 +470,26 @@ iacullfin_00:
                 GoTo last_lnk_plus1
                 '   1-3 unit_guaranty
 last_lnk_plus2:
-                p = InStr(Work_str, MODEL_val)
-                If p = 0 Then
+                model_pos = InStr(Work_str, MODEL_val)
+                If model_pos = 0 Then
                     GoTo last_lnk_plus1
                 End If
                 text_color_msg = Work_str
                 Work_str = th.HTM_Tag_font_color_add(Work_str, "RED")
-                pt1 = InStr(text_color_msg, ":=")
-                If pt1 = 0 Then
+                assign_pos = InStr(text_color_msg, ":=")
+                If assign_pos = 0 Then
                     GoTo last_lnk_plus1
                 End If
                 ' Only lines where the model name comes before ":=" count as updates, so "M := X"
                 ' is listed at the end and "X := M" is only coloured red.
-                If p > pt1 Then
+                If model_pos > assign_pos Then
                     GoTo last_lnk_plus1
                 End If
-                ' The uncoloured copy is stored so the closing list shows the plain line, and stk
-                ' and matching_ttt come from the latest matched header.
+                ' The uncoloured copy is stored so the closing list shows the plain line, and hdr_lno
+                ' and hdr_element come from the latest matched header.
                 bs_update_IMG(bs_update_LNO_cnt) = text_color_msg
-                bs_update_LNO(bs_update_LNO_cnt) = stk
-                bs_update_Element(bs_update_LNO_cnt) = matching_ttt
+                bs_update_LNO(bs_update_LNO_cnt) = hdr_lno
+                bs_update_Element(bs_update_LNO_cnt) = hdr_element
                 bs_update_LNO_cnt = bs_update_LNO_cnt + 1
                 If bs_update_LNO_cnt >= df_max_update Then
                     MsgBox("too many IACULL ENTRY (UPDATE CNT) ")
