@@ -35,10 +35,10 @@ Friend Class VB_htm
     ''' captions in clsVbrd, and always returns 1.
     ''' </summary>
     Private Function read_Function_Sub(ByRef IN_FILE As String) As Short
-        Dim wk_sh_rc, WK_func_name, IN_func_name As String
-        Dim sh_rc, kekka, loop_cnt, wk_rc As Short
+        Dim pubpri, WK_func_name, IN_func_name As String
+        Dim sh_rc, kekka, loop_cnt, event_flg As Short
         Dim IN_proc_num As Integer
-        Dim line, wk_line As String
+        Dim line, event_name As String
         sh_rc = 1
         loop_cnt = 0
         While (Not EOF(Filenum))
@@ -46,7 +46,7 @@ Friend Class VB_htm
             ' The appended space means an empty line is passed on as one space.
             line = line & " "
 
-            WK_func_name = clsVbrd.get_VBsubfunc_name("make", line, IN_FILE, wk_sh_rc, wk_rc, IN_proc_num)
+            WK_func_name = clsVbrd.get_VBsubfunc_name("make", line, IN_FILE, pubpri, event_flg, IN_proc_num)
             If WK_func_name <> "" Then
 
 
@@ -71,9 +71,9 @@ Friend Class VB_htm
 
             ElseIf loop_cnt = 0 Then
                 kekka = 0
-                IN_func_name = clsVbrd.Find_event(line, IN_FILE, wk_line, kekka)
+                IN_func_name = clsVbrd.Find_event(line, IN_FILE, event_name, kekka)
                 If IN_func_name <> "" Then
-                    PrintLine(Filenum_log, "event found " & wk_line & " " & IN_FILE & " " & CStr(clsVbrd.VB_event_cnt))
+                    PrintLine(Filenum_log, "event found " & event_name & " " & IN_FILE & " " & CStr(clsVbrd.VB_event_cnt))
 
                     ' The line after an event is read as its caption line and is not examined
                     ' again.
@@ -81,7 +81,7 @@ Friend Class VB_htm
                     kekka = 1
                     IN_func_name = clsVbrd.Set_Caption(line, IN_FILE, kekka)
                     If IN_func_name <> "" Then
-                        PrintLine(Filenum_log, "caption set retrun " & wk_line & " " & IN_FILE & " " & line & " eventcnt=" & CStr(clsVbrd.VB_event_cnt))
+                        PrintLine(Filenum_log, "caption set retrun " & event_name & " " & IN_FILE & " " & line & " eventcnt=" & CStr(clsVbrd.VB_event_cnt))
 
                     End If
                 End If
@@ -111,7 +111,7 @@ Friend Class VB_htm
         Dim IN_file_cnt As Integer
         Dim time_0 As Object = TimeOfDay
         Dim kekka As Short
-        Dim IN_file_name, WK_extend, in_filename_mdb As String
+        Dim IN_file_name, WK_extend, junk As String
 
         ' A fresh list, so that a second run keeps nothing of the first.
         clsVbrd = New ClassVbRD
@@ -143,7 +143,7 @@ Friend Class VB_htm
         For IN_file_cnt = 0 To Fileio_in_cnt - 1 Step 1 '一旦全部見て、program_modをセット
 
             File_name = Fileio_in_list(IN_file_cnt)
-            in_filename_mdb = th.Phase_file_name(File_name, File_name_out, WK_extend)
+            junk = th.Phase_file_name(File_name, File_name_out, WK_extend)
             ' The extension is compared in lower case, so "FRM" and "frm" are both accepted. Both
             ' passes must filter the same way.
             WK_extend = LCase(WK_extend)
@@ -166,7 +166,7 @@ Next_file:
 
         For IN_file_cnt = 0 To Fileio_in_cnt - 1 Step 1
             File_name = Fileio_in_list(IN_file_cnt)
-            in_filename_mdb = th.Phase_file_name(File_name, File_name_out, WK_extend)
+            junk = th.Phase_file_name(File_name, File_name_out, WK_extend)
             WK_extend = LCase(WK_extend)
 
             Select Case WK_extend
@@ -205,13 +205,13 @@ RET1:
     ''' procedure and a link on each recognised call.
     ''' </summary>
     Private Function xqt_by_1file(ByRef IN_FILE As String) As Integer
-        Dim judge, IN_getcheck As String
-        Dim kekka, wk_sh_rc, wk_col As Short
+        Dim pubpri, href_link As String
+        Dim kekka, event_flg, wk_col As Short
         Dim print_flg As Short
-        Dim wk_line, left_col, right_col, IN_CALLEE, wk_callee As String
+        Dim wk_line, left_col, right_col, callee, callee_file As String
         Dim loop_cnt, IN_proc_num As Integer
         Dim wk_func_name As String
-        Dim WK_judge As String
+        Dim cur_func_sub As String
         PrintLine(Filenum_out, "<HTML><HEAD><link rel=stylesheet type='text/css'  href='file:///c:/temp/prgeditvb.css'>")
         PrintLine(Filenum_out, "<TITLE>" & File_name_out & "</TITLE>")
         PrintLine(Filenum_out, "<meta http-equiv='Content-Type' content='text/html' charset='Shift_JIS'></HEAD>")
@@ -223,7 +223,7 @@ RET1:
         Func_Sub_LIST_AHREF(IN_FILE)
 
         PrintLine(Filenum_out, "<PRE>")
-        WK_judge = ""
+        cur_func_sub = ""
         loop_cnt = 0
         While (Not EOF(Filenum))
             wk_line = LineInput(Filenum)
@@ -264,44 +264,44 @@ RET1:
             print_flg = 0
 
 
-            wk_func_name = clsVbrd.get_VBsubfunc_name("read", wk_line, IN_FILE, judge, wk_sh_rc, IN_proc_num)
+            wk_func_name = clsVbrd.get_VBsubfunc_name("read", wk_line, IN_FILE, pubpri, event_flg, IN_proc_num)
             If wk_func_name <> "" Then
                 ' This anchor is the target of both the "#name" links and the "file.htm#name"
                 ' links.
                 PrintLine(Filenum_out, "<TABLE border=3><tr><td><A NAME=""" & wk_func_name & """> <font size=4 color=lightgreen>　　　　　　　　" & wk_func_name & "　　　　　　　　　</font></A></td></tr></table>")
-                ' WK_judge holds the procedure currently being written and is passed as the
+                ' cur_func_sub holds the procedure currently being written and is passed as the
                 ' calling context.
-                WK_judge = wk_func_name
+                cur_func_sub = wk_func_name
             End If
 
-            IN_CALLEE = clsVbrd.srch_VBsubfunc_name(wk_line, IN_FILE, WK_judge, wk_callee)
-            If IN_CALLEE <> "" Then 'HYPER LINK ADD
-                PrintLine(Filenum_log, "xqt_by_1file CALLER=" & IN_CALLEE & " " & wk_callee)
+            callee = clsVbrd.srch_VBsubfunc_name(wk_line, IN_FILE, cur_func_sub, callee_file)
+            If callee <> "" Then 'HYPER LINK ADD
+                PrintLine(Filenum_log, "xqt_by_1file CALLER=" & callee & " " & callee_file)
 
                 ' Only the first occurrence of the called name on the line is linked. The search
                 ' runs on the line after escaping and colouring.
-                wk_col = InStr(wk_line, IN_CALLEE)
+                wk_col = InStr(wk_line, callee)
                 left_col = Mid(wk_line, 1, wk_col - 1)
-                right_col = Mid(wk_line, wk_col + Len(IN_CALLEE), Len(wk_line))
+                right_col = Mid(wk_line, wk_col + Len(callee), Len(wk_line))
 
-                If IN_FILE <> wk_callee Then 'HYPER LINK ADD
+                If IN_FILE <> callee_file Then 'HYPER LINK ADD
 
                     ' "$show$" marks a form being shown, so the link goes to that form's page and
                     ' not to an anchor.
-                    If wk_callee = "$show$" Then
-                        IN_getcheck = "<A HREF=""" & IN_CALLEE & ".frm.htm"">" & IN_CALLEE & ".frm</A>"
+                    If callee_file = "$show$" Then
+                        href_link = "<A HREF=""" & callee & ".frm.htm"">" & callee & ".frm</A>"
                     Else
-                        IN_getcheck = "<A HREF=""" & wk_callee & ".htm#" & IN_CALLEE & """>" & IN_CALLEE & "</A>"
+                        href_link = "<A HREF=""" & callee_file & ".htm#" & callee & """>" & callee & "</A>"
                     End If
 
 
-                    PrintLine(Filenum_out, left_col & IN_getcheck & right_col)
+                    PrintLine(Filenum_out, left_col & href_link & right_col)
                     print_flg = 1
 
-                ElseIf IN_FILE = wk_callee Then 'HYPER LINK ADD
-                    IN_getcheck = "<A HREF=""#" & IN_CALLEE & """><font color=hotpink>" & IN_CALLEE & "</font></A>"
+                ElseIf IN_FILE = callee_file Then 'HYPER LINK ADD
+                    href_link = "<A HREF=""#" & callee & """><font color=hotpink>" & callee & "</font></A>"
 
-                    PrintLine(Filenum_out, left_col & IN_getcheck & right_col)
+                    PrintLine(Filenum_out, left_col & href_link & right_col)
                     print_flg = 1
                 End If
             End If
@@ -323,19 +323,19 @@ RET1:
     ''' at index 0 and is capped at root_SubFunc_cnt iterations.
     ''' </summary>
     Public Sub Func_Sub_LIST_AHREF(ByRef IN_FILE As String)
-        Dim proc_list As String
+        Dim proc_name As String
         Dim Target_proc_num, i As Integer
         Dim wk_kekka As Short
-        Dim IN_col As String
+        Dim caption_col As String
 
         PrintLine(Filenum_out, "<H4>メニュ</H4>")
         PrintLine(Filenum_out, "<TABLE border=5>")
 
         Target_proc_num = 0 'それぞれ設定されているProc_numの最初の番号から
         For i = 0 To clsVbrd.root_SubFunc_cnt - 1 Step 1 'FUNC一覧
-            proc_list = clsVbrd.get_VBsubfunc_on_file(IN_FILE, Target_proc_num, "Menu")
-            If proc_list <> "" Then
-                Print(Filenum_out, "<TR><TD><A HREF=""#" & proc_list & """><font color=hotpink>" & proc_list & "</font></A></TD>")
+            proc_name = clsVbrd.get_VBsubfunc_on_file(IN_FILE, Target_proc_num, "Menu")
+            If proc_name <> "" Then
+                Print(Filenum_out, "<TR><TD><A HREF=""#" & proc_name & """><font color=hotpink>" & proc_name & "</font></A></TD>")
                 PrintLine(Filenum_out, "<TD>  " & clsVbrd.get_vb_comment(Target_proc_num) & "</TD></TR>")
             End If
             ' -1 ends the scan. Otherwise the next search starts one index past the current one.
@@ -352,17 +352,17 @@ RET1:
         PrintLine(Filenum_out, "<TABLE border=5>")
         Target_proc_num = 0 'それぞれ設定されているProc_numの最初の番号から
         For i = 0 To clsVbrd.root_SubFunc_cnt - 1 Step 1 'FUNC一覧
-            proc_list = clsVbrd.get_VBsubfunc_on_file(IN_FILE, Target_proc_num, "Command")
-            If proc_list <> "" Then
-                Print(Filenum_out, "<TR><TD><FORM ACTION=""#" & proc_list & """><font color=hotpink>" & proc_list & "</font></TD>")
-                IN_col = clsVbrd.get_vb_caption(Target_proc_num)
-                If IN_col = "" Then
+            proc_name = clsVbrd.get_VBsubfunc_on_file(IN_FILE, Target_proc_num, "Command")
+            If proc_name <> "" Then
+                Print(Filenum_out, "<TR><TD><FORM ACTION=""#" & proc_name & """><font color=hotpink>" & proc_name & "</font></TD>")
+                caption_col = clsVbrd.get_vb_caption(Target_proc_num)
+                If caption_col = "" Then
                     ' A blank caption is replaced by spaces so the button still has some width.
-                    IN_col = "    "
+                    caption_col = "    "
                 End If
-                IN_col = "<INPUT TYPE='SUBMIT' VALUE='" & IN_col & "'> "
-                wk_kekka = th.Char_chg(IN_col, 1, "'", """", "", "")
-                Print(Filenum_out, "<TD>" & IN_col & "</TD>")
+                caption_col = "<INPUT TYPE='SUBMIT' VALUE='" & caption_col & "'> "
+                wk_kekka = th.Char_chg(caption_col, 1, "'", """", "", "")
+                Print(Filenum_out, "<TD>" & caption_col & "</TD>")
                 PrintLine(Filenum_out, "<TD>  " & clsVbrd.get_vb_comment(Target_proc_num) & "</FORM></TD></TR>")
             End If
             If Target_proc_num = -1 Then
@@ -377,9 +377,9 @@ RET1:
 
         Target_proc_num = 0 'それぞれ設定されているProc_numの最初の番号から
         For i = 0 To clsVbrd.root_SubFunc_cnt - 1 Step 1 'FUNC一覧
-            proc_list = clsVbrd.get_VBsubfunc_on_file(IN_FILE, Target_proc_num, "Option")
-            If proc_list <> "" Then
-                Print(Filenum_out, "<A HREF=""#" & proc_list & """><font color=hotpink>" & proc_list & "</font></A>")
+            proc_name = clsVbrd.get_VBsubfunc_on_file(IN_FILE, Target_proc_num, "Option")
+            If proc_name <> "" Then
+                Print(Filenum_out, "<A HREF=""#" & proc_name & """><font color=hotpink>" & proc_name & "</font></A>")
                 PrintLine(Filenum_out, "  " & clsVbrd.get_vb_comment(Target_proc_num) & "<br>")
             End If
             If Target_proc_num = -1 Then
@@ -393,17 +393,17 @@ RET1:
         PrintLine(Filenum_out, "<TABLE border=5>")
         Target_proc_num = 0 'それぞれ設定されているProc_numの最初の番号から
         For i = 0 To clsVbrd.root_SubFunc_cnt - 1 Step 1 'FUNC一覧
-            proc_list = clsVbrd.get_VBsubfunc_on_file(IN_FILE, Target_proc_num, "")
-            If proc_list <> "" Then
+            proc_name = clsVbrd.get_VBsubfunc_on_file(IN_FILE, Target_proc_num, "")
+            If proc_name <> "" Then
                 ' Names that contain "_Click" but are not listed as menus or commands are labelled
                 ' as other events. All remaining names are labelled as SUB/FUNCTION.
-                wk_kekka = InStr(proc_list, "_Click")
+                wk_kekka = InStr(proc_name, "_Click")
                 If wk_kekka <> 0 Then
                     Print(Filenum_out, "<TR><TD> （ その他イベント　）　</TD>")
                 Else
                     Print(Filenum_out, "<TR><TD><font color=GOLD> （ SUB/FUNCTION 　）　</font></TD>")
                 End If
-                Print(Filenum_out, "<TD><A HREF=""#" & proc_list & """><font color=hotpink>" & proc_list & "</font></A></TD>")
+                Print(Filenum_out, "<TD><A HREF=""#" & proc_name & """><font color=hotpink>" & proc_name & "</font></A></TD>")
                 PrintLine(Filenum_out, "<TD>  " & clsVbrd.get_vb_comment(Target_proc_num) & "</TD></TR>")
             End If
 
