@@ -12,7 +12,6 @@ Friend Class CBL_htm
 	''' The output file number is kept on the form because CBL_by_1file writes to it.
 	''' </summary>
 	Dim Filenum_out As Short
-	'UPGRADE_WARNING: イベント CBL_htm.Load はフォームがロードされる前に発生します
 	Private Sub CBL_htm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		
 		' When COMMAND_FUNC is set, paths already filled in are kept.
@@ -21,10 +20,10 @@ Friend Class CBL_htm
 			Fileio_out_path = ""
 		End If
 		
-		If para_MDB_HTM_PROG = "USE" Then
-			MDB_HTM_USE = "USE"
+		If para_MDB_HTM_PROG = DF_MDB_USE Then
+			MDB_HTM_USE = DF_MDB_USE
 		Else
-			MDB_HTM_USE = "NOTUSE"
+			MDB_HTM_USE = DF_MDB_NOTUSE
 		End If
 		
 		If PARA_PRODUCT = "XIS" Then
@@ -34,7 +33,7 @@ Friend Class CBL_htm
 			' read_PERFORM_AND_CALL.
 			Check_sp_XIS.Visible = False
 		End If
-		If MDB_HTM_USE = "USE" Then
+		If MDB_HTM_USE = DF_MDB_USE Then
 			Check_mdb.Enabled = True
 		Else
 			Check_mdb.Enabled = False
@@ -103,10 +102,9 @@ Friend Class CBL_htm
 		
 		' The checkbox is reset on every run from MDB_HTM_USE. It decides both the per-file lookup
 		' and the dbDatabase.Close below, which must stay paired with Open_file_mdb.
-		If MDB_HTM_USE = "USE" Then
+		If MDB_HTM_USE = DF_MDB_USE Then
 			Check_mdb.CheckState = System.Windows.Forms.CheckState.Checked
 			'エレメント名 -- オープン
-			'UPGRADE_WARNING: MDB_NAME には新しいデフォルト プロパティが割り当てられました: 'Value'
 			File_name_mdb = MDB_NAME 
 			Call Open_file_mdb("")
 		Else
@@ -228,31 +226,24 @@ NEXT_READ:
 		Dim COLOR_STRING_idx As Integer
 		Dim call_fm_idx As Short
 		Dim color_sts As Short
-		Dim err_sts As Short
+		Dim name_pos As Short
 		Dim wk_add_font As String
 		Dim wk_sub_proc_name As String
 		Dim paraGRAPH_name As String
 		Dim defSTYLE As String
-		'UPGRADE_WARNING: COLOR_STRING_kind に新しいデフォルト プロパティが割り当てられました: 'Value'
 		Dim COLOR_kind As Short
 		Dim COLOR_STRING_kind As String
-		'UPGRADE_WARNING: COLOR_STRING_VAR に新しいデフォルト プロパティが割り当てられました: 'Value'
 		Dim COLOR_VAR As String
-		Dim WK_SUB_CALL_NAME1 As String
-		Dim WK_SUB_CALL_NAME_2 As String
+		Dim WK_CALL_LEFT As String
+		Dim WK_CALL_RIGHT As String
 		
-		'UPGRADE_WARNING: COLOR_BGCOLOR に新しいデフォルト プロパティが割り当てられました: 'Value'
-		'UPGRADE_WARNING: COLOR_TEXT に新しいデフォルト プロパティが割り当てられました: 'Value'
-		'UPGRADE_WARNING: COLOR_LINK に新しいデフォルト プロパティが割り当てられました: 'Value'
-		'UPGRADE_WARNING: COLOR_VLINK に新しいデフォルト プロパティが割り当てられました: 'Value'
-		'UPGRADE_WARNING: COLOR_ALINK に新しいデフォルト プロパティが割り当てられました: 'Value'
-		COLOR_kind = 0
+		COLOR_kind = df_color_COBOL_idx
 		
 		COBOL_SRC_LINE_CNT = 0
 		pg_start_flg = 0
 		wk_add_font = ""
 		
-		defSTYLE = " href='" & CSS_PATH & "plgeditCOB.css'"
+		defSTYLE = " href='" & CSS_PATH & DF_CSS_FNAME_COB & "'"
 		PrintLine(Filenum_out, "<HTML><HEAD><link rel=stylesheet type='text/css' " & defSTYLE & ">")
 		PrintLine(Filenum_out, "<TITLE>" & File_name_out & "</TITLE>")
 		PrintLine(Filenum_out, "<meta http-equiv='Content-Type' content='text/html' charset='Shift_JIS'></HEAD>")
@@ -272,11 +263,9 @@ NEXT_READ:
 			
 			'タグ情報を消す
 			syori_naiyou = 0
-			'UPGRADE_WARNING: Instr の既定のプロパティが変更されました 新しい動き
 			'"<" が OK かの判定
 			color_sts = InStr(rec_IN, "<")
 			If color_sts = 0 Then
-				'UPGRADE_WARNING: Instr の既定のプロパティが変更されました 新しい動き
 				'">" が OK かの判定	
 				color_sts = InStr(rec_IN, ">")
 			End If
@@ -351,19 +340,19 @@ NEXT_READ:
 						call_fm_idx = 1
 					End If
 					
-					err_sts = InStr(call_fm_idx, rec_IN_cap, wk_call_elt_name)
-					WK_SUB_CALL_NAME1 = Mid(rec_IN, 1, err_sts - 1)
-					WK_SUB_CALL_NAME_2 = Mid(rec_IN, err_sts + Len(wk_call_elt_name), Len(rec_IN))
+					name_pos = InStr(call_fm_idx, rec_IN_cap, wk_call_elt_name)
+					WK_CALL_LEFT = Mid(rec_IN, 1, name_pos - 1)
+					WK_CALL_RIGHT = Mid(rec_IN, name_pos + Len(wk_call_elt_name), Len(rec_IN))
 				End If
 				' A name with a page becomes a link to that page, an unresolved import is only
 				' coloured, and an internal paragraph links within the page. Any other status
 				' leaves the line unchanged.
 				If wk_proc_sts = "IMPORTED" And New_Elt_name <> "" Then
-					rec_IN = WK_SUB_CALL_NAME1 & "<A HREF=" & Chr(34) & New_Elt_name & ".htm" & Chr(34) & ">" & wk_call_elt_name & "</A>" & WK_SUB_CALL_NAME_2
+					rec_IN = WK_CALL_LEFT & "<A HREF=" & Chr(34) & New_Elt_name & ".htm" & Chr(34) & ">" & wk_call_elt_name & "</A>" & WK_CALL_RIGHT
 				ElseIf wk_proc_sts = "IMPORTED" Then
-					rec_IN = WK_SUB_CALL_NAME1 & "<font color=" & COLOR_EXTERNAL_UNDEF(COLOR_kind) & ">" & wk_call_elt_name & "</font>" & WK_SUB_CALL_NAME_2
+					rec_IN = WK_CALL_LEFT & "<font color=" & COLOR_EXTERNAL_UNDEF(COLOR_kind) & ">" & wk_call_elt_name & "</font>" & WK_CALL_RIGHT
 				ElseIf wk_proc_sts = "INTERNAL" Then
-					rec_IN = WK_SUB_CALL_NAME1 & "<A HREF=" & Chr(34) & "#" & wk_call_elt_name & Chr(34) & ">" & "<font color=" & COLOR_INSIDE(COLOR_kind) & ">" & wk_call_elt_name & "</font>" & "</A>" & WK_SUB_CALL_NAME_2
+					rec_IN = WK_CALL_LEFT & "<A HREF=" & Chr(34) & "#" & wk_call_elt_name & Chr(34) & ">" & "<font color=" & COLOR_INSIDE(COLOR_kind) & ">" & wk_call_elt_name & "</font>" & "</A>" & WK_CALL_RIGHT
 				End If
 			End If
 			
@@ -373,10 +362,7 @@ NEXT_READ:
 			End If
 			
 			For COLOR_STRING_idx = 0 To STRING_match_IDX_PER_LINE_cnt - 1
-				'UPGRADE_WARNING: STRING_match_IDX_PER_LINE に新しいデフォルト プロパティが割り当てられました: 'Value'
-				'UPGRADE_WARNING: COLOR_STRING に新しいデフォルト プロパティが割り当てられました: 'Value'
 				COLOR_STRING_kind = COLOR_STRING(COLOR_kind, STRING_match_IDX_PER_LINE(COLOR_STRING_idx))
-				'UPGRADE_WARNING: COLOR_STRING_VAR に新しいデフォルト プロパティが割り当てられました: 'Value'
 				COLOR_VAR = COLOR_STRING_VAR(COLOR_kind, STRING_match_IDX_PER_LINE(COLOR_STRING_idx))
 				
 				'色付け 先頭 TAG 付与
