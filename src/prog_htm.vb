@@ -107,9 +107,9 @@ Friend Class prog_htm
 
         Dim proc_export_import_idx As Integer
         Dim extern_proc_ABS_PATH As String
-        Dim masm_jump_1_proc_name As String
+        Dim line_part1 As String
         Dim work_pos As Short
-        Dim plus_proc_char As String
+        Dim call_proc_name As String
         Dim LEVEL As Integer
         Dim GENLINE As Integer
         Dim href_link As String
@@ -120,23 +120,23 @@ Friend Class prog_htm
         Dim msm_jump_st_pos As Short
         Dim msm_jump_end_pos As Short
         Dim MSM_FUNC As String
-        Dim masm_jump_3_proc_name As String
-        Dim masm_jump_proc_name_start_pos As Short
+        Dim line_part3 As String
+        Dim call_name_pos As Short
 
-        Dim plus_header As Short
+        Dim call_pos As Short
 
         Dim HTTP_ABS_PATH_wk As String
 
-        Dim ELT_type_idx As Short = 1
+        Dim ELT_type_idx As Short = df_color_PLUS_idx
 
         Dim comp_nest_line_code_end As Short
 
         Dim wk_procedure_name As String
-        Dim wk_procedure_name_ahead As String
-        Dim wk_procedure_name_pending As String
+        Dim this_line_img As String
+        Dim proc_kind As String
         Dim masm_phase_label_hyouji As String
-        Dim semicolon_pos As Short
-        Dim copy_BOOK As String
+        Dim label_end_pos As Short
+        Dim label_typ As String
 
         Dim hyouji_counter As Integer
         Dim color_check_rotate As Integer
@@ -147,18 +147,17 @@ Friend Class prog_htm
         Dim text_color_var As String
 
         Dim LINE_DATA_STR_GC As String
-        Dim curr_line_strget As String
+        Dim prev_line_img As String
 
         Const PREFIX_CP As String = "CP$"
 
-        ' Picks the column of the colour tables: 1 for PLUS, 2 for MASM, 6 for SKEL. Any other
-        ' type keeps 1.
+        ' Picks the slot of the colour tables: PLUS, MASM or SKEL. Any other type keeps PLUS.
         If cls2200.Elt_PLUS_chk(fm_elt_typ) = 1 Then
-            ELT_type_idx = 1
+            ELT_type_idx = df_color_PLUS_idx
         ElseIf fm_elt_typ = "MASM" Then
-            ELT_type_idx = 2
+            ELT_type_idx = df_color_MASM_idx
         ElseIf fm_elt_typ = "SKEL" Then
-            ELT_type_idx = 6
+            ELT_type_idx = df_color_SKEL_idx
         End If
 
         Dim tag_insert_add As String = ""
@@ -169,7 +168,7 @@ Friend Class prog_htm
         ' When absolute paths are requested, a missing HTTP-ABS-PATH for the current level ends
         ' the whole application, not just this file.
         If Check_ABS_path.CheckState = System.Windows.Forms.CheckState.Checked Then
-            work_pos = get_para_each_LEVEL("HTTP-ABS-PATH")
+            work_pos = get_para_each_LEVEL(DF_http_ABS_Path)
             If work_pos < 0 Then
                 MsgBox("コマンドラインのLEVELに応じた指定がありません HTTP-ABS-PATH")
                 End
@@ -181,9 +180,9 @@ Friend Class prog_htm
         End If
 
         If cls2200.Elt_SKEL_chk(IN_ELT_TYP) = 1 Then
-            CSS_FILE_NAME = " href='" & CSS_PATH & "plgeditSKEL.css'"
+            CSS_FILE_NAME = " href='" & CSS_PATH & DF_CSS_FNAME_SKEL & "'"
         Else
-            CSS_FILE_NAME = " href='" & CSS_PATH & "plgedit.css'"
+            CSS_FILE_NAME = " href='" & CSS_PATH & DF_CSS_FNAME_PLUS & "'"
         End If
 
         LINE_INI = "<HTML><HEAD><link rel=stylesheet type='text/css' " & CSS_FILE_NAME & ">"
@@ -214,17 +213,17 @@ Friend Class prog_htm
 
         INIT_HTM_and_COMPEDIT_value()
 
-        wk_procedure_name_ahead = ""
+        this_line_img = ""
         TASK_TYPE = ""
         cls2200.TASK_TYPE = ""
 
-        ' curr_line_strget gets the raw line from the previous iteration (empty on the first line)
+        ' prev_line_img gets the raw line from the previous iteration (empty on the first line)
         ' before the next line is read. TASK_TYPE_set receives it as context.
         Do While Not EOF(Filenum)
 
-            curr_line_strget = wk_procedure_name_ahead
+            prev_line_img = this_line_img
             line_input = LineInput(Filenum)
-            wk_procedure_name_ahead = line_input
+            this_line_img = line_input
 
             i = i + 1
             comp_nest_line_code_end = 0
@@ -267,7 +266,7 @@ Friend Class prog_htm
             fm_comment_pos = 0
             fm_GEN_LINE = 0
 
-            fm_TASK_TYPE = cls2200.TASK_TYPE_set(LINE_DATA_STR_GC, ELEMENT_exists, curr_line_strget)
+            fm_TASK_TYPE = cls2200.TASK_TYPE_set(LINE_DATA_STR_GC, ELEMENT_exists, prev_line_img)
 
 
             ' An element header line only sets the start column and task type. It is printed
@@ -312,11 +311,11 @@ Friend Class prog_htm
                 ElseIf cls2200.Elt_SKEL_chk(IN_ELT_TYP) = 1 Then
                     wk_procedure_name = cls2200.SKEL_get_DEFINE_name("read", LINE_DATA_STR_GC)
                 ElseIf cls2200.Elt_MASM_chk(IN_ELT_TYP) = 1 Then
-                    ' The label is columns fm_START_column through semicolon_pos inclusive. E.g.
-                    ' start 1 and semicolon_pos 8 give 8 characters.
-                    cls2200.MSM_phase_label("read", line_input, semicolon_pos, copy_BOOK)
-                    If semicolon_pos <> 0 Then
-                        wk_procedure_name = Mid(LINE_DATA_STR_GC, fm_START_column, semicolon_pos - fm_START_column + 1)
+                    ' The label is columns fm_START_column through label_end_pos inclusive. E.g.
+                    ' start 1 and label_end_pos 8 give 8 characters.
+                    cls2200.MSM_phase_label("read", line_input, label_end_pos, label_typ)
+                    If label_end_pos <> 0 Then
+                        wk_procedure_name = Mid(LINE_DATA_STR_GC, fm_START_column, label_end_pos - fm_START_column + 1)
                     Else
                         wk_procedure_name = ""
                     End If
@@ -331,12 +330,12 @@ Friend Class prog_htm
                     ' MASM labels are always treated as EXPORTED. The procedure list is not
                     ' searched for them.
                     If cls2200.Elt_MASM_chk(IN_ELT_TYP) = 1 Then
-                        wk_procedure_name_pending = "EXPORTED"
+                        proc_kind = "EXPORTED"
                     Else
-                        wk_procedure_name_pending = srch_proc_list(wk_procedure_name, extern_proc_ABS_PATH, proc_export_import_idx, 1)
+                        proc_kind = srch_proc_list(wk_procedure_name, extern_proc_ABS_PATH, proc_export_import_idx, 1)
                     End If
 
-                    Select Case wk_procedure_name_pending
+                    Select Case proc_kind
 
                         ' The INTERNAL anchor is printed in front of the line itself.
                         ' procedure_wait_BEGIN keeps the body's opening BEGIN from drawing a nest
@@ -435,9 +434,9 @@ Friend Class prog_htm
                 End If
 
                 If cls2200.Elt_PLUS_chk(IN_ELT_TYP) = 1 Then
-                    plus_proc_char = cls2200.get_sub_procedure_name(LINE_DATA_STR_GC, plus_header)
+                    call_proc_name = cls2200.get_sub_procedure_name(LINE_DATA_STR_GC, call_pos)
                 ElseIf cls2200.Elt_SKEL_chk(IN_ELT_TYP) = 1 Then
-                    plus_proc_char = cls2200.SKEL_get_call_DEFINE_name(LINE_DATA_STR_GC, plus_header)
+                    call_proc_name = cls2200.SKEL_get_call_DEFINE_name(LINE_DATA_STR_GC, call_pos)
                 ElseIf cls2200.Elt_MASM_chk(IN_ELT_TYP) = 1 Then
 
                     cls2200.MSM_phase_instruction("read", line_input, msm_jump_st_pos, msm_jump_end_pos, MSM_FUNC)
@@ -449,46 +448,46 @@ Friend Class prog_htm
                     End If
 
                     If msm_jump_end_pos <> 0 Then
-                        plus_proc_char = Mid(LINE_DATA_STR_GC, msm_jump_st_pos, msm_jump_end_pos - msm_jump_st_pos + 1)
+                        call_proc_name = Mid(LINE_DATA_STR_GC, msm_jump_st_pos, msm_jump_end_pos - msm_jump_st_pos + 1)
                     Else
-                        plus_proc_char = ""
+                        call_proc_name = ""
                         GoTo Label_1file_next
                     End If
                 Else
-                    plus_proc_char = ""
+                    call_proc_name = ""
                 End If
 
-                If plus_proc_char <> "" Then
+                If call_proc_name <> "" Then
                     If cls2200.Elt_MASM_chk(IN_ELT_TYP) = 1 Then
-                        PrintLine(Filenum_log, "masm jumper =" & plus_proc_char)
+                        PrintLine(Filenum_log, "masm jumper =" & call_proc_name)
                         ' The line is cut around the jump target, and the target is replaced by a
                         ' link. E.g. target columns 10–15: part 1 is columns 1–9, part 3 is column
                         ' 16 to the end.
-                        masm_jump_1_proc_name = Mid(line_input, 1, msm_jump_st_pos - 1)
-                        masm_jump_3_proc_name = Mid(line_input, msm_jump_end_pos + 1, Len(line_input) - msm_jump_end_pos)
+                        line_part1 = Mid(line_input, 1, msm_jump_st_pos - 1)
+                        line_part3 = Mid(line_input, msm_jump_end_pos + 1, Len(line_input) - msm_jump_end_pos)
                         ' MAYOUTSIDE targets are looked up in the MASM import list. When found,
                         ' the page path comes from the MDB, and Choufuku_Sentaku picks among
                         ' duplicate exports.
                         If MSM_FUNC = "MAYOUTSIDE" Then
-                            wk_procedure_name = cls2200.MSM_import_SRCH(plus_proc_char)
+                            wk_procedure_name = cls2200.MSM_import_SRCH(call_proc_name)
                             If wk_procedure_name <> "" Then
-                                wk_procedure_name_pending = "IMPORTED"
+                                proc_kind = "IMPORTED"
                                 extern_proc_ABS_PATH = MDB_IF.SQL_sel_by_export(wk_procedure_name, Choufuku_Sentaku)
                             Else
-                                wk_procedure_name_pending = "INTERNAL"
+                                proc_kind = "INTERNAL"
                             End If
 
                         Else
-                            wk_procedure_name_pending = "INTERNAL"
+                            proc_kind = "INTERNAL"
                         End If
                     Else
-                        wk_procedure_name_pending = srch_proc_list(plus_proc_char, extern_proc_ABS_PATH, proc_export_import_idx, 1)
-                        If wk_procedure_name_pending <> "" Then
-                            ' The search starts at plus_header so an earlier occurrence of the
+                        proc_kind = srch_proc_list(call_proc_name, extern_proc_ABS_PATH, proc_export_import_idx, 1)
+                        If proc_kind <> "" Then
+                            ' The search starts at call_pos so an earlier occurrence of the
                             ' same name on the line is not the one replaced.
-                            masm_jump_proc_name_start_pos = InStr(plus_header, LINE_DATA_STR_GC, plus_proc_char)
-                            masm_jump_1_proc_name = Mid(line_input, 1, masm_jump_proc_name_start_pos - 1)
-                            masm_jump_3_proc_name = Mid(line_input, masm_jump_proc_name_start_pos + Len(plus_proc_char), Len(line_input))
+                            call_name_pos = InStr(call_pos, LINE_DATA_STR_GC, call_proc_name)
+                            line_part1 = Mid(line_input, 1, call_name_pos - 1)
+                            line_part3 = Mid(line_input, call_name_pos + Len(call_proc_name), Len(line_input))
                             wk_procedure_name = proc_export_import(proc_export_import_idx)
                         End If
                     End If
@@ -496,13 +495,13 @@ Friend Class prog_htm
                     ' An import with a known page gets two links: "●" to the top of that page, and
                     ' the name to the procedure anchor. With the absolute-path option, the
                     ' HTTP-ABS-PATH prefix is added and both open in a new window.
-                    If wk_procedure_name_pending = "IMPORTED" And extern_proc_ABS_PATH <> "" Then
+                    If proc_kind = "IMPORTED" And extern_proc_ABS_PATH <> "" Then
                         If Check_ABS_path.CheckState = System.Windows.Forms.CheckState.Checked Then
-                            href_link = "<A HREF=" & Chr(34) & HTTP_ABS_PATH_wk & extern_proc_ABS_PATH & ".htm#" & d_PROC_mark & wk_procedure_name & th.Double_quotation & " TARGET=" & th.Double_quotation_add("_blank") & ">" & plus_proc_char & "</A>"
+                            href_link = "<A HREF=" & Chr(34) & HTTP_ABS_PATH_wk & extern_proc_ABS_PATH & ".htm#" & d_PROC_mark & wk_procedure_name & th.Double_quotation & " TARGET=" & th.Double_quotation_add("_blank") & ">" & call_proc_name & "</A>"
                             href_HTM = "<A HREF=" & Chr(34) & HTTP_ABS_PATH_wk & extern_proc_ABS_PATH & ".htm" & th.Double_quotation & " TARGET=" & th.Double_quotation_add("_blank") & ">●</A>"
                             href_HTM = href_HTM & href_link
                         Else
-                            href_link = "<A HREF=" & Chr(34) & extern_proc_ABS_PATH & ".htm#" & d_PROC_mark & wk_procedure_name & Chr(34) & ">" & plus_proc_char & "</A>"
+                            href_link = "<A HREF=" & Chr(34) & extern_proc_ABS_PATH & ".htm#" & d_PROC_mark & wk_procedure_name & Chr(34) & ">" & call_proc_name & "</A>"
                             href_HTM = "<A HREF=" & Chr(34) & extern_proc_ABS_PATH & ".htm" & Chr(34) & ">●</A>" & href_link
                         End If
                         ' The extra [nest] and [another] links go after the rest of the line. They
@@ -511,26 +510,26 @@ Friend Class prog_htm
                             href_EXT_nest = "<A HREF=" & Chr(34) & http_Nest_Path & extern_proc_ABS_PATH & ".htm#" & d_PROC_mark & wk_procedure_name & Chr(34) & ">" & "[nest]" & "</A>"
                             href_EXT_another = "<A HREF=" & Chr(34) & http_Another_Path & extern_proc_ABS_PATH & ".htm#" & d_PROC_mark & wk_procedure_name & Chr(34) & ">" & "[another]" & "</A>"
 
-                            masm_jump_3_proc_name = masm_jump_3_proc_name & href_EXT_nest & href_EXT_another
+                            line_part3 = line_part3 & href_EXT_nest & href_EXT_another
 
                         End If
-                        line_input = masm_jump_1_proc_name & href_HTM & masm_jump_3_proc_name
+                        line_input = line_part1 & href_HTM & line_part3
                         MSM_label_pending = 1
 
-                    ElseIf wk_procedure_name_pending = "IMPORTED" Then
+                    ElseIf proc_kind = "IMPORTED" Then
                         ' An import whose page is unknown is only coloured, without a link.
-                        href_HTM = "<font color=" & COLOR_EXTERNAL_UNDEF(ELT_type_idx) & ">" & plus_proc_char & "</font>"
-                        line_input = masm_jump_1_proc_name & href_HTM & masm_jump_3_proc_name
+                        href_HTM = "<font color=" & COLOR_EXTERNAL_UNDEF(ELT_type_idx) & ">" & call_proc_name & "</font>"
+                        line_input = line_part1 & href_HTM & line_part3
 
                         MSM_label_pending = 1
 
-                    ElseIf wk_procedure_name_pending = "INTERNAL" Then
+                    ElseIf proc_kind = "INTERNAL" Then
 
                         ' An internal call links to the in-page anchor, which carries the same CP$
                         ' prefix as its definition.
-                        href_HTM = "<A HREF=" & Chr(34) & "#" & d_PROC_mark & plus_proc_char & Chr(34) & "><font color=" & COLOR_INSIDE(ELT_type_idx) & ">" & plus_proc_char & "</font></A>"
+                        href_HTM = "<A HREF=" & Chr(34) & "#" & d_PROC_mark & call_proc_name & Chr(34) & "><font color=" & COLOR_INSIDE(ELT_type_idx) & ">" & call_proc_name & "</font></A>"
 
-                        line_input = masm_jump_1_proc_name & href_HTM & masm_jump_3_proc_name
+                        line_input = line_part1 & href_HTM & line_part3
 
                         MSM_label_pending = 1
 
@@ -567,9 +566,9 @@ Label_comp_nest_skip:
                 ' The cross-reference heading ends code processing. This line is still printed,
                 ' and every later line is copied unchanged.
                 If TASK_TYPE = "PLS" Then
-                    work_pos = InStr(LINE_DATA_STR_GC, "########    CROSS   REFERENCE   ENTRY   LISTING    #########")
+                    work_pos = InStr(LINE_DATA_STR_GC, DF_PLS_REFER)
                 ElseIf TASK_TYPE = "UPLS" Then
-                    work_pos = InStr(LINE_DATA_STR_GC, "C R O S S   R E F E R E N C E   L I S T I N G")
+                    work_pos = InStr(LINE_DATA_STR_GC, DF_UPLS_REFER)
                 End If
                 If work_pos <> 0 Then
                     fm_plus_code_end = 1
@@ -585,7 +584,7 @@ Label_1file_next:
                     ' it does not change the output.
                     If STRING_match_IDX_PER_LINE_cnt <> 0 Then
 
-                        For j = 0 To CInt(STRING_match_IDX_PER_LINE_cnt - 1)
+                        For j = 0 To STRING_match_IDX_PER_LINE_cnt - 1
                             wk_color = COLOR_STRING(ELT_type_idx, STRING_match_IDX_PER_LINE(j))    '文字色情報を格納
                             text_color_var = COLOR_STRING_VAR(ELT_type_idx, STRING_match_IDX_PER_LINE(j))
 
@@ -595,7 +594,7 @@ Label_1file_next:
 
                         wk_RSLT = 1
 
-                        For j = 0 To CInt(STRING_match_IDX_PER_LINE_cnt - 1)
+                        For j = 0 To STRING_match_IDX_PER_LINE_cnt - 1
 
                             wk_RSLT = InStr(wk_RSLT, line_input, "<font")
                             If wk_RSLT < 1 Then
@@ -654,25 +653,25 @@ Label_comp_edit_1file_print:
 
         Dim proc_export_import_idx As Integer
         Dim extern_proc_ABS_PATH As String
-        Dim plus_proc_char As String
+        Dim call_proc_name As String
         Dim work_pos As Short
         Dim semicolon_pos As Short
         Dim LEVEL As Integer
         Dim GENLINE As Integer
 
-        Dim masm_jump_1_proc_name As String
-        Dim plus_header As Short
-        Dim masm_jump_2_proc_name As String
-        Dim masm_jump_3_proc_name As String
+        Dim line_part1 As String
+        Dim call_pos As Short
+        Dim line_part2 As String
+        Dim line_part3 As String
 
-        Dim masm_jump_proc_name_start_pos As Short
+        Dim call_name_pos As Short
 
-        Dim wk_procedure_name_pending As String
-        Dim wk_procedure_name_ahead As String
+        Dim proc_kind As String
+        Dim this_line_img As String
         Dim comp_ccf_chg_outline As String
 
         Dim LINE_DATA_STR_GC As String
-        Dim curr_line_strget As String
+        Dim prev_line_img As String
 
         fm_IN_FILE_EXCEPT_KAKU = IN_FILE_EXCEPT_KAKU
 
@@ -690,13 +689,13 @@ Label_comp_edit_1file_print:
         cls2200.TASK_TYPE = ""
         procedure_wait_BEGIN = 0
 
-        wk_procedure_name_ahead = ""
+        this_line_img = ""
 
         Do While Not EOF(Filenum)
 
-            curr_line_strget = wk_procedure_name_ahead
+            prev_line_img = this_line_img
             line_input = LineInput(Filenum)
-            wk_procedure_name_ahead = line_input
+            this_line_img = line_input
 
             line_input = line_input & " "
 
@@ -720,7 +719,7 @@ Label_comp_edit_1file_print:
                 CUR_PAGE_CNT = CUR_PAGE_CNT + 1
             End If
 
-            fm_TASK_TYPE = cls2200.TASK_TYPE_set(LINE_DATA_STR_GC, ELEMENT_EXISTS, curr_line_strget)
+            fm_TASK_TYPE = cls2200.TASK_TYPE_set(LINE_DATA_STR_GC, ELEMENT_EXISTS, prev_line_img)
             'New line input
             If ELEMENT_EXISTS = 1 Then
 
@@ -755,12 +754,12 @@ Label_comp_edit_1file_print:
 
             If wk_procedure_name <> "" Then
                 If fm_ELT_TO_UPLS_CHG = 0 Then
-                    wk_procedure_name_pending = srch_proc_list(wk_procedure_name, extern_proc_ABS_PATH, proc_export_import_idx, 1)
+                    proc_kind = srch_proc_list(wk_procedure_name, extern_proc_ABS_PATH, proc_export_import_idx, 1)
                 Else
-                    wk_procedure_name_pending = srch_proc_list(wk_procedure_name, extern_proc_ABS_PATH, proc_export_import_idx, proc_list_UPLS_START)
+                    proc_kind = srch_proc_list(wk_procedure_name, extern_proc_ABS_PATH, proc_export_import_idx, proc_list_UPLS_START)
                 End If
 
-                Select Case wk_procedure_name_pending
+                Select Case proc_kind
 
                     Case "INTERNAL"
 
@@ -797,17 +796,17 @@ Label_comp_edit_1file_print:
                 fm_GEN_LINE = GENLINE
             End If
 
-            masm_jump_1_proc_name = ""
-            masm_jump_2_proc_name = ""
-            masm_jump_3_proc_name = ""
+            line_part1 = ""
+            line_part2 = ""
+            line_part3 = ""
             If cls2200.Elt_PLUS_chk(IN_ELT_TYP) = 1 Then
-                plus_proc_char = cls2200.get_sub_procedure_name(LINE_DATA_STR_GC, plus_header)
+                call_proc_name = cls2200.get_sub_procedure_name(LINE_DATA_STR_GC, call_pos)
             Else
-                plus_proc_char = ""
+                call_proc_name = ""
 
             End If
 
-            If plus_proc_char <> "" Then
+            If call_proc_name <> "" Then
 
                 ' A non-zero semicolon_pos means a ";" was found. It is put back as " ;" after the
                 ' trimmed tail, ahead of the added reference.
@@ -815,63 +814,63 @@ Label_comp_edit_1file_print:
                 line_input = RTrim(line_input)
 
                 If fm_ELT_TO_UPLS_CHG = 0 Then
-                    wk_procedure_name_pending = srch_proc_list(plus_proc_char, extern_proc_ABS_PATH, proc_export_import_idx, 1)
+                    proc_kind = srch_proc_list(call_proc_name, extern_proc_ABS_PATH, proc_export_import_idx, 1)
                 Else
-                    wk_procedure_name_pending = srch_proc_list(plus_proc_char, extern_proc_ABS_PATH, proc_export_import_idx, proc_list_UPLS_START)
+                    proc_kind = srch_proc_list(call_proc_name, extern_proc_ABS_PATH, proc_export_import_idx, proc_list_UPLS_START)
                 End If
 
-                If wk_procedure_name_pending <> "" Then
-                    masm_jump_proc_name_start_pos = InStr(plus_header, LINE_DATA_STR_GC, plus_proc_char)
-                    masm_jump_1_proc_name = Mid(line_input, 1, masm_jump_proc_name_start_pos - 1)
+                If proc_kind <> "" Then
+                    call_name_pos = InStr(call_pos, LINE_DATA_STR_GC, call_proc_name)
+                    line_part1 = Mid(line_input, 1, call_name_pos - 1)
 
-                    masm_jump_2_proc_name = plus_proc_char
-                    masm_jump_3_proc_name = Mid(line_input, masm_jump_proc_name_start_pos + Len(plus_proc_char), Len(line_input))
+                    line_part2 = call_proc_name
+                    line_part3 = Mid(line_input, call_name_pos + Len(call_proc_name), Len(line_input))
                     If semicolon_pos <> 0 Then
-                        masm_jump_3_proc_name = Trim(masm_jump_3_proc_name) & " ;"
+                        line_part3 = Trim(line_part3) & " ;"
                     Else
-                        masm_jump_3_proc_name = Trim(masm_jump_3_proc_name)
+                        line_part3 = Trim(line_part3)
                     End If
 
                 End If
 
                 '外部プロシージャーの場合
-                If wk_procedure_name_pending = "IMPORTED" And extern_proc_ABS_PATH <> "" Then
+                If proc_kind = "IMPORTED" And extern_proc_ABS_PATH <> "" Then
 
                     If Mid(proc_export_import(proc_export_import_idx), 1, 1) = "U" Then
-                        masm_jump_2_proc_name = "◆" & masm_jump_2_proc_name
+                        line_part2 = "◆" & line_part2
                     Else
-                        masm_jump_2_proc_name = "◆" & masm_jump_2_proc_name
+                        line_part2 = "◆" & line_part2
                     End If
 
-                    masm_jump_3_proc_name = masm_jump_3_proc_name & "   [ " & extern_proc_ABS_PATH & " ]"
+                    line_part3 = line_part3 & "   [ " & extern_proc_ABS_PATH & " ]"
 
-                    LINE_DATA_STR_GC = masm_jump_1_proc_name & masm_jump_2_proc_name & masm_jump_3_proc_name
+                    LINE_DATA_STR_GC = line_part1 & line_part2 & line_part3
 
-                ElseIf wk_procedure_name_pending = "IMPORTED" Then
-                    If masm_jump_2_proc_name <> "IMPORTED" Then
-                        masm_jump_2_proc_name = "◆" & masm_jump_2_proc_name
+                ElseIf proc_kind = "IMPORTED" Then
+                    If line_part2 <> "IMPORTED" Then
+                        line_part2 = "◆" & line_part2
 
                     End If
 
-                    LINE_DATA_STR_GC = masm_jump_1_proc_name & masm_jump_2_proc_name & masm_jump_3_proc_name
+                    LINE_DATA_STR_GC = line_part1 & line_part2 & line_part3
 
-                ElseIf wk_procedure_name_pending = "INTERNAL" Then
+                ElseIf proc_kind = "INTERNAL" Then
 
                     ' The target gets "◆" plus its line and, with page numbers on, its page, e.g.
                     ' "[ 120/ #3 ]". These come from the read_procedure pass.
-                    masm_jump_2_proc_name = "◆" & masm_jump_2_proc_name
+                    line_part2 = "◆" & line_part2
 
                     If Check_comp_page.CheckState = System.Windows.Forms.CheckState.Checked Then
 
-                        masm_jump_3_proc_name = masm_jump_3_proc_name & "   [ " & proc_Line(proc_export_import_idx) & "/ #" & proc_Page(proc_export_import_idx) & " ]"
+                        line_part3 = line_part3 & "   [ " & proc_Line(proc_export_import_idx) & "/ #" & proc_Page(proc_export_import_idx) & " ]"
 
                     Else
 
-                        masm_jump_3_proc_name = masm_jump_3_proc_name & "   [ " & proc_Line(proc_export_import_idx) & " ]"
+                        line_part3 = line_part3 & "   [ " & proc_Line(proc_export_import_idx) & " ]"
 
                     End If
 
-                    LINE_DATA_STR_GC = masm_jump_1_proc_name & masm_jump_2_proc_name & masm_jump_3_proc_name
+                    LINE_DATA_STR_GC = line_part1 & line_part2 & line_part3
 
                 End If
 
@@ -918,10 +917,10 @@ Label_comp_nest_skip:
             work_pos = 0
 
             If fm_TASK_TYPE = "PLS" Then
-                work_pos = InStr(LINE_DATA_STR_GC, "########    CROSS   REFERENCE   ENTRY   LISTING    #########")
+                work_pos = InStr(LINE_DATA_STR_GC, DF_PLS_REFER)
 
             ElseIf fm_TASK_TYPE = "UPLS" Then
-                work_pos = InStr(LINE_DATA_STR_GC, "C R O S S   R E F E R E N C E   L I S T I N G")
+                work_pos = InStr(LINE_DATA_STR_GC, DF_UPLS_REFER)
 
             End If
 
@@ -1110,10 +1109,10 @@ Label_COMP_NEST_LINE_exit:
 
         Check_comp_nest_lvl.CheckState = initial_Check_comp_nest_lvl_val
 
-        If para_MDB_HTM_PROG = "USE" Then
-            MDB_HTM_USE = "USE"
+        If para_MDB_HTM_PROG = DF_MDB_USE Then
+            MDB_HTM_USE = DF_MDB_USE
         Else
-            MDB_HTM_USE = "NOTUSE"
+            MDB_HTM_USE = DF_MDB_NOTUSE
         End If
 
         If LANG_PRCS_type = "plus_comp" Then
@@ -1151,7 +1150,7 @@ Label_COMP_NEST_LINE_exit:
 
         ' The program-type choice is hidden when types come from the MDB or when a compiler
         ' listing is being edited.
-        If MDB_HTM_USE = "USE" Or LANG_PRCS_type = "plus_comp" Then
+        If MDB_HTM_USE = DF_MDB_USE Or LANG_PRCS_type = "plus_comp" Then
             Frame_prg.Visible = False
         Else
             Frame_prg.Visible = True
@@ -1188,11 +1187,11 @@ Label_COMP_NEST_LINE_exit:
         Dim return_code As Integer
         Dim i As Integer
 
-        Dim file_kaisou As String
+        Dim junk As String
         Dim dot_part As String
         Dim WK_File_UPPER As String
         Dim element_name As String
-        Dim READY_HONSEKI_NO As Short
+        Dim elt_ok As Short
 
         Dim elt_typ As String
         Dim start_pos As Short
@@ -1233,17 +1232,17 @@ Label_COMP_NEST_LINE_exit:
         Dim start_time As Object
         start_time = TimeOfDay
 
-        If MDB_HTM_USE = "USE" Then
+        If MDB_HTM_USE = DF_MDB_USE Then
             File_name_mdb = MDB_NAME
             MDB_IF.Open_file_mdb("")
         End If
         progressval = 0
         Progress_file_cnt = 0
-        For i = 0 To CInt(Fileio_in_cnt - 1)
+        For i = 0 To Fileio_in_cnt - 1
             fm_MSG_EDIT_ERROR = ""
             File_name = Fileio_in_list(i)
 
-            file_kaisou = th.Phase_file_name(File_name, File_name_out, dot_part)
+            junk = th.Phase_file_name(File_name, File_name_out, dot_part)
 
             WK_File_UPPER = UCase(File_name_out)
             dot_part = UCase(dot_part)
@@ -1263,11 +1262,11 @@ Label_COMP_NEST_LINE_exit:
             End If
             start_pos = th.Text_chg(File_name_out, element_name, ".", "/")
 
-            If MDB_HTM_USE = "USE" Then
-                elt_typ = MDB_IF.SQL_sel_by_element(element_name, "other", READY_HONSEKI_NO)
+            If MDB_HTM_USE = DF_MDB_USE Then
+                elt_typ = MDB_IF.SQL_sel_by_element(element_name, "other", elt_ok)
                 ' An unregistered element ends the batch quietly in command mode. Interactively,
                 ' it ends the application.
-                If LANG_PRCS_type = "plus_ext" And READY_HONSEKI_NO = 0 Then
+                If LANG_PRCS_type = "plus_ext" And elt_ok = 0 Then
                     'エレメントがMDBに登録されていない場合
                     MsgBox("*warning ELEMENTがMDBに登録されていません  ELEMENT=" & element_name)
                     If COMMAND_FUNC <> "" Then
@@ -1355,7 +1354,7 @@ Label_COMP_NEST_LINE_exit:
         Next
 
 
-        If MDB_HTM_USE = "USE" Then
+        If MDB_HTM_USE = DF_MDB_USE Then
             dbDatabase.Close()
 
         End If
@@ -1364,7 +1363,7 @@ Label_COMP_NEST_LINE_exit:
         Dim wk_秒 As Object
         Dim wk_delta_分 As Object
         Dim wk_delta_秒 As Object
-        Dim time_period_pending As String
+        Dim time_period_str As String
 
 
         wk_分 = VB6.Format(start_time, "mm")
@@ -1377,18 +1376,18 @@ Label_COMP_NEST_LINE_exit:
 
         processing_time_min = wk_delta_分 - wk_分
         processing_time_sec = wk_delta_秒 - wk_秒
-        time_period_pending = " 処理時間=" & processing_time_min & "分" & processing_time_sec & "秒"
+        time_period_str = " 処理時間=" & processing_time_min & "分" & processing_time_sec & "秒"
 
         ' When the end minute is below the start minute, no time is reported.
         If wk_分 > wk_delta_分 Then
-            time_period_pending = " "
+            time_period_str = " "
         End If
 
-        PrintLine(Filenum_log, "処理エレメント数＝" & CStr(Fileio_in_cnt) & time_period_pending)
+        PrintLine(Filenum_log, "処理エレメント数＝" & CStr(Fileio_in_cnt) & time_period_str)
 
         ' A single file opens its result in the editor or browser instead of showing the message.
         If Fileio_in_cnt <> 1 Then
-            MsgBox("作成終了しました処理エレメント数＝" & CStr(Fileio_in_cnt) & time_period_pending)
+            MsgBox("作成終了しました処理エレメント数＝" & CStr(Fileio_in_cnt) & time_period_str)
         End If
 
         FileClose(Filenum_log)
