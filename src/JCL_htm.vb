@@ -33,11 +33,11 @@ Partial Friend Class JCL_htm
 	''' LA entries, one per ST keyin or run-id. They are filled by LA_1ST_READ and read by the link
 	''' setup and the page writer.
 	''' </summary>
-	Dim fm_List_ST_q_f_e(3000) As String
-	Dim fm_List_DATE(3000) As String
-	Dim fm_List_runid(3000) As String
-    Dim fm_List_ST_OR_RUNID(3000) As String
-    Dim fm_List_about_URL(3000) As String
+	Dim fm_List_ST_q_f_e(DF_List_MAX_cnt) As String
+	Dim fm_List_DATE(DF_List_MAX_cnt) As String
+	Dim fm_List_runid(DF_List_MAX_cnt) As String
+    Dim fm_List_ST_OR_RUNID(DF_List_MAX_cnt) As String
+    Dim fm_List_about_URL(DF_List_MAX_cnt) As String
     Dim fm_List_cnt As Integer
     Dim fm_LA_htm_out_path As String
     Dim fm_htm_folder As String
@@ -67,7 +67,7 @@ Partial Friend Class JCL_htm
         Else
             Option_out_folder.Checked = True
             Check_idx.CheckState = System.Windows.Forms.CheckState.Unchecked
-            If COMMAND_FUNC = "RUNSTREAM" Then
+            If COMMAND_FUNC = DF_CMD_FUNC_JCL Then
                 Select Case JCL_Default_project
                     Case "プロジェクトコードなし"
                         Option_no_default.Checked = True
@@ -81,9 +81,9 @@ Partial Friend Class JCL_htm
                         Option_default_qual.Checked = True
                         Text_QUAL.Text = JCL_Default_project
                 End Select
-            ElseIf COMMAND_FUNC = "LAONLY" Then
+            ElseIf COMMAND_FUNC = DF_CMD_FUNC_LAonly Then
                 Option_LA.Checked = True
-            ElseIf COMMAND_FUNC = "LATOO" Then
+            ElseIf COMMAND_FUNC = DF_CMD_FUNC_LAtoo Then
                 Option_LA_and_rslt.Checked = True
                 Check_idx.CheckState = System.Windows.Forms.CheckState.Checked
                 Check_LA_about_link.CheckState = System.Windows.Forms.CheckState.Checked
@@ -103,7 +103,7 @@ Partial Friend Class JCL_htm
             menu_out_JCLhtm.Visible = False
             '
             SSTab1.SelectedIndex = 1
-            color_active_tab = 4
+            color_active_tab = df_color_JCL_RSLT_idx
             '
             If MDB_NAME <> "" Then
                 MDB_HTM_USE = "USE"
@@ -118,10 +118,10 @@ Partial Friend Class JCL_htm
             menu_out_JCLhtm.Visible = True
             '
             SSTab1.SelectedIndex = 0
-            color_active_tab = 3
+            color_active_tab = df_color_JCL_idx
         End If
         '
-        If (COMMAND_FUNC = "RUNSTREAMRSLT") Then
+        If COMMAND_FUNC = DF_CMD_FUNC_JCLrslt Then
             If MDB_NAME <> "" Then
                 MDB_HTM_USE = "USE"
                 Check_mdl_cnv.Visible = True
@@ -135,9 +135,9 @@ Partial Friend Class JCL_htm
         Dim WK_PICK_F_NAME As String
         Dim WK_PICK_FOLDER_NAME As String
 
-        ' Format 15 is the file-drop list. Only the first dropped item is used, and it must be a
+        ' DF_vbCFFiles is the file-drop list. Only the first dropped item is used, and it must be a
         ' folder.
-        If Data.GetFormat(CShort(15)) Then
+        If Data.GetFormat(DF_vbCFFiles) Then
 
             WK_F_PATH = Data.Files(1)
 
@@ -258,7 +258,7 @@ Partial Friend Class JCL_htm
         Dim wk_element_type As String
         Dim wk_file_name_with_period As String
         Dim wk_ret As Integer
-        Dim IDX_TXT As String
+        Dim IDX_TXT As Short
         Dim MDB_USE_FLG As Short = 0
         Reload_Color_ini_para()
         set_Fileio_out_path()
@@ -386,7 +386,7 @@ Partial Friend Class JCL_htm
             ChDrive(My.Application.Info.DirectoryPath)
             ChDir(My.Application.Info.DirectoryPath)
             If Check_idx.CheckState = System.Windows.Forms.CheckState.Checked Then ' index file open
-                IDX_TXT = 4
+                IDX_TXT = df_color_JCL_RSLT_idx
                 ' This closes an index handle left open by an earlier run before the number is
                 ' reused.
                 If fm_Filenum_list_out <> 0 Then FileClose(fm_Filenum_list_out)
@@ -397,7 +397,7 @@ Partial Friend Class JCL_htm
                                                "<HEAD>" & _
                                                "<TITLE>" & "index" & "</TITLE>" & _
                                                "</HEAD>")
-                PrintLine(fm_Filenum_list_out, ("<BODY BGCOLOR=") & th.Double_quotation_add(COLOR_BGCOLOR(IDX_TXT)) & (" TEXT=") & th.Double_quotation_add(COLOR_TEXT(IDX_TXT)) & (" LINK=") & th.Double_quotation_add(COLOR_LINK(IDX_TXT)) & (" VLINK=") & th.Double_quotation_add(COLOR_VLINK(IDX_TXT)) & (" ALINK=") & th.Double_quotation_add(COLOR_ALINK(IDX_TXT)) & (">"))
+                PrintLine(fm_Filenum_list_out, "<BODY BGCOLOR=" & th.Double_quotation_add(COLOR_BGCOLOR(IDX_TXT)) & " TEXT=" & th.Double_quotation_add(COLOR_TEXT(IDX_TXT)) & " LINK=" & th.Double_quotation_add(COLOR_LINK(IDX_TXT)) & " VLINK=" & th.Double_quotation_add(COLOR_VLINK(IDX_TXT)) & " ALINK=" & th.Double_quotation_add(COLOR_ALINK(IDX_TXT)) & ">")
 
             End If
             If Check_mdl_cnv.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -558,23 +558,24 @@ FINISHED:
         End If
     End Sub
     Private Function JCL_by_1file(ByRef IN_FILE As String) As Integer
-        Dim cls_tngetu_hdr_chk As Boolean
+        Dim hdr_anchor_flg As Boolean
         Dim wk_hdr_found As Boolean
         Dim IDX_TXT As Short
-        ' Colour set 4 is used for results and 3 for job-control scripts. The LA pages use set 5.
+        ' The result colour set is used for results and the RUNSTREAM set for job-control scripts.
+        ' The LA pages use the LA set.
         If LANG_PRCS_type = "jcl_rslt" Then
-            IDX_TXT = 4
+            IDX_TXT = df_color_JCL_RSLT_idx
         Else
-            IDX_TXT = 3
+            IDX_TXT = df_color_JCL_idx
         End If
         Dim WK_CSS As String
-        WK_CSS = " href='" & CSS_PATH & "plgeditRUN.css'"
+        WK_CSS = " href='" & CSS_PATH & DF_CSS_FNAME_RUN & "'"
         PrintLine(fm_Filenum_out, "<HTML>" & _
                                "<HEAD>" & _
                                "<link rel=stylesheet type='text/css' " & WK_CSS & ">")
         PrintLine(fm_Filenum_out, "<TITLE>" & fm_File_name_out & "</TITLE>")
         PrintLine(fm_Filenum_out, "<meta http-equiv='Content-Type' content='text/html' charset='Shift_JIS'></HEAD>")
-        PrintLine(fm_Filenum_out, ("<BODY BGCOLOR=") & th.Double_quotation_add(COLOR_BGCOLOR(IDX_TXT)) & (" TEXT=") & th.Double_quotation_add(COLOR_TEXT(IDX_TXT)) & (" LINK=") & th.Double_quotation_add(COLOR_LINK(IDX_TXT)) & (" VLINK=") & th.Double_quotation_add(COLOR_VLINK(IDX_TXT)) & (" ALINK=") & th.Double_quotation_add(COLOR_ALINK(IDX_TXT)) & ("><PRE>"))
+        PrintLine(fm_Filenum_out, "<BODY BGCOLOR=" & th.Double_quotation_add(COLOR_BGCOLOR(IDX_TXT)) & " TEXT=" & th.Double_quotation_add(COLOR_TEXT(IDX_TXT)) & " LINK=" & th.Double_quotation_add(COLOR_LINK(IDX_TXT)) & " VLINK=" & th.Double_quotation_add(COLOR_VLINK(IDX_TXT)) & " ALINK=" & th.Double_quotation_add(COLOR_ALINK(IDX_TXT)) & "><PRE>")
 
         Dim wk_cmdstr As String
         Dim x As Integer
@@ -582,8 +583,8 @@ FINISHED:
         Dim i As Short
         Dim wk_cnt As Short
         Dim set_cnt As Short ' 方言取り込みカウント
-        Dim WK_old_syohin_kosuu As String
-        Dim WK_new_syohin_mei As String
+        Dim wk_USE_LEFT As String
+        Dim wk_USE_RIGHT As String
         Dim wk_color_tani As String
         Dim wk_old_str As String
         Dim WK_cls2200_edit_PROJ_DIR As String
@@ -619,14 +620,14 @@ FINISHED:
         wk_hdr_line_cnt = 0
         Do Until EOF(Filenum)
             wk_revstr = LineInput(Filenum)
-            cls_tngetu_hdr_chk = False
+            hdr_anchor_flg = False
             ' Header detection and module conversion run before HTML escaping, so text inserted
             ' from the database is escaped along with the line.
             wk_hdr_found = HDR_JUDGE(wk_revstr, wk_1line_KEEP)
             If wk_hdr_found = True Then
                 wk_revstr = wk_1line_KEEP
                 If TRACE_HDR_A_NAME <> "" Then
-                    cls_tngetu_hdr_chk = True
+                    hdr_anchor_flg = True
                     wk_hdr_A_NAME_cnt = wk_hdr_A_NAME_cnt + 1
 
                 End If
@@ -716,10 +717,10 @@ FINISHED:
                     '
                     fm_QUAL = cls2200.TANKA_QUAL_PHASE(wk_1line_ucase)
                 Case "@USE"
-                    i = cls2200.TANKA_USE_PHASE(wk_1line_ucase, WK_old_syohin_kosuu, WK_new_syohin_mei)
+                    i = cls2200.TANKA_USE_PHASE(wk_1line_ucase, wk_USE_LEFT, wk_USE_RIGHT)
                     If i = 0 Then
-                        fm_USE_LEFT(fm_USE_CNT) = WK_old_syohin_kosuu
-                        i = cls2200.U2200_FILE_PHASE(WK_new_syohin_mei, wk_F_QUAL, wk_F_pika, wk_F_NAME)
+                        fm_USE_LEFT(fm_USE_CNT) = wk_USE_LEFT
+                        i = cls2200.U2200_FILE_PHASE(wk_USE_RIGHT, wk_F_QUAL, wk_F_pika, wk_F_NAME)
                         fm_USE_RIGHT(fm_USE_CNT) = FILE2200_NAME(wk_F_QUAL, wk_F_pika, wk_F_NAME)
                         fm_USE_CNT = fm_USE_CNT + 1
                     End If
@@ -793,7 +794,7 @@ BY_PASS_2200:
 NEXT_LINE:
             ' The header anchor is added after colouring. The counter only advances when
             ' TRACE_HDR_A_NAME is set.
-            If cls_tngetu_hdr_chk = True Then
+            If hdr_anchor_flg = True Then
                 Call A_NAME_SET(wk_revstr, wk_hdr_A_NAME_cnt)
             End If
 
@@ -807,7 +808,7 @@ NEXT_LINE:
         Dim WK_ELEMENT_TYPE As String
         Dim WK_RET As String
         WK_RET = th.Phase_file_name(fm_LA_FILE, WK_F_NAME, WK_ELEMENT_TYPE)
-        WK_ELEMENT_TYPE = UCase((WK_ELEMENT_TYPE))
+        WK_ELEMENT_TYPE = UCase(WK_ELEMENT_TYPE)
 
         If WK_ELEMENT_TYPE = "HTM" Or WK_ELEMENT_TYPE = "HTML" Then
             Call MsgBox("HTMファイルを入力として選択できません ")
@@ -956,13 +957,13 @@ NEXT_LINE:
                 End
             End If
         Loop
-        FileClose((Filenum))
+        FileClose(Filenum)
     End Function
     Public Function LA_BY_1FILE() As Short
         Dim x As Integer
         Dim WK_RET As String
-        Dim IDX_TXT As String
-        IDX_TXT = 5
+        Dim IDX_TXT As Short
+        IDX_TXT = df_color_LA_idx
         Dim wk_HMS As String
         Dim wk_start_col As Short
         Dim wk_runid_kaishi_pos As String
@@ -1015,18 +1016,18 @@ NEXT_LINE:
         FileOpen(fm_Filenum_out, fm_LA_htm_out_path & "\" & fm_File_name_out, OpenMode.Output)
 
         Dim WK_CSS As String
-        WK_CSS = " href='" & CSS_PATH & "plgeditLA.css'"
+        WK_CSS = " href='" & CSS_PATH & DF_CSS_FNAME_LA & "'"
         PrintLine(fm_Filenum_out, "<HTML>" & _
                                        "<HEAD>" & _
                                        "<link rel=stylesheet type='text/css' " & WK_CSS & ">")
         PrintLine(fm_Filenum_out, "<TITLE>" & fm_File_name_out & "</TITLE>")
         PrintLine(fm_Filenum_out, "<meta http-equiv='Content-Type' content='text/html' charset='Shift_JIS'></HEAD>")
-        PrintLine(fm_Filenum_out, ("<BODY BGCOLOR=") & th.Double_quotation_add(COLOR_BGCOLOR(IDX_TXT)) & (" TEXT=") & th.Double_quotation_add(COLOR_TEXT(IDX_TXT)) & (" LINK=") & th.Double_quotation_add(COLOR_LINK(IDX_TXT)) & (" VLINK=") & th.Double_quotation_add(COLOR_VLINK(IDX_TXT)) & (" ALINK=") & th.Double_quotation_add(COLOR_ALINK(IDX_TXT)) & ("><PRE>"))
+        PrintLine(fm_Filenum_out, "<BODY BGCOLOR=" & th.Double_quotation_add(COLOR_BGCOLOR(IDX_TXT)) & " TEXT=" & th.Double_quotation_add(COLOR_TEXT(IDX_TXT)) & " LINK=" & th.Double_quotation_add(COLOR_LINK(IDX_TXT)) & " VLINK=" & th.Double_quotation_add(COLOR_VLINK(IDX_TXT)) & " ALINK=" & th.Double_quotation_add(COLOR_ALINK(IDX_TXT)) & "><PRE>")
 
         fm_Filenum_list_out = FreeFile()
         FileOpen(fm_Filenum_list_out, fm_LA_htm_out_path & "\" & fm_LA_IDX_FILE2, OpenMode.Output)
         PrintLine(fm_Filenum_list_out, "<HTML><HEAD><TITLE>" & "LA index" & "</TITLE></HEAD>")
-        PrintLine(fm_Filenum_list_out, ("<BODY BGCOLOR=") & th.Double_quotation_add(COLOR_BGCOLOR(IDX_TXT)) & (" TEXT=") & th.Double_quotation_add(COLOR_TEXT(IDX_TXT)) & (" LINK=") & th.Double_quotation_add(COLOR_LINK(IDX_TXT)) & (" VLINK=") & th.Double_quotation_add(COLOR_VLINK(IDX_TXT)) & (" ALINK=") & th.Double_quotation_add(COLOR_ALINK(IDX_TXT)) & ("><PRE>"))
+        PrintLine(fm_Filenum_list_out, "<BODY BGCOLOR=" & th.Double_quotation_add(COLOR_BGCOLOR(IDX_TXT)) & " TEXT=" & th.Double_quotation_add(COLOR_TEXT(IDX_TXT)) & " LINK=" & th.Double_quotation_add(COLOR_LINK(IDX_TXT)) & " VLINK=" & th.Double_quotation_add(COLOR_VLINK(IDX_TXT)) & " ALINK=" & th.Double_quotation_add(COLOR_ALINK(IDX_TXT)) & "><PRE>")
         Dim wk_style As String
         wk_style = " STYLE=" & th.Double_quotation_add("text-decoration:none;")
         For x = 0 To fm_List_cnt - 1
@@ -1215,7 +1216,7 @@ NEXT_1LINE:
             PrintLine(fm_Filenum_out, wk_1line_revstr)
 
         Loop
-        FileClose((Filenum))
+        FileClose(Filenum)
         FileClose(fm_Filenum_out)
     End Function
     Public Sub LA_ABOUT_LINK_SETUP()
@@ -1243,9 +1244,9 @@ NEXT_1LINE:
                     ' The argument order here puts the base name into fm_File_name_out and the
                     ' extension into WK_F_NAME.
                     WK_RET = th.Phase_file_name(File_name, fm_File_name_out, WK_F_NAME)
-                    fm_File_name_out = UCase((fm_File_name_out))
+                    fm_File_name_out = UCase(fm_File_name_out)
 
-                    WK_F_NAME = UCase((WK_F_NAME))
+                    WK_F_NAME = UCase(WK_F_NAME)
                     If WK_F_NAME = "HTM" Or WK_F_NAME = "HTML" Then
                         GoTo BY_PASS
                     End If
