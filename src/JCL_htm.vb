@@ -1252,7 +1252,7 @@ NEXT_1LINE:
                     End If
 
                     ' The trailing blank means a run-id at the very end of the name is followed by
-                    ' a space. The character check at 1930 then has something to test.
+                    ' a space. The character check below then has something to test.
                     fm_File_name_out = fm_File_name_out & Chr(32)
                     wk_moji_under_link = fm_List_runid(INP_NO)
 
@@ -1299,16 +1299,16 @@ BY_PASS:
             ' position is a column number where the text must start.
             If TRACE_HDR_STRING_pos(set_idx) = "FREE" Then
                 ' free placeの場合
-                i = InStr((inp_str), (TRACE_HDR_STRING(set_idx)))
+                i = InStr(inp_str, TRACE_HDR_STRING(set_idx))
                 If i <> 0 Then
                     HDR_JUDGE = True
                     Exit For
                 End If
 
             Else
-                WK_pos1 = (TRACE_HDR_STRING_pos(set_idx))
+                WK_pos1 = TRACE_HDR_STRING_pos(set_idx)
                 '対象文字列存在チェック
-                If Mid$(inp_str, WK_pos1, Len(TRACE_HDR_STRING(set_idx))) = (TRACE_HDR_STRING(set_idx)) Then
+                If Mid$(inp_str, WK_pos1, Len(TRACE_HDR_STRING(set_idx))) = TRACE_HDR_STRING(set_idx) Then
                     HDR_JUDGE = True
                     Exit For
 
@@ -1387,8 +1387,8 @@ BY_PASS:
         '***** TRACE ID :PEPMR51C      ** POST  *    STOCK  DIFFERENCE FILE DEV. **XIS-QR5
         Dim WK_1LN As String
         Dim WK_RET As Short
-        Dim WK_to As String
-        Dim WK_from As String
+        Dim WK_srch As String
+        Dim WK_repl As String
         Dim WK_mdb_ele As String
         Dim wk_kekka As String
         Dim WK_setidx As Short
@@ -1417,15 +1417,14 @@ BY_PASS:
                 For IDX_LOOP = 1 To 2
                     wk_kekka = MDB_IF.SQL_sel_by_export(WK_MOJI, WK_mdb_ele)
                     If wk_kekka <> "" Then
-                        ' WK_to is the text searched for and WK_from is its replacement.
-                        WK_to = WK_MOJI
-                        WK_from = WK_MOJI & "(" & wk_kekka & ")"
-                        WK_RET = th.Text_chg_1cnt(WK_1LN, WK_moto_string, WK_to, WK_from)
+                        WK_srch = WK_MOJI
+                        WK_repl = WK_MOJI & "(" & wk_kekka & ")"
+                        WK_RET = th.Text_chg_1cnt(WK_1LN, WK_moto_string, WK_srch, WK_repl)
                         WK_1LN = WK_moto_string
                         ' WK_CNT is the number of characters inserted by the first replacement. It
                         ' moves the second field's column. For example, "PEPMR31B" becoming
                         ' "PEPMR31B(xyz)" adds 5, so column 53 becomes 58.
-                        WK_CNT = Len(WK_from) - Len(WK_to)
+                        WK_CNT = Len(WK_repl) - Len(WK_srch)
                         Exit For
                     Else
                         If Mid$(WK_MOJI, 1, 2) = "RA" Then
@@ -1451,9 +1450,9 @@ BY_PASS:
             For IDX_LOOP = 1 To 2
                 wk_kekka = MDB_IF.SQL_sel_by_export(WK_MOJI, WK_mdb_ele)
                 If wk_kekka <> "" Then
-                    WK_to = WK_MOJI
-                    WK_from = WK_MOJI & "(" & wk_kekka & ")"
-                    WK_RET = th.Text_chg_1cnt(WK_1LN, WK_moto_string, WK_to, WK_from)
+                    WK_srch = WK_MOJI
+                    WK_repl = WK_MOJI & "(" & wk_kekka & ")"
+                    WK_RET = th.Text_chg_1cnt(WK_1LN, WK_moto_string, WK_srch, WK_repl)
                     WK_1LN = WK_moto_string
                     Exit For
                 Else
