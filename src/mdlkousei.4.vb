@@ -7,19 +7,19 @@ Partial Friend Class mdlkousei
 	''' return, so lines after the bad one are never read.
 	''' </summary>
 	Public Sub get_option()
-		Dim Resultio5 As String
+		Dim info_dir As String
 		Dim a As String
 		Dim b As String
 		Dim c As String
-		Dim filenum2 As Short
-		Dim para_para_cnt As Short
+		Dim pick_pos As Short
+		Dim key_pos As Short
 		
 		
 		' Any runtime error below jumps to L1, which shows a message and ends the whole process.
 		' This includes a non-numeric or out-of-range value passed to CShort or CInt, or more
 		' entries than an array holds.
 		On Error GoTo L1
-		CSS_PATH = "file:///c:/temp/"
+		CSS_PATH = DF_CSS_Default_PATH
 		' Lists and flags are reset here so that a second call rebuilds them from the file instead
 		' of appending to the previous load.
 		DEL_IMPORT_MDL_cnt = 0
@@ -48,8 +48,8 @@ Partial Friend Class mdlkousei
 		
 		' Dir returns an empty string when the file does not exist. In that case a default file is
 		' written and then read back by the loop below.
-		Resultio5 = Dir(File_name_info)
-		If Resultio5 = "" Then
+		info_dir = Dir(File_name_info)
+		If info_dir = "" Then
 			Filenum_info = FreeFile
 			FileOpen(Filenum_info, File_name_info, OpenMode.Output)
 			' Each default line has the form KEY=value, then " . " and a note. Lines whose first
@@ -70,7 +70,6 @@ Partial Friend Class mdlkousei
 		MSG_PARA_CNT = 0
 		MSGID_PARA_CNT = 0
 		
-		'UPGRADE_WARNING: オブジェクト menu_color_htm.Visible の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
 		menu_color_htm.Visible = False
 		
 		MDB_MAKE_EXTERNAL_flg = False
@@ -90,15 +89,15 @@ Partial Friend Class mdlkousei
 				' Adding " ." ensures the " ." value terminator is present even on lines with no
 				' trailing note.
 				para2 = Trim(para2) & " ."
-				para_para_cnt = 1
+				key_pos = 1
 				Dim para1 As String
 				Dim para_para As String
-				para1 = th.Text_pick(para2, "=", para_para_cnt)
+				para1 = th.Text_pick(para2, "=", key_pos)
 				para1 = Trim(para1)
 				' Keys are matched in upper case. para_para is the upper-cased value, while para
 				' keeps the original case. Paths and names taken from para keep their case.
 				para1 = UCase(para1)
-				para_para = th.Text_pick(para2, " .", para_para_cnt)
+				para_para = th.Text_pick(para2, " .", key_pos)
 				Dim para As String
 				para = Trim(para_para)
 				para_para = UCase(para)
@@ -162,14 +161,13 @@ Partial Friend Class mdlkousei
 					
 				Case "BRAUZA"
 					BRAUZA = para_para
-				Case "HTTP-ABS-PATH"
-					' Multi-field entries reset filenum2 to 1 and share it across the Text_pick
+				Case DF_http_ABS_Path
+					' Multi-field entries reset pick_pos to 1 and share it across the Text_pick
 					' calls below. The "," appended after the last field lets that field be read
 					' with the same delimiter.
-					filenum2 = 1
+					pick_pos = 1
 					para = para & ","
-					'UPGRADE_WARNING: 配列 http_ABS_Path_lvl の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					http_ABS_Path_lvl(http_ABS_Path_cnt) = th.Text_pick(para, ",", filenum2)
+					http_ABS_Path_lvl(http_ABS_Path_cnt) = th.Text_pick(para, ",", pick_pos)
 					If http_ABS_Path_lvl(http_ABS_Path_cnt) = "" Then
 						' Both fields (level, path) are required. An empty one stops loading with
 						' PROG_ERR = 1.
@@ -177,8 +175,7 @@ Partial Friend Class mdlkousei
 						PROG_ERR = 1
 						Exit Sub
 					Else
-						'UPGRADE_WARNING: 配列 http_ABS_Path の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-						http_ABS_Path(http_ABS_Path_cnt) = th.Text_pick(para, ",", filenum2)
+						http_ABS_Path(http_ABS_Path_cnt) = th.Text_pick(para, ",", pick_pos)
 						If http_ABS_Path(http_ABS_Path_cnt) = "" Then
 							MsgBox("para error: field2; missing   " & a)
 							PROG_ERR = 1
@@ -194,7 +191,6 @@ Partial Friend Class mdlkousei
 					http_Another_Path = para
 					
 				Case "PRODUCT"
-					'UPGRADE_WARNING: オブジェクト PARA_PRODUCT の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
 					PARA_PRODUCT = para
 				Case "MDB-HTM-COBOL"
 					para_MDB_HTM_COBOL = para_para
@@ -216,37 +212,33 @@ Partial Friend Class mdlkousei
 					' The format is five comma-separated fields, and the third must be exactly
 					' BEF. Because the value is upper-cased first, "bef" is also accepted.
 					' Example: MSGID=E1,D1,BEF,K1,X1.
-					filenum2 = 1
+					pick_pos = 1
 					para_para = para_para & ","
-					'UPGRADE_WARNING: 配列 MSGID_PARA_ELT の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					MSGID_PARA_ELT(MSGID_PARA_CNT) = th.Text_pick(para_para, ",", filenum2)
+					MSGID_PARA_ELT(MSGID_PARA_CNT) = th.Text_pick(para_para, ",", pick_pos)
 					If MSGID_PARA_ELT(MSGID_PARA_CNT) = "" Then
 						MsgBox("para error: field1  " & a)
 						PROG_ERR = 1
 						Exit Sub
 					End If
-					'UPGRADE_WARNING: 配列 MSGID_PARA_DEFINE の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					MSGID_PARA_DEFINE(MSGID_PARA_CNT) = th.Text_pick(para_para, ",", filenum2)
+					MSGID_PARA_DEFINE(MSGID_PARA_CNT) = th.Text_pick(para_para, ",", pick_pos)
 					If MSGID_PARA_DEFINE(MSGID_PARA_CNT) = "" Then
 						MsgBox("para error: field2 " & a)
 						PROG_ERR = 1
 						Exit Sub
 					End If
-					b = th.Text_pick(para_para, ",", filenum2)
+					b = th.Text_pick(para_para, ",", pick_pos)
 					If b <> "BEF" Then
 						MsgBox("para error: field3 " & a)
 						PROG_ERR = 1
 						Exit Sub
 					End If
-					'UPGRADE_WARNING: 配列 MSGID_PARA_KEY の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					MSGID_PARA_KEY(MSGID_PARA_CNT) = th.Text_pick(para_para, ",", filenum2)
+					MSGID_PARA_KEY(MSGID_PARA_CNT) = th.Text_pick(para_para, ",", pick_pos)
 					If MSGID_PARA_KEY(MSGID_PARA_CNT) = "" Then
 						MsgBox("para error: field4 " & a)
 						PROG_ERR = 1
 						Exit Sub
 					End If
-					'UPGRADE_WARNING: 配列 MSGID_PARA_EDIT の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					MSGID_PARA_EDIT(MSGID_PARA_CNT) = th.Text_pick(para_para, ",", filenum2)
+					MSGID_PARA_EDIT(MSGID_PARA_CNT) = th.Text_pick(para_para, ",", pick_pos)
 					If MSGID_PARA_EDIT(MSGID_PARA_CNT) = "" Then
 						MsgBox("para error: field5 " & a)
 						PROG_ERR = 1
@@ -257,24 +249,21 @@ Partial Friend Class mdlkousei
 				Case "MSG"
 					' The format is three required fields: element, search start, and message-id
 					' key.
-					filenum2 = 1
+					pick_pos = 1
 					para_para = para_para & ","
-					'UPGRADE_WARNING: 配列 MSG_PARA_ELT の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					MSG_PARA_ELT(MSG_PARA_CNT) = th.Text_pick(para_para, ",", filenum2)
+					MSG_PARA_ELT(MSG_PARA_CNT) = th.Text_pick(para_para, ",", pick_pos)
 					If MSG_PARA_ELT(MSG_PARA_CNT) = "" Then
 						MsgBox("para error: field1  " & a)
 						PROG_ERR = 1
 						Exit Sub
 					End If
-					'UPGRADE_WARNING: 配列 MSG_PARA_SRCH_START の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					MSG_PARA_SRCH_START(MSG_PARA_CNT) = th.Text_pick(para_para, ",", filenum2)
+					MSG_PARA_SRCH_START(MSG_PARA_CNT) = th.Text_pick(para_para, ",", pick_pos)
 					If MSG_PARA_SRCH_START(MSG_PARA_CNT) = "" Then
 						MsgBox("para error: field2 " & a)
 						PROG_ERR = 1
 						Exit Sub
 					End If
-					'UPGRADE_WARNING: 配列 MSG_PARA_MSGID_KEY の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					MSG_PARA_MSGID_KEY(MSG_PARA_CNT) = th.Text_pick(para_para, ",", filenum2)
+					MSG_PARA_MSGID_KEY(MSG_PARA_CNT) = th.Text_pick(para_para, ",", pick_pos)
 					If MSG_PARA_MSGID_KEY(MSG_PARA_CNT) = "" Then
 						MsgBox("para error: field3 " & a)
 						PROG_ERR = 1
@@ -316,18 +305,16 @@ Partial Friend Class mdlkousei
 					End If
 				Case "OUTF-RUNSTREAM"
 					Fileio_out_path_runstream = para
-				Case "BATCH-MDB-FILE"
-					filenum2 = 1
+				Case DF_BATCH_MDB_FILE
+					pick_pos = 1
 					para = para & ","
-					'UPGRADE_WARNING: 配列 BATCH_MDB_FILE_lvl の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					BATCH_MDB_FILE_lvl(BATCH_MDB_FILE_cnt) = th.Text_pick(para, ",", filenum2)
+					BATCH_MDB_FILE_lvl(BATCH_MDB_FILE_cnt) = th.Text_pick(para, ",", pick_pos)
 					If BATCH_MDB_FILE_lvl(BATCH_MDB_FILE_cnt) = "" Then
 						MsgBox("para error: field1; missing  " & a)
 						PROG_ERR = 1
 						Exit Sub
 					Else
-						'UPGRADE_WARNING: 配列 BATCH_MDB_FILE の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-						BATCH_MDB_FILE(BATCH_MDB_FILE_cnt) = th.Text_pick(para, ",", filenum2)
+						BATCH_MDB_FILE(BATCH_MDB_FILE_cnt) = th.Text_pick(para, ",", pick_pos)
 						If BATCH_MDB_FILE(BATCH_MDB_FILE_cnt) = "" Then
 							MsgBox("para error: field2; missing   " & a)
 							PROG_ERR = 1
@@ -337,20 +324,19 @@ Partial Friend Class mdlkousei
 					
 					BATCH_MDB_FILE_cnt = BATCH_MDB_FILE_cnt + 1
 				Case "CSS"
-					Dim aa As Short
+					Dim bs_pos As Short
 					' InStr returns the position of the backslash, so any nonzero result rejects
 					' the value. CSS_PATH then keeps its earlier value.
-					aa = InStr(para, "\")
-					If aa Then
+					bs_pos = InStr(para, "\")
+					If bs_pos Then
 						MsgBox("CSSパラメタには\マークは使えません。正しい形式: CSS=" & CSS_PATH)
 					Else
 						CSS_PATH = para
 					End If
 				Case "RENAME-ENTRY-TOP-CHR"
-					filenum2 = 1
+					pick_pos = 1
 					para = para & ","
-					'UPGRADE_WARNING: 配列 Rename_ENTRY_TOP_chr_L の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					Rename_ENTRY_TOP_chr_L(Rename_ENTRY_TOP_chr_CNT) = th.Text_pick(para, ",", filenum2)
+					Rename_ENTRY_TOP_chr_L(Rename_ENTRY_TOP_chr_CNT) = th.Text_pick(para, ",", pick_pos)
 					' This is a string comparison on the original-case value. An empty field or a
 					' lowercase letter fails. A longer string starting with A–Y also passes.
 					If Rename_ENTRY_TOP_chr_L(Rename_ENTRY_TOP_chr_CNT) >= "A" And Rename_ENTRY_TOP_chr_L(Rename_ENTRY_TOP_chr_CNT) <= "Z" Then
@@ -359,8 +345,7 @@ Partial Friend Class mdlkousei
 						PROG_ERR = 1
 						Exit Sub
 					End If
-					'UPGRADE_WARNING: 配列 Rename_ENTRY_TOP_chr_R の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					Rename_ENTRY_TOP_chr_R(Rename_ENTRY_TOP_chr_CNT) = th.Text_pick(para, ",", filenum2)
+					Rename_ENTRY_TOP_chr_R(Rename_ENTRY_TOP_chr_CNT) = th.Text_pick(para, ",", pick_pos)
 					If Rename_ENTRY_TOP_chr_R(Rename_ENTRY_TOP_chr_CNT) >= "A" And Rename_ENTRY_TOP_chr_R(Rename_ENTRY_TOP_chr_CNT) <= "Z" Then
 					Else
 						MsgBox("para error: field1; AからZを指定してください  " & a)
@@ -368,18 +353,16 @@ Partial Friend Class mdlkousei
 						Exit Sub
 					End If
 					Rename_ENTRY_TOP_chr_CNT = Rename_ENTRY_TOP_chr_CNT + 1
-				Case "HTTP-EXPORT-PATH"
-					filenum2 = 1
+				Case DF_EXPORT_http_Path
+					pick_pos = 1
 					para = para & ","
-					'UPGRADE_WARNING: 配列 EXPORT_http_Path_lvl の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					EXPORT_http_Path_lvl(EXPORT_http_Path_cnt) = th.Text_pick(para, ",", filenum2)
+					EXPORT_http_Path_lvl(EXPORT_http_Path_cnt) = th.Text_pick(para, ",", pick_pos)
 					If EXPORT_http_Path_lvl(EXPORT_http_Path_cnt) = "" Then
 						MsgBox("para error: field1;  " & a)
 						PROG_ERR = 1
 						Exit Sub
 					Else
-						'UPGRADE_WARNING: 配列 EXPORT_http_Path_PATH の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-						EXPORT_http_Path_PATH(EXPORT_http_Path_cnt) = th.Text_pick(para, ",", filenum2)
+						EXPORT_http_Path_PATH(EXPORT_http_Path_cnt) = th.Text_pick(para, ",", pick_pos)
 						If EXPORT_http_Path_PATH(EXPORT_http_Path_cnt) = "" Then
 							MsgBox("para error: field2 " & a)
 							PROG_ERR = 1
@@ -392,24 +375,19 @@ Partial Friend Class mdlkousei
 						' and any other path gets a trailing "\". For example, C:\out becomes
 						' C:\out\.
 						If Mid(c, 1, 4) = "HTTP" Then
-							'UPGRADE_WARNING: 配列 EXPORT_http_Path_TYPE の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
 							EXPORT_http_Path_TYPE(EXPORT_http_Path_cnt) = "HTTP"
 							If Mid(c, Len(c), 1) <> "/" Then
-								'UPGRADE_WARNING: 配列 EXPORT_http_Path_PATH の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
 								EXPORT_http_Path_PATH(EXPORT_http_Path_cnt) = EXPORT_http_Path_PATH(EXPORT_http_Path_cnt) & "/"
 							End If
 						Else
-							'UPGRADE_WARNING: 配列 EXPORT_http_Path_PATH の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
 							EXPORT_http_Path_TYPE(EXPORT_http_Path_cnt) = ""
 							If Mid(c, Len(c), 1) <> "\" Then
-								'UPGRADE_WARNING: 配列 EXPORT_http_Path_PATH の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
 								EXPORT_http_Path_PATH(EXPORT_http_Path_cnt) = EXPORT_http_Path_PATH(EXPORT_http_Path_cnt) & "\"
 							End If
 						End If
 						
 						
-						'UPGRADE_WARNING: 配列 EXPORT_http_Path_KAKU の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-						EXPORT_http_Path_KAKU(EXPORT_http_Path_cnt) = th.Text_pick(para, ",", filenum2)
+						EXPORT_http_Path_KAKU(EXPORT_http_Path_cnt) = th.Text_pick(para, ",", pick_pos)
 						' The third field (the extension) is required for both path types.
 						If EXPORT_http_Path_KAKU(EXPORT_http_Path_cnt) = "" Then
 							MsgBox("para error: field3; 拡張子が必要です htm/txt/html... " & a)
@@ -423,21 +401,18 @@ Partial Friend Class mdlkousei
 					PARA_UNDER_LINE = para_para
 					
 				Case "OPTION-INITIAL"
-					filenum2 = 1
+					pick_pos = 1
 					para_para = para_para & ","
 					
-					'UPGRADE_WARNING: オブジェクト c の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
-					c = th.Text_pick(para_para, ",", filenum2)
+					c = th.Text_pick(para_para, ",", pick_pos)
 					
-					'UPGRADE_WARNING: オブジェクト c の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
-					'UPGRADE_WARNING: 選択 c の使用により副作用が発生する可能性があります。
 					Select Case c
 						' The second field is converted with CShort. Unknown option names are
 						' reported, but reading continues. ****TBD** is accepted and ignored.
 						Case "CHECK_ABS_PATH"
-							initial_Check_ABS_path_val = CShort(th.Text_pick(para_para, ",", filenum2))
+							initial_Check_ABS_path_val = CShort(th.Text_pick(para_para, ",", pick_pos))
 						Case "CHECK_COMP_NEST_LVL"
-							initial_Check_comp_nest_lvl_val = CShort(th.Text_pick(para_para, ",", filenum2))
+							initial_Check_comp_nest_lvl_val = CShort(th.Text_pick(para_para, ",", pick_pos))
 						Case "****TBD**"
 						Case Else
 							MsgBox("OPTION-INITIALのパラメタが未登録です " & a)
@@ -451,18 +426,15 @@ Partial Friend Class mdlkousei
 						Exit Sub
 					End If
 					
-					filenum2 = 1
+					pick_pos = 1
 					para = para & ","
-					'UPGRADE_WARNING: 配列 TRACE_HDR_STRING の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-					TRACE_HDR_STRING(TRACE_HDR_STRING_cnt) = th.Text_pick(para, ",", filenum2)
+					TRACE_HDR_STRING(TRACE_HDR_STRING_cnt) = th.Text_pick(para, ",", pick_pos)
 					If TRACE_HDR_STRING(TRACE_HDR_STRING_cnt) = "" Then
 						MsgBox("para error: field1; error  " & a)
 						PROG_ERR = 1
 						Exit Sub
 					Else
-						'UPGRADE_WARNING: 配列 TRACE_HDR_STRING_pos の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
-						TRACE_HDR_STRING_pos(TRACE_HDR_STRING_cnt) = th.Text_pick(para, ",", filenum2)
-						'UPGRADE_WARNING: 配列 TRACE_HDR_STRING_pos の下限が 1 から 0 に変更されました。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-AEC8-475D-87EC-9AD4CFCC1078"' をクリックしてください。
+						TRACE_HDR_STRING_pos(TRACE_HDR_STRING_cnt) = th.Text_pick(para, ",", pick_pos)
 						If TRACE_HDR_STRING_pos(TRACE_HDR_STRING_cnt) = "" Or TRACE_HDR_STRING_pos(TRACE_HDR_STRING_cnt) = "0" Then
 							MsgBox("para error: field2; error   " & a)
 							PROG_ERR = 1
@@ -476,8 +448,6 @@ Partial Friend Class mdlkousei
 					TRACE_HDR_A_NAME = para
 					
 				Case "VISIBLE"
-					'UPGRADE_WARNING: オブジェクト para_para の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
-					'UPGRADE_WARNING: 選択 para_para の使用により副作用が発生する可能性があります。
 					Select Case para_para
 						' A VISIBLE line can only show a control, never hide it. Unknown names are
 						' silently ignored.
@@ -500,10 +470,8 @@ Partial Friend Class mdlkousei
 						Case "COMMAND_MSGREG"
 							Command_MSGREG.Visible = True
 						Case "FRAME_REF_MSG"
-							'UPGRADE_WARNING: オブジェクト PARA_Frame_REF_MSG の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
 							PARA_Frame_REF_MSG = True
 						Case "MENU_COLOR"
-							'UPGRADE_WARNING: オブジェクト menu_color_htm.Visible の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
 							menu_color_htm.Visible = True
 						Case "FRAME_VB"
 							Frame_vb.Visible = True
@@ -529,10 +497,8 @@ Partial Friend Class mdlkousei
 		' The values are compared after upper-casing, so "use" also matches. When either one is
 		' set, MDB creation is forced on and its checkbox is hidden, so the user cannot turn it
 		' off.
-		If para_MDB_HTM_PROG = "USE" Or para_MDB_HTM_COBOL = "USE" Then
-			'UPGRADE_WARNING: オブジェクト Check_make_mdb.Value の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
+		If para_MDB_HTM_PROG = DF_MDB_USE Or para_MDB_HTM_COBOL = DF_MDB_USE Then
 			Check_make_mdb.CheckState = System.Windows.Forms.CheckState.Checked
-			'UPGRADE_WARNING: オブジェクト Check_make_mdb.Visible の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
 			Check_make_mdb.Visible = False
 			Frame_mdb_file.Visible = True
 		End If
