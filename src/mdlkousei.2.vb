@@ -7,10 +7,10 @@ Partial Class mdlkousei
 
     Function VB_sub_SF(ByRef IN_FILE As String, ByRef WK_FILE As String, ByRef WK_KAKU As String) As String
 
-        Dim WK_bskname As String
-        Dim WK_Find_flg As Short
-        Dim WK_find_flg2 As String
-        Dim varset As Integer ' variable name cnt
+        Dim proc_name As String
+        Dim event_flg As Short
+        Dim pubpri As String
+        Dim proc_idx As Integer
         Dim cnt As Integer ' cnt
         Dim rec As String
 
@@ -35,18 +35,18 @@ Partial Class mdlkousei
             ' Both passes add the same trailing space, so they parse identical text.
             rec = rec & " "
 
-            WK_bskname = clsVbrd.get_VBsubfunc_name("read", rec, IN_FILE, WK_find_flg2, WK_Find_flg, varset)
+            proc_name = clsVbrd.get_VBsubfunc_name("read", rec, IN_FILE, pubpri, event_flg, proc_idx)
 
-            If WK_bskname <> "" Then
+            If proc_name <> "" Then
                 ' A new header flushes the previous procedure, but only when it has calls;
                 ' procedures without calls get no update.
                 If Export_name <> "" And Import_cnt <> 0 Then
                     Export_name_cnt = 1
-                    Element_type = WK_find_flg2
+                    Element_type = pubpri
                     Update_mdb_by_eltexp("")
                     Import_cnt = 0
                 End If
-                Export_name = WK_bskname
+                Export_name = proc_name
             Else
                 Dim impname As String = clsVbrd.get_VBleaf_subfunc_name(rec, IN_FILE)
                 If impname <> "" And impname <> Export_name Then
@@ -62,7 +62,7 @@ Partial Class mdlkousei
         ' Flushes the last procedure in the file, under the same rule.
         If Export_name <> "" And Import_cnt <> 0 Then
             Export_name_cnt = 1
-            Element_type = WK_find_flg2
+            Element_type = pubpri
             Update_mdb_by_eltexp("")
         End If
 
@@ -72,11 +72,11 @@ Partial Class mdlkousei
 
     Sub VB_mdb_make()
 
-        Dim WK_bskname As String
+        Dim junk As String
 
         Dim I As Integer
         Dim WK_sf As String
-        Dim WALK_tmp_file, WK_kaku As String
+        Dim base_name, WK_kaku As String
 
         Dim fld_value As String
         clsVbrd.root_SubFunc_cnt = 0
@@ -86,11 +86,11 @@ Partial Class mdlkousei
 
         For I = 0 To Fileio_in_cnt - 1
 
-            WK_bskname = th.Phase_file_name(Fileio_in_list(I), WALK_tmp_file, WK_kaku)
+            junk = th.Phase_file_name(Fileio_in_list(I), base_name, WK_kaku)
             WK_kaku = LCase(WK_kaku)
             ' Only .frm, .bas and .cls files are read; the extension is compared in lower case.
             If WK_kaku = "frm" Or WK_kaku = "bas" Or WK_kaku = "cls" Then
-                WK_sf = VB_root_SF(Fileio_in_list(I), WALK_tmp_file, WK_kaku)
+                WK_sf = VB_root_SF(Fileio_in_list(I), base_name, WK_kaku)
             End If
 
         Next
@@ -101,10 +101,10 @@ Partial Class mdlkousei
         ' written.
         For I = 0 To Fileio_in_cnt - 1
 
-            WK_bskname = th.Phase_file_name(Fileio_in_list(I), WALK_tmp_file, WK_kaku)
+            junk = th.Phase_file_name(Fileio_in_list(I), base_name, WK_kaku)
             WK_kaku = LCase(WK_kaku)
             If WK_kaku = "frm" Or WK_kaku = "bas" Or WK_kaku = "cls" Then
-                WK_sf = VB_sub_SF(Fileio_in_list(I), WALK_tmp_file, WK_kaku)
+                WK_sf = VB_sub_SF(Fileio_in_list(I), base_name, WK_kaku)
             End If
 
         Next
@@ -113,10 +113,10 @@ Partial Class mdlkousei
 
     Function VB_root_SF(ByRef IN_FILE As String, ByRef WK_FILE As String, ByRef WK_KAKU As String) As String
 
-        Dim WK_bskname As String
-        Dim WK_Find_flg As Short
-        Dim WK_find_flg2 As String
-        Dim varset As Integer ' variable name cnt
+        Dim proc_name As String
+        Dim event_flg As Short
+        Dim pubpri As String
+        Dim proc_idx As Integer
 
         Dim cnt As Integer ' cnt
         Dim rec As String
@@ -150,19 +150,19 @@ Partial Class mdlkousei
             rec = rec & " "
             cnt = cnt + 1
 
-            WK_bskname = clsVbrd.get_VBsubfunc_name("make", rec, IN_FILE, WK_find_flg2, WK_Find_flg, varset)
+            proc_name = clsVbrd.get_VBsubfunc_name("make", rec, IN_FILE, pubpri, event_flg, proc_idx)
 
 
-            If WK_bskname <> "" Then
+            If proc_name <> "" Then
 
-                Export_name = Trim(WK_bskname)
-                Element_type = WK_find_flg2
+                Export_name = Trim(proc_name)
+                Element_type = pubpri
                 Export_name_cnt = 1
                 Import_cnt = 0
                 ' Each procedure is inserted with no calls; VB_sub_SF records the calls in the
                 ' second pass.
                 Insert_mdb()
-                PrintLine(Filenum_log, "vb_root_SF: procedure=" & WK_bskname)
+                PrintLine(Filenum_log, "vb_root_SF: procedure=" & proc_name)
 
             End If
 
@@ -175,12 +175,12 @@ Partial Class mdlkousei
     Sub xqt_plus_int_mdb()
 
         Dim J As Integer
-        Dim wk_imp_s As String
+        Dim task_type_wk As String
 
-        Dim keisei As String
+        Dim call_name As String
         Element_EMBM = ""
 
-        Dim end_cnt As Short
+        Dim find_pos As Short
 
         Dim J2 As Integer
         Dim GET_rcd As String
@@ -190,34 +190,34 @@ Partial Class mdlkousei
         Dim exp_proc_name As String
         Dim IMP_LINE_cnt As Integer = 0
 
-        Dim revers_interface As Short
-        Dim line_type, start_column As Short
+        Dim call_pos As Short
+        Dim task_found, start_column As Short
         Dim procedure_name As String
-        Dim trsk_paragraph_rec As String
+        Dim raw_line As String
         Dim LINE_cnt As Integer
-        Dim wk_IN_line_type As Short
+        Dim semicolon_pos As Short
         Dim chk_cnt As Integer
         ' 輸入内部・・・・・
 
-        Dim trsk_paragraph_rec0 As String
+        Dim prev_raw_line As String
 
         exp_proc_name = ""
         LINE_cnt = 0
-        trsk_paragraph_rec = ""
+        raw_line = ""
 
         Do Until EOF(Filenum)
 
-            trsk_paragraph_rec0 = trsk_paragraph_rec
+            prev_raw_line = raw_line
             GET_rcd = LineInput(Filenum)
-            trsk_paragraph_rec = GET_rcd
+            raw_line = GET_rcd
 
             GET_rcd = UCase(GET_rcd)
             LINE_cnt = LINE_cnt + 1
-            wk_imp_s = cls2200.TASK_TYPE_set(GET_rcd, line_type, trsk_paragraph_rec0)
-            If line_type = 1 Then
+            task_type_wk = cls2200.TASK_TYPE_set(GET_rcd, task_found, prev_raw_line)
+            If task_found = 1 Then
                 start_column = cls2200.GET_Start_Column()
 
-                If wk_imp_s = "UPLS" Then ' EOF
+                If task_type_wk = "UPLS" Then ' EOF
                     Exit Do
                 End If
             End If
@@ -227,28 +227,28 @@ Partial Class mdlkousei
 
                 PrintLine(Filenum_log, "procedure=" & procedure_name)
 
-                wk_IN_line_type = 0
+                semicolon_pos = 0
                 J2 = 0
                 ' A procedure header may span lines: up to 21 lines (J2 0 to 20) are scanned for
                 ' the terminating ";". EXPORTED and IMPORTED are noted on any of them. LINE_cnt
                 ' keeps counting here so it stays the absolute line number used for the skip
                 ' below.
                 Do
-                    end_cnt = 1
-                    If th.Text_find(GET_rcd, "EXPORTED", end_cnt) Then
+                    find_pos = 1
+                    If th.Text_find(GET_rcd, "EXPORTED", find_pos) Then
                         ' Later EXPORTED lines overwrite earlier ones, so the last exported
                         ' procedure decides where the second pass starts and names the first root.
                         EXP_LINE_cnt = LINE_cnt
                         exp_proc_name = procedure_name
                     End If
 
-                    end_cnt = 1
-                    If th.Text_find(GET_rcd, "IMPORTED", end_cnt) Then
+                    find_pos = 1
+                    If th.Text_find(GET_rcd, "IMPORTED", find_pos) Then
                         IMP_LINE_cnt = LINE_cnt
                     End If
 
-                    wk_IN_line_type = InStr(GET_rcd, ";")
-                    If wk_IN_line_type <> 0 Or EOF(Filenum) Then
+                    semicolon_pos = InStr(GET_rcd, ";")
+                    If semicolon_pos <> 0 Or EOF(Filenum) Then
                         Exit Do
                     End If
 
@@ -259,7 +259,7 @@ Partial Class mdlkousei
                     J2 = J2 + 1
                 Loop While J2 <= 20
 
-                If wk_IN_line_type = 0 Then
+                If semicolon_pos = 0 Then
                     MsgBox("内部エラー" & GET_rcd)
                 End If
             End If
@@ -297,20 +297,20 @@ Partial Class mdlkousei
             cur_root_procedure = exp_proc_name
         End If
 
-        trsk_paragraph_rec = ""
+        raw_line = ""
 
         Do Until EOF(Filenum)
 
-            trsk_paragraph_rec0 = trsk_paragraph_rec
+            prev_raw_line = raw_line
             GET_rcd = LineInput(Filenum)
-            trsk_paragraph_rec = GET_rcd
+            raw_line = GET_rcd
 
             GET_rcd = UCase(GET_rcd)
-            wk_imp_s = cls2200.TASK_TYPE_set(GET_rcd, line_type, trsk_paragraph_rec0)
-            If line_type = 1 Then
+            task_type_wk = cls2200.TASK_TYPE_set(GET_rcd, task_found, prev_raw_line)
+            If task_found = 1 Then
                 start_column = cls2200.GET_Start_Column()
 
-                If wk_imp_s = "UPLS" Then ' EOF
+                If task_type_wk = "UPLS" Then ' EOF
                     Exit Do
                 End If
             End If
@@ -339,9 +339,9 @@ Partial Class mdlkousei
             Else
 
 
-                keisei = cls2200.get_sub_procedure_name(GET_rcd, revers_interface)
-                If keisei <> "" Then
-                    Import_hairetu(Import_cnt) = keisei
+                call_name = cls2200.get_sub_procedure_name(GET_rcd, call_pos)
+                If call_name <> "" Then
+                    Import_hairetu(Import_cnt) = call_name
 
                     Import_cnt = Import_cnt + 1
                 End If
@@ -372,8 +372,8 @@ Partial Class mdlkousei
         Dim keisei As String
         Dim chk_cnt As Integer
         Dim find_pos As Integer
-        Dim keisei_end As Short
-        Dim keisei_start As Short
+        Dim prog_started As Short
+        Dim prog_start As Short
         Dim LINE_cnt As Integer
         Dim GET_rcd As String
         Dim Found_Flg As Short
@@ -389,7 +389,7 @@ Partial Class mdlkousei
         Dim DROP_FLG As Short
         Dim proc_num As Integer
         Dim revers_interface As Short
-        Dim trsk_kaisou As String
+        Dim junk As String
 
         keisei = ""
         chk_cnt = 0
@@ -403,7 +403,7 @@ Partial Class mdlkousei
             GET_rcd = UCase(GET_rcd)
             LINE_cnt = LINE_cnt + 1
 
-            trsk_kaisou = read_PERFORM_AND_CALL(File_name, 0, 0)
+            junk = read_PERFORM_AND_CALL(File_name, 0, 0)
 
         End While
 
@@ -414,7 +414,7 @@ Partial Class mdlkousei
         Open_file_txt()
 
         actual_cnt = 0
-        keisei_end = 0
+        prog_started = 0
 
         chk_cnt = 0
         Element_cnt = 0
@@ -433,11 +433,11 @@ Partial Class mdlkousei
 
             ' Every line up to and including the program start line is skipped, so that line is
             ' never checked for PERFORM or CALL.
-            If keisei_end = 0 Then  ' monimove ～ main_rtn section.の部分を読み飛ばす
+            If prog_started = 0 Then  ' monimove ～ main_rtn section.の部分を読み飛ばす
 
-                keisei_start = cls2200.CBL_get_prog_start(GET_rcd)
-                If keisei_start <> 0 Then
-                    keisei_end = 1
+                prog_start = cls2200.CBL_get_prog_start(GET_rcd)
+                If prog_start <> 0 Then
+                    prog_started = 1
                 End If
             Else
 
@@ -790,8 +790,8 @@ SKIP_PROC:
         FileClose(Filenum_htm)
     End Sub
 
-    Private Sub Open_file_htm(ByRef top_Renamed As String)
-        File_name_htm = "HTML\" & top_Renamed & ".htm"
+    Private Sub Open_file_htm(ByRef top_name As String)
+        File_name_htm = "HTML\" & top_name & ".htm"
 
 
         Filenum_htm = FreeFile()
