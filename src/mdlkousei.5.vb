@@ -15,7 +15,7 @@ Partial Friend Class mdlkousei
             If mdlkosei_User > 3 Then
                 menu_htm.Enabled = True
             End If
-            LANG_PRCS_type = "plus_ext"
+            LANG_PRCS_type = Def_lang_prcs_Plus_ext
         End If
     End Sub
 
@@ -24,7 +24,7 @@ Partial Friend Class mdlkousei
             If mdlkosei_User > 3 Then
                 menu_htm.Enabled = False
             End If
-            LANG_PRCS_type = "plus_int"
+            LANG_PRCS_type = Def_lang_prcs_Plus_int
             Label_mdb.Visible = False
             Text_MDB.Visible = False
         End If
@@ -33,13 +33,13 @@ Partial Friend Class mdlkousei
     Private Sub Option_vb_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option_vb.CheckedChanged
         If eventSender.Checked Then
             prog_to_htm.Text = "VBプログラム TO HTM"
-            LANG_PRCS_type = "vb"
+            LANG_PRCS_type = Def_lang_prcs_vb
         End If
     End Sub
     Private Sub prog_to_htm_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles prog_to_htm.Click
         ' These shared values are reset on every click, before any dialog opens.
         MDB_Internal = False
-        MDB_tbl_NAME = "mdllist"
+        MDB_tbl_NAME = df_mdllist
         ' PLUS external and PLUS COMP share one dialog, as do both JCL options; with PLUS internal
         ' checked, no branch runs.
         If Option_plus_ext.Checked Then
@@ -62,13 +62,13 @@ Partial Friend Class mdlkousei
     ''' </summary>
     Private Sub prog_to_xls_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles prog_to_xls.Click
         If Option_plus_int.Checked Then
-            LANG_PRCS_type = "plus_int"
+            LANG_PRCS_type = Def_lang_prcs_Plus_int
         ElseIf Option_plus_ext.Checked Then
-            LANG_PRCS_type = "plus_ext"
+            LANG_PRCS_type = Def_lang_prcs_Plus_ext
         Else
-            LANG_PRCS_type = "vb"
+            LANG_PRCS_type = Def_lang_prcs_vb
         End If
-        MDB_tbl_NAME = "mdllist"
+        MDB_tbl_NAME = df_mdllist
         My.Forms.XLS_make.ShowDialog()
     End Sub
 
