@@ -14,11 +14,11 @@ Friend Class fileio
     End Sub
 
     Private Sub commandok_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles commandok.Click
-        Dim ty As Short
+        Dim dot_pos As Short
         fileio_File_name = Me.textfileio.Text
-        ty = th.B_Instr(fileio_File_name, ".")
-        If ty Then
-            fileio_File_no_qual = Mid(fileio_File_name, 1, ty - 1)
+        dot_pos = th.B_Instr(fileio_File_name, ".")
+        If dot_pos Then
+            fileio_File_no_qual = Mid(fileio_File_name, 1, dot_pos - 1)
         Else
             fileio_File_no_qual = fileio_File_name
         End If

@@ -17,7 +17,7 @@ Friend Class fileio_f
 	End Sub
 	
 	Private Sub commandok_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles commandok.Click
-        Dim int As Integer
+        Dim i As Integer
 		
 		SORTListfile.Items.Clear()
 		' More than 9999 entries in the folder is refused even when only a few are selected; the
@@ -27,23 +27,23 @@ Friend Class fileio_f
 			Exit Sub
 		End If
 		If fileio_which = "IN" Then
-			For int = 0 To Fileselect.Items.count - 1
+			For i = 0 To Fileselect.Items.count - 1
 				If Check_File.CheckState = System.Windows.Forms.CheckState.Checked Then
-					If Fileselect.GetSelected(int) Then
-						SORTListfile.Items.Add(Fileselect.Items(int))
+					If Fileselect.GetSelected(i) Then
+						SORTListfile.Items.Add(Fileselect.Items(i))
 					End If
 				Else
-					SORTListfile.Items.Add(Fileselect.Items(int))
+					SORTListfile.Items.Add(Fileselect.Items(i))
 				End If
-			Next int
+			Next i
 		End If
 		' SORTListfile is sorted, so Fileio_in_list gets names in alphabetical order, not folder
 		' order. For "OUT" nothing was added, so this loop is skipped and the count below is 0.
-		For int = 0 To SORTListfile.Items.count - 1
+		For i = 0 To SORTListfile.Items.count - 1
 			If fileio_which = "IN" Then
-                Fileio_in_list(int) = CStr(Microsoft.VisualBasic.Compatibility.VB6.GetItemString(SORTListfile, int))
+                Fileio_in_list(i) = VB6.GetItemString(SORTListfile, i)
 			End If
-		Next int
+		Next i
 		If fileio_which = "IN" Then
 			fileio_in_cnt = SORTListfile.Items.count
 			' CurDir holds the folder set by ChDir in Dirselect_Change.
