@@ -90,43 +90,6 @@ Partial Friend Class mdlkousei
         End Select
     End Sub
 
-    Private Sub Option_cobol_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option_cobol.CheckedChanged
-        If eventSender.Checked Then
-            prog_to_htm.Text = "COBOLプログラム TO HTM"
-            LANG_PRCS_type = Def_lang_prcs_cobol
-        End If
-    End Sub
-
-    Private Sub Option_plus_COMP_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option_plus_COMP.CheckedChanged
-        If eventSender.Checked Then
-            prog_to_htm.Text = "PLUSコンパイル編集"
-            LANG_PRCS_type = Def_lang_prcs_Plus_COMP
-        End If
-    End Sub
-
-    Private Sub Option_JCL_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option_JCL.CheckedChanged
-        If eventSender.Checked Then
-            prog_to_htm.Text = "ランストリーム TO HTM"
-            LANG_PRCS_type = Def_lang_prcs_JCL
-        End If
-    End Sub
-
-    Private Sub Option_JCL_rslt_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option_JCL_rslt.CheckedChanged
-        If eventSender.Checked Then
-            prog_to_htm.Text = "ランストリーム(LA)結果 TO HTM"
-            LANG_PRCS_type = Def_lang_prcs_JCL_RSLT
-        End If
-    End Sub
-
-    Private Sub Check_make_mdb_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check_make_mdb.CheckStateChanged
-        Frame_mdb_file.Visible = (Check_make_mdb.CheckState = System.Windows.Forms.CheckState.Checked)
-    End Sub
-
-    Private Sub File1_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles File1.SelectedIndexChanged
-        ' Text_MDB_TextChanged takes it into MDB_NAME.
-        Text_MDB.Text = File1.Items(File1.SelectedIndex)
-    End Sub
-
     Private Sub menu_folder_SEL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu_folder_SEL.Click
         Fileio_which = "IN"
         My.Forms.fileio_f.ShowDialog()
